@@ -1,0 +1,51 @@
+Partial Class ucBrandschutzbuch
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents cmdEigenkontrolle As System.Windows.Forms.Button
+    Friend WithEvents cmdAddBrandbuch As System.Windows.Forms.Button
+    Friend WithEvents cmdCopy As System.Windows.Forms.Button
+    Friend WithEvents lbAdresse As System.Windows.Forms.Label
+    Friend WithEvents cmdPrint As System.Windows.Forms.Button
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents cmdDelete As System.Windows.Forms.Button
+    Friend WithEvents cmdVerwaltung As System.Windows.Forms.Button
+    Friend WithEvents cmsVerwaltung As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnuAltdaten As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuNormenEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsReport As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents cmnBrandschutzbuch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnQuartalsbericht As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnQuartal1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnQuartal2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnQuartal3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnQuartal4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnJahr As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents cmnuBranddefEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FlowLayoutPanel2 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents cmnBereinigung As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdVorgesetzter As System.Windows.Forms.Button
+    Friend WithEvents lbVorgesetzter As System.Windows.Forms.Label
+    Friend WithEvents cmnuKeineMangel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuVerantwortlicher As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cbjahr As System.Windows.Forms.ComboBox
+    Friend WithEvents MonatsberichtToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmbMonatsbericht As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents cmdJan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdFeb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdMaerz As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdApril As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdMai As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdJuni As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdJuli As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdAugust As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdSeptember As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdOktober As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdNovember As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdDezember As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnBerichtAuswahl As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents cmnBrandschutzbuchStundenaufwand As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnWholeYear As System.Windows.Forms.ToolStripMenuItem
+End Class

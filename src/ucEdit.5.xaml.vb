@@ -1,0 +1,12 @@
+Imports CommonUIControls
+Imports Microsoft.Win32
+Imports ISH.BLL
+Imports System.Windows.Controls
+Imports System.Windows
+Imports System.Windows.Documents
+Imports ISHObjectLibrary
+Partial Public Class ucEdit
+    Inherits System.Windows.Controls.UserControl
+    Implements System.Windows.Markup.IComponentConnector
+
+End Class

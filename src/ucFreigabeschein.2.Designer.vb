@@ -1,0 +1,56 @@
+Partial Class ucFreigabeschein
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents cmsNachkontrolle As ContextMenuStrip
+    Friend WithEvents cmsNachkontrolleAdd As ToolStripMenuItem
+    Friend WithEvents DataGridViewTextBoxColumn1 As DataGridViewTextBoxColumn
+    Friend WithEvents cmsMelder As ContextMenuStrip
+    Friend WithEvents cmsMelderComboBox As ToolStripComboBox
+    Friend WithEvents cmsMelderAdd As ToolStripMenuItem
+    Friend WithEvents FlowLayoutPanel4 As FlowLayoutPanel
+    Friend WithEvents bSchliessen As Button
+    Friend WithEvents bSpeichern As Button
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents tlpFreigabeschein As TableLayoutPanel
+    Friend WithEvents tlpArbeitsort As TableLayoutPanel
+    Friend WithEvents lbArtArbeit As Label
+    Friend WithEvents lbZeitraum As Label
+    Friend WithEvents lbFirmaDurchfuehrenden As Label
+    Friend WithEvents lbVerantwortlichDurchfuehrenden As Label
+    Friend WithEvents tlpArbeitZeitraum As TableLayoutPanel
+    Friend WithEvents lbArbeitsortBeginnDatumText As Label
+    Friend WithEvents lbArbeitsortEndDatumText As Label
+    Friend WithEvents lbArbeitsortBeginnDatumVon As Label
+    Friend WithEvents lbArbeitsortEndDatumVon As Label
+    Friend WithEvents dtpBeginnDatum As DateTimePicker
+    Friend WithEvents dtpEndDatum As DateTimePicker
+    Friend WithEvents lbArbeitsortBeginnDatumBis As Label
+    Friend WithEvents lbArbeitsortEndDatumBis As Label
+    Friend WithEvents dtpBeginnVon As DateTimePicker
+    Friend WithEvents dtpEndVon As DateTimePicker
+    Friend WithEvents dtpBeginnBis As DateTimePicker
+    Friend WithEvents dtpEndBis As DateTimePicker
+    Friend WithEvents tlpAOABAG As TableLayoutPanel
+    Friend WithEvents bAuftraggeber As Button
+    Friend WithEvents lbArbeitsort As Label
+    Friend WithEvents lbArbeitsbereich As Label
+    Friend WithEvents lbAuftraggeber As Label
+    Friend WithEvents tbArbeitsort As TextBox
+    Friend WithEvents tbArbeitsbereich As TextBox
+    Friend WithEvents tbAuftraggeber As TextBox
+    Friend WithEvents bFirmaDurchfuehrende As Button
+    Friend WithEvents bNameDurchfuehrende As Button
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents tbArtTaetigkeit As TextBox
+    Friend WithEvents rbFolienschrumpfen As RadioButton
+    Friend WithEvents rbTrennschleifen As RadioButton
+    Friend WithEvents rbSchneiden As RadioButton
+    Friend WithEvents rbFlammloeten As RadioButton
+    Friend WithEvents rbTaetigkeit As RadioButton
+    Friend WithEvents rbSchweissen As RadioButton
+    Friend WithEvents tlpBrandrisiko As TableLayoutPanel
+    Friend WithEvents lbBrandrisiko As Label
+    Friend WithEvents tlpCheckBrandrisiko As TableLayoutPanel
+    Friend WithEvents GroupBox2 As GroupBox
+End Class

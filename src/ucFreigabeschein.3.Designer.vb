@@ -1,0 +1,56 @@
+Partial Class ucFreigabeschein
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents lbHohesBrandrisiko As System.Windows.Forms.Label
+    Friend WithEvents lbMittleresBrandrisiko As System.Windows.Forms.Label
+    Friend WithEvents lbGeringesBrandrisiko As System.Windows.Forms.Label
+    Friend WithEvents rbHohesRisiko As System.Windows.Forms.RadioButton
+    Friend WithEvents rbMittleresRisiko As System.Windows.Forms.RadioButton
+    Friend WithEvents rbGeringesRisiko As System.Windows.Forms.RadioButton
+    Friend WithEvents lbBrandschutzmassnahmen As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents tbBrandrisikoName As System.Windows.Forms.TextBox
+    Friend WithEvents bBrandrisikoName As System.Windows.Forms.Button
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents rbFeuerwehr As System.Windows.Forms.RadioButton
+    Friend WithEvents rbBetrieb As System.Windows.Forms.RadioButton
+    Friend WithEvents rbArbeitsgruppe As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents rbZeitweiseAnwesend As System.Windows.Forms.RadioButton
+    Friend WithEvents rbStaendigAnwesend As System.Windows.Forms.RadioButton
+    Friend WithEvents tlpFreigabe As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lbFreigabe As System.Windows.Forms.Label
+    Friend WithEvents lbFreigabeHinweis As System.Windows.Forms.Label
+    Friend WithEvents tlpFreigabeText As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tlpFreigabeNameTeleDatum As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lbFreigabeName As System.Windows.Forms.Label
+    Friend WithEvents tbFreigabeName As System.Windows.Forms.TextBox
+    Friend WithEvents tbTelefonnummer As System.Windows.Forms.TextBox
+    Friend WithEvents lbFreigabeTelefonnummer As System.Windows.Forms.Label
+    Friend WithEvents bFreigabeName As System.Windows.Forms.Button
+    Friend WithEvents tlpFreigabeGiltBis As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents dgMeldergruppe As TORTERIO.TORTERIO_DataGridView
+    Friend WithEvents lbFreigabeGiltBis As System.Windows.Forms.Label
+    Friend WithEvents lbFreigabeGiltBisDatum As System.Windows.Forms.Label
+    Friend WithEvents lbFreigabeUhrzeit As System.Windows.Forms.Label
+    Friend WithEvents dtpFreigabeGiltBisDatum As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpFreigabeGiltBisUhrzeit As System.Windows.Forms.DateTimePicker
+    Friend WithEvents tlpKontrollorgan As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents tlpKontrolorgan1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lbKontrollorganErf As System.Windows.Forms.Label
+    Friend WithEvents lbKontrollorganName As System.Windows.Forms.Label
+    Friend WithEvents bKontrollorganName As System.Windows.Forms.Button
+    Friend WithEvents tbKontrollorganName As System.Windows.Forms.TextBox
+    Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
+    Friend WithEvents rbKontrollorganJa As System.Windows.Forms.RadioButton
+    Friend WithEvents rbKontrollorganNein As System.Windows.Forms.RadioButton
+    Friend WithEvents tlpKontrollorganMelder As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lbKontrollorganMelder As System.Windows.Forms.Label
+    Friend WithEvents tlpKontrollorganDatum As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lbKontrollorganMelderDatum As System.Windows.Forms.Label
+    Friend WithEvents lbKontrollorganUhrzeit As System.Windows.Forms.Label
+    Friend WithEvents dtpKontrollorganDatum As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtpKontrollorganUhrzeit As System.Windows.Forms.DateTimePicker
+End Class
