@@ -1,14 +1,14 @@
-Imports ISH.BLL.LROOE
+Imports TORTERIO.BLL.DRARALIO
 Imports Microsoft.Reporting.WinForms
-Imports ISH.BLL
+Imports TORTERIO.BLL
 Imports System.ComponentModel
-Imports ISH.Utilites
+Imports TORTERIO.Utilites
 
 ''' <summary>
 ''' Listenübersichts Controls (Datagrid)
 ''' </summary>
 Partial Public Class BRSMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 #Region "Speichern/Laden der Ansichtseinstellungen"
 
@@ -21,15 +21,15 @@ Partial Public Class BRSMain
                 ' Width and DisplayIndex are stored per column and per user under the same keys
                 ' that LoadView applies. The column order the user dragged into place is therefore
                 ' kept.
-                FMWPFLayer.SaveListenansicht(m_datasource, ProvidedName, "Uebersicht", LROOESecurityProvider.CurrentUser.ID, col.Name.ToString, "Width", col.Width)
-                FMWPFLayer.SaveListenansicht(m_datasource, ProvidedName, "Uebersicht", LROOESecurityProvider.CurrentUser.ID, col.Name.ToString, "Index", col.DisplayIndex)
+                FMWPFLayer.SaveListenansicht(m_datasource, ProvidedName, "Uebersicht", DRARALIOSecurityProvider.CurrentUser.ID, col.Name.ToString, "Width", col.Width)
+                FMWPFLayer.SaveListenansicht(m_datasource, ProvidedName, "Uebersicht", DRARALIOSecurityProvider.CurrentUser.ID, col.Name.ToString, "Index", col.DisplayIndex)
 
             Next
             ' This message appears only when every column has been saved. A failure part way
             ' through leaves the earlier columns already written.
             MsgBox("Speichern der Ansichtseinstellungen erfolgreich", MsgBoxStyle.Information)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Speichern der Einstellungen " + vbNewLine + ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Speichern der Einstellungen " + vbNewLine + ex.Message, ex)
             MsgBox("fehler")
         End Try
     End Sub
@@ -38,10 +38,10 @@ Partial Public Class BRSMain
     Private Sub LoadView()
         Try
             ' A failure here is only logged, and the grid stays as the designer built it.
-            FMWPFLayer.ApplyListenansicht(m_datasource, ProvidedName, "Uebersicht", LROOESecurityProvider.CurrentUser.ID, dgBrand)
+            FMWPFLayer.ApplyListenansicht(m_datasource, ProvidedName, "Uebersicht", DRARALIOSecurityProvider.CurrentUser.ID, dgBrand)
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Laden der Einstellungen " + vbNewLine + ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Laden der Einstellungen " + vbNewLine + ex.Message, ex)
 
         End Try
     End Sub
@@ -124,7 +124,7 @@ Partial Public Class BRSMain
             m_datasource.CommitTransaction()
         Catch ex As Exception
             m_datasource.RollbackTransaction()
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Setzen der Checkboxen " + vbNewLine + ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Setzen der Checkboxen " + vbNewLine + ex.Message, ex)
 
         End Try
 
@@ -340,7 +340,7 @@ Partial Public Class BRSMain
                 MsgBox(iCountSameSub & " Einträge wurden erfolgreich gelöscht.")
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Löschen der Objekte " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Löschen der Objekte " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub cmnJahresbericht_Click(sender As Object, e As EventArgs) Handles JahresübersichtLiegenschaftsÜbergreifendToolStripMenuItem.Click
@@ -352,8 +352,8 @@ Partial Public Class BRSMain
             Else
                 Dim str() As String = New String() {"000000-000-000"}
 
-                Dim reportPath As String = ISH.PlugInLib.PlugInManager.ReportsPath
-                Dim Report As New LROOE.FReports(reportPath, "BRANDDirekt", str, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, LROOE.ReportWindowStyle.Modal, LROOE.EnumReportAusgabe.Bildschirm)
+                Dim reportPath As String = TORTERIO.PlugInLib.PlugInManager.ReportsPath
+                Dim Report As New DRARALIO.FReports(reportPath, "BRANDDirekt", str, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, DRARALIO.ReportWindowStyle.Modal, DRARALIO.EnumReportAusgabe.Bildschirm)
 
                 Report.Filter = FReports.FilterScope.TrotzdemFilteranwenden
                 ' A year must be selected in cmnuCmbJahr. Otherwise SelectedItem is Nothing, and
@@ -392,7 +392,7 @@ Partial Public Class BRSMain
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Report " + vbNewLine + ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Report " + vbNewLine + ex.Message, ex)
 
         End Try
 

@@ -1,8 +1,8 @@
-Imports ISH.Models
-Imports ISH.Oracle
+Imports TORTERIO.Models
+Imports TORTERIO.Oracle
 
 Partial Public Class BRSMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 #Region "Steuerelemente"
 

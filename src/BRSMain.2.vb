@@ -3,7 +3,7 @@ Imports TORTERIO.XMLStructure
 Imports TORTERIO.XMLStructure.Enumerations
 Imports TORTERIO.PlugInLib
 Imports TORTERIO.PlugInLib.CommonConstants
-Imports TORTERIO.BLL.LROOE
+Imports TORTERIO.BLL.DRARALIO
 Imports TORTERIO.BLL
 Imports TORTERIO.RKVView.CommonUIControls.Tools
 Imports TORTERIO.RKVView.CommonUIControls.Dataview
@@ -25,11 +25,11 @@ Partial Public Class BRSMain
     Public Const ProvidedNameBrandschutzVerwaltung As String = "BrandschutzVerwaltung"
     Public Const ProvidedNameBrandschutzMehrAls2Monate As String = "BrandschutzBuch2MonateZurueck"
     Public Const ProvidedNameBrandschutzEintragLoeschen As String = "BrandschutzEintragLoeschen"
-    Public Shared Property SecPolicy2MonateZurueck As LROOESecurityPolicy
+    Public Shared Property SecPolicy2MonateZurueck As DRARALIOSecurityPolicy
         Get
             Return m_SecpolicyBrandschutzbuch2MonateZurueck
         End Get
-        Set(value As LROOESecurityPolicy)
+        Set(value As DRARALIOSecurityPolicy)
             m_SecpolicyBrandschutzbuch2MonateZurueck = value
         End Set
     End Property
@@ -45,15 +45,15 @@ Partial Public Class BRSMain
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        m_SecPolicy = LROOESecurityProvider.GetInheritedSecPolicy("Brandschutz")
-        m_SecPolicyBrandschutzbuch = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzbuch)
-        m_SecPolicyBrandschutzbuch = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzbuch)
-        m_SecPolicyBrandschutzbuchExtraReports = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzbuchExtraReports)
-        m_SecPolicyBrandschutzVerwaltung = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzVerwaltung)
+        m_SecPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("Brandschutz")
+        m_SecPolicyBrandschutzbuch = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzbuch)
+        m_SecPolicyBrandschutzbuch = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzbuch)
+        m_SecPolicyBrandschutzbuchExtraReports = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzbuchExtraReports)
+        m_SecPolicyBrandschutzVerwaltung = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzVerwaltung)
         ' This sets a Shared property, so all instances see the policy from the most recently
         ' constructed one.
-        SecPolicy2MonateZurueck = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzMehrAls2Monate)
-        m_SecPolicyBrandschutzEintragLoeschen = LROOESecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzEintragLoeschen)
+        SecPolicy2MonateZurueck = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzMehrAls2Monate)
+        m_SecPolicyBrandschutzEintragLoeschen = DRARALIOSecurityProvider.GetInheritedSecPolicy(ProvidedNameBrandschutzEintragLoeschen)
 
         m_BrandschutzbuchObjektabhaengig = FMBrandschutz.isBSBObjectDependent()
 
@@ -260,10 +260,10 @@ Partial Public Class BRSMain
             dgBrand.SuspendLayout()
             Dim dt As DataTable = m_datasource.RunQuery(GetSQLBrsList)
 
-            Dim secPolicy As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy("Brandschutz")
-            Dim secPolicyLiegenschaft As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicySimpleDataProvider("Laenderecht")
+            Dim secPolicy As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("Brandschutz")
+            Dim secPolicyLiegenschaft As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicySimpleDataProvider("Laenderecht")
 
-            Dim secPolicyBrandschutzbuch As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy("Brandschutzbuch")
+            Dim secPolicyBrandschutzbuch As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("Brandschutzbuch")
 
 
             ' Only users at group level 100 or below in both the Brandschutz and the
@@ -277,11 +277,11 @@ Partial Public Class BRSMain
                         ' The Brandschutz policy decides while its level is below 9999. Otherwise
                         ' the Brandschutzbuch policy is checked for the property.
                         If secPolicy.GroupLevel < 9999 Then
-                            If LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, dr.Item("LIEGID").ToString()).AllowRead = False Then
+                            If DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, dr.Item("LIEGID").ToString()).AllowRead = False Then
                                 arrDeleteRows.Add(dr)
                             End If
                         ElseIf secPolicyBrandschutzbuch.GroupLevel < 9999 Then
-                            If LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedNameBrandschutzbuch, dr.Item("LIEGID").ToString()).AllowRead = False Then
+                            If DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedNameBrandschutzbuch, dr.Item("LIEGID").ToString()).AllowRead = False Then
                                 arrDeleteRows.Add(dr)
                             End If
                         End If
@@ -370,11 +370,11 @@ Partial Public Class BRSMain
                 For Each dr As DataRow In dt_rundgang.Rows
                     Try
                         If m_SecPolicy.GroupLevel < 9999 Then
-                            If LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, dr.Item("LIEGID").ToString()).AllowRead = False Then
+                            If DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, dr.Item("LIEGID").ToString()).AllowRead = False Then
                                 arrDeleteRows.Add(dr)
                             End If
                         ElseIf m_SecPolicyBrandschutzbuch.GroupLevel < 9999 Then
-                            If LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedNameBrandschutzbuch, dr.Item("LIEGID").ToString()).AllowRead = False Then
+                            If DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedNameBrandschutzbuch, dr.Item("LIEGID").ToString()).AllowRead = False Then
                                 arrDeleteRows.Add(dr)
                             End If
                         End If

@@ -1,11 +1,11 @@
-Imports ISH.PlugInLib
-Imports ISH.BLL
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.BLL
 Imports Rkv.View.BLL
-Imports ISH.UI
-Imports ISH.Interfaces.GUI.Docking
-Imports ISH.Wpf.Common.DSO.BLL
-Imports ISH.Wpf.Common.Security.BLL
-Imports ISH.Wpf.Common.Controls
+Imports TORTERIO.UI
+Imports TORTERIO.Interfaces.GUI.Docking
+Imports TORTERIO.Wpf.Common.DSO.BLL
+Imports TORTERIO.Wpf.Common.Security.BLL
+Imports TORTERIO.Wpf.Common.Controls
 
 Partial Public Class BRSMain
     Inherits AbstractPlugInUC
@@ -14,7 +14,7 @@ Partial Public Class BRSMain
     ''' Rewrites report data by report name before it is printed. A report name not matched here
     ''' leaves e.UpdatedData unset.
     ''' </summary>
-    Private Sub UpdateReportDataset(sender As Object, e As ISH.BLL.LROOE.UpdateReportDataSetEventArgs)
+    Private Sub UpdateReportDataset(sender As Object, e As TORTERIO.BLL.DRARALIO.UpdateReportDataSetEventArgs)
         ' Any exception ends the handler without a message, and e.UpdatedData keeps whatever
         ' was assigned before the failure.
         Try
@@ -35,10 +35,10 @@ Partial Public Class BRSMain
                     If row("Objekt_ID") <> "000" Then
                         ' Rows for a single object already hold ";"-separated person numbers
                         ' in these columns, which are replaced by names in place.
-                        row("BS_BEAUF") = ISH.BLL.FMPerson.PNRs2Names(m_datasource, row("BS_Beauf").ToString, ";")
-                        row("BS_Beauf_STV") = ISH.BLL.FMPerson.PNRs2Names(m_datasource, row("BS_Beauf_STV").ToString, ";")
-                        row("BS_BSB_gesondert") = ISH.BLL.FMPerson.PNRs2Names(m_datasource, row("BS_BSB_gesondert").ToString, ";")
-                        row("BS_BSWart") = ISH.BLL.FMPerson.PNRs2Names(m_datasource, row("BS_BSWart").ToString, ";")
+                        row("BS_BEAUF") = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, row("BS_Beauf").ToString, ";")
+                        row("BS_Beauf_STV") = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, row("BS_Beauf_STV").ToString, ";")
+                        row("BS_BSB_gesondert") = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, row("BS_BSB_gesondert").ToString, ";")
+                        row("BS_BSWart") = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, row("BS_BSWart").ToString, ";")
                     Else
 
 
@@ -120,10 +120,10 @@ Partial Public Class BRSMain
 
                         ' The deduplicated lists end with ";" and are resolved with ";" as
                         ' separator.
-                        pnrNames = ISH.BLL.FMPerson.PNRs2Names(m_datasource, pnr, ";")
-                        pnrNamesStv = ISH.BLL.FMPerson.PNRs2Names(m_datasource, pnrStv, ";")
-                        beauf_gesondert = ISH.BLL.FMPerson.PNRs2Names(m_datasource, beauf_gesondert, ";")
-                        bsw_art = ISH.BLL.FMPerson.PNRs2Names(m_datasource, bsw_art, ";")
+                        pnrNames = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, pnr, ";")
+                        pnrNamesStv = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, pnrStv, ";")
+                        beauf_gesondert = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, beauf_gesondert, ";")
+                        bsw_art = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, bsw_art, ";")
 
                         row("BS_Beauf") = pnrNames
                         row("BS_Beauf_STV") = pnrNamesStv
@@ -146,7 +146,7 @@ Partial Public Class BRSMain
 
                         ' A trailing ";" is added so a single number is passed as a
                         ' one-element list.
-                        row("ident") = ISH.BLL.FMPerson.PNRs2Names(m_datasource, row("pnr") & ";", ";")
+                        row("ident") = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, row("pnr") & ";", ";")
                         Dim succOpl As DataTable
                         If row("Objekt_ID") <> "000" Then
                             ' Rows for a single object read only that object's officers, while
@@ -218,10 +218,10 @@ Partial Public Class BRSMain
                             bsw_art &= item & ";"
                         Next
 
-                        pnrNames = ISH.BLL.FMPerson.PNRs2Names(m_datasource, pnr, ";")
-                        pnrNamesStv = ISH.BLL.FMPerson.PNRs2Names(m_datasource, pnrStv, ";")
-                        beauf_gesondert = ISH.BLL.FMPerson.PNRs2Names(m_datasource, beauf_gesondert, ";")
-                        bsw_art = ISH.BLL.FMPerson.PNRs2Names(m_datasource, bsw_art, ";")
+                        pnrNames = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, pnr, ";")
+                        pnrNamesStv = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, pnrStv, ";")
+                        beauf_gesondert = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, beauf_gesondert, ";")
+                        bsw_art = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, bsw_art, ";")
 
                         row("BS_Beauf") = pnrNames
                         row("BS_Beauf_STV") = pnrNamesStv
@@ -239,7 +239,7 @@ Partial Public Class BRSMain
                     For Each row As DataRow In e.UpdatedData.Rows
                         ' Reminder persons are stored as ";"-separated numbers and replaced by
                         ' names in place.
-                        row("persErinnerung") = ISH.BLL.FMPerson.PNRs2Names(m_datasource, row("persErinnerung").ToString, ";")
+                        row("persErinnerung") = TORTERIO.BLL.FMPerson.PNRs2Names(m_datasource, row("persErinnerung").ToString, ";")
                     Next
 
                 End If

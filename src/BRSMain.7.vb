@@ -6,7 +6,7 @@ Imports TORTERIO.BLL.MA
 Imports TORTERIO.XMLStructure
 Imports TORTERIO.RKVView.CommonUIControls.Tools
 Imports TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider
-Imports TORTERIO.BLL.LROOE
+Imports TORTERIO.BLL.DRARALIO
 Imports TORTERIO.LogHandler
 Imports System.Data.SqlClient
 Imports TORTERIO.PlugInLib

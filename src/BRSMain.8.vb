@@ -1,24 +1,24 @@
 Imports System.Data.OleDb
 
-Imports ISH.XMLStructure
-Imports ISH.BLL.GACCEnums
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.BLL.GACCEnums
 
-Imports ISH.BLL
-Imports ISH.XMLStructure.Main
-Imports ISH.XMLStructure.Tabellen
-Imports ISH.PlugInLib
+Imports TORTERIO.BLL
+Imports TORTERIO.XMLStructure.Main
+Imports TORTERIO.XMLStructure.Tabellen
+Imports TORTERIO.PlugInLib
 Imports Microsoft.Reporting.WinForms
 
 Partial Public Class BRSMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 
     Private Sub GesamtuebersichtBrandschutzbuchToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmnuBSBUebersicht.Click
 
         Try
             Dim _lrows As String() = {"000000-000-000"}
-            Dim _freport As New ISH.BLL.LROOE.FReports(ISH.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ISH.BLL.LROOE.ReportWindowStyle.Window, ISH.BLL.LROOE.EnumReportAusgabe.Bildschirm)
-            _freport.Filter = ISH.BLL.LROOE.FReports.FilterScope.ZVAB
+            Dim _freport As New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, TORTERIO.BLL.DRARALIO.ReportWindowStyle.Window, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Bildschirm)
+            _freport.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.ZVAB
             ' A year must be selected. Otherwise SelectedItem is Nothing, and the resulting
             ' exception ends in the error dialog below.
             _freport.SQLParameters.Add("@jahr", Me.cmnuCmbJahr.SelectedItem.ToString)
@@ -29,7 +29,7 @@ Partial Public Class BRSMain
             Dim _tmpsqlquery As String = "select isnull(sum(dauer*60+dauermin),0) as gesmin from t_brandschutzbuch_rundgang where jahr='" & Me.cmnuCmbJahr.SelectedItem.ToString.Replace("'", "''") & "'"
             Dim dt As DataTable = m_datasource.RunQuery(_tmpsqlquery)
             If dt.Rows.Count > 0 Then
-                _zeitstring = ISH.BLL.FMCommon.minToTime(CSng(dt.Rows(0).Item("gesmin")), True)
+                _zeitstring = TORTERIO.BLL.FMCommon.minToTime(CSng(dt.Rows(0).Item("gesmin")), True)
             End If
 
             _freport.ReportParameters.Add(New ReportParameter("RundgangZeitInStunden", _zeitstring))
@@ -48,7 +48,7 @@ Partial Public Class BRSMain
         Catch ex As Exception
             ' Any failure while building or running the report ends here with the message and the
             ' exception.
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen des Berichts " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen des Berichts " & vbCrLf & ex.Message, ex)
         End Try
 
 
@@ -75,8 +75,8 @@ Partial Public Class BRSMain
             ' Removes the trailing comma left by the loop.
             _selliegids = _selliegids.TrimEnd(",")
             Dim _lrows As String() = {"000000-000-000"}
-            Dim _freport As New ISH.BLL.LROOE.FReports(ISH.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ISH.BLL.LROOE.ReportWindowStyle.Window, ISH.BLL.LROOE.EnumReportAusgabe.Bildschirm)
-            _freport.Filter = ISH.BLL.LROOE.FReports.FilterScope.ZVAB
+            Dim _freport As New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, TORTERIO.BLL.DRARALIO.ReportWindowStyle.Window, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Bildschirm)
+            _freport.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.ZVAB
             _freport.SQLParameters.Add("@jahr", Me.cmnuCmbJahr.SelectedItem.ToString)
             _freport.SQLParameters.Add("@Lids", _selliegids)
             'Ende Rundgangzeit in Stunden ermitteln
@@ -86,7 +86,7 @@ Partial Public Class BRSMain
             _sql = "select sum(dauer*60+dauermin) as gesmin from t_brandschutzbuch_rundgang where jahr='" & Me.cmnuCmbJahr.SelectedItem.ToString.Replace("'", "''") & "' and left(rkv_id,6) in (" & _selliegids & ") "
             Dim _dt1 As DataTable = m_datasource.RunQuery(_sql)
             If _dt1.Rows.Count > 0 AndAlso Not IsDBNull(_dt1.Rows(0).Item("gesmin")) Then
-                _zeitstring = ISH.BLL.FMCommon.minToTime(CSng(_dt1.Rows(0).Item("gesmin")), True)
+                _zeitstring = TORTERIO.BLL.FMCommon.minToTime(CSng(_dt1.Rows(0).Item("gesmin")), True)
             End If
 
             _freport.ReportParameters.Add(New ReportParameter("RundgangZeitInStunden", _zeitstring))
@@ -103,7 +103,7 @@ Partial Public Class BRSMain
             _freport.Show()
             _freport.RunReport()
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen Berichts(Mitarbeiter) " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen Berichts(Mitarbeiter) " & vbCrLf & ex.Message, ex)
         End Try
 
     End Sub
@@ -111,8 +111,8 @@ Partial Public Class BRSMain
     Private Sub cmnuPrintMonatsbericht_Click(sender As Object, e As EventArgs) Handles cmnuPrintMonatsbericht.Click
         Try
             Dim _lrows As String() = {"000000-000-000"}
-            Dim _freport As New ISH.BLL.LROOE.FReports(ISH.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ISH.BLL.LROOE.ReportWindowStyle.Window, ISH.BLL.LROOE.EnumReportAusgabe.Bildschirm)
-            _freport.Filter = ISH.BLL.LROOE.FReports.FilterScope.ZVAB
+            Dim _freport As New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, TORTERIO.BLL.DRARALIO.ReportWindowStyle.Window, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Bildschirm)
+            _freport.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.ZVAB
             _freport.SQLParameters.Add("@jahr", Me.cmnuCmbJahr.SelectedItem.ToString)
             ' SelectedItem is indexed by column name. Items in the month combo must expose abk,
             ' Monatnr and Monat.
@@ -127,7 +127,7 @@ Partial Public Class BRSMain
                 " and month(rundgangwann)=" & Me.cmnuMonatsAuswahl.SelectedItem("Monatnr")
             Dim dt As DataTable = m_datasource.RunQuery(_tmpsqlquery)
             If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0).Item("gesmin")) Then
-                _zeitstring = ISH.BLL.FMCommon.minToTime(CSng(dt.Rows(0).Item("gesmin")), True)
+                _zeitstring = TORTERIO.BLL.FMCommon.minToTime(CSng(dt.Rows(0).Item("gesmin")), True)
             End If
 
             _freport.ReportParameters.Add(New ReportParameter("RundgangZeitInStunden", _zeitstring))
@@ -139,15 +139,15 @@ Partial Public Class BRSMain
             _freport.Show()
             _freport.RunReport()
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen des Berichts(Monat) " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen des Berichts(Monat) " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 
     Private Sub cmnuBSBRundgangMangelSumme_Click(sender As Object, e As EventArgs) Handles cmnuBSBRundgangMangelSumme.Click
         Try
             Dim _lrows As String() = {"000000-000-000"}
-            Dim _freport As New ISH.BLL.LROOE.FReports(ISH.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ISH.BLL.LROOE.ReportWindowStyle.Window, ISH.BLL.LROOE.EnumReportAusgabe.Bildschirm)
-            _freport.Filter = ISH.BLL.LROOE.FReports.FilterScope.ZVAB
+            Dim _freport As New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, TORTERIO.BLL.DRARALIO.ReportWindowStyle.Window, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Bildschirm)
+            _freport.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.ZVAB
             _freport.SQLParameters.Add("@jahr", Me.cmnuCmbJahr.SelectedItem.ToString)
             Dblayer.LoadParameterReportEmailTel(m_datasource, _freport)
             _freport.SelectedReport = "Alle Mängel (Summe)"
@@ -160,7 +160,7 @@ Partial Public Class BRSMain
             _freport.Show()
             _freport.RunReport()
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen des Berichts " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen des Berichts " & vbCrLf & ex.Message, ex)
         End Try
 
     End Sub
@@ -210,7 +210,7 @@ Partial Public Class BRSMain
                 MsgBox("Erfoglreich", MsgBoxStyle.Information)
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Abgleich der Daten " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Abgleich der Daten " & vbCrLf & ex.Message, ex)
         End Try
 
     End Sub
@@ -218,8 +218,8 @@ Partial Public Class BRSMain
     Private Sub cmnuAlleRundgangmängel_Click(sender As Object, e As EventArgs) Handles cmnuAlleRundgangmaengel.Click
         Try
             Dim _lrows As String() = {"000000-000-000"}
-            Dim _freport As New ISH.BLL.LROOE.FReports(ISH.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ISH.BLL.LROOE.ReportWindowStyle.Window, ISH.BLL.LROOE.EnumReportAusgabe.Bildschirm)
-            _freport.Filter = ISH.BLL.LROOE.FReports.FilterScope.ZVAB
+            Dim _freport As New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, TORTERIO.BLL.DRARALIO.ReportWindowStyle.Window, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Bildschirm)
+            _freport.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.ZVAB
             _freport.SelectedReport = "Alle Mängel (Rundgang)"
             _freport.SelectReportEnabled = False
 
@@ -230,7 +230,7 @@ Partial Public Class BRSMain
             _freport.Show()
             _freport.RunReport()
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen des Berichts " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Ausführen des Berichts " & vbCrLf & ex.Message, ex)
         End Try
 
 
@@ -253,8 +253,8 @@ Partial Public Class BRSMain
             Dim _selrkvids As String = GetSelLiegIDsForReport()
             If _selrkvids <> String.Empty Then
                 Dim _lrows As String() = {"000000-000-000"}
-                Dim _freport As New ISH.BLL.LROOE.FReports(ISH.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ISH.BLL.LROOE.ReportWindowStyle.Window, ISH.BLL.LROOE.EnumReportAusgabe.Bildschirm)
-                _freport.Filter = ISH.BLL.LROOE.FReports.FilterScope.ZVAB
+                Dim _freport As New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, TORTERIO.BLL.DRARALIO.ReportWindowStyle.Window, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Bildschirm)
+                _freport.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.ZVAB
                 _freport.SQLParameters.Add("@jahr", Me.cmnuCmbJahr.SelectedItem.ToString)
 
                 _freport.ReportParameters.Add(New ReportParameter("Jahr", Me.cmnuCmbJahr.SelectedItem.ToString))
@@ -293,7 +293,7 @@ Partial Public Class BRSMain
                 MsgBox("Bitte wählen Sie eine oder mehrere Liegenschaft aus", MsgBoxStyle.Information)
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Report " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Report " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 
@@ -303,8 +303,8 @@ Partial Public Class BRSMain
             Dim _selrkvids As String = GetSelLiegIDsForReport()
             If _selrkvids <> String.Empty Then
                 Dim _lrows As String() = {"000000-000-000"}
-                Dim _freport As New ISH.BLL.LROOE.FReports(ISH.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ISH.BLL.LROOE.ReportWindowStyle.Window, ISH.BLL.LROOE.EnumReportAusgabe.Bildschirm)
-                _freport.Filter = ISH.BLL.LROOE.FReports.FilterScope.ZVAB
+                Dim _freport As New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, TORTERIO.BLL.DRARALIO.ReportWindowStyle.Window, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Bildschirm)
+                _freport.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.ZVAB
                 _freport.SQLParameters.Add("@jahr", Me.cmnuCmbJahr.SelectedItem.ToString)
                 _freport.ReportParameters.Add(New ReportParameter("Jahr", Me.cmnuCmbJahr.SelectedItem.ToString))
 
@@ -337,7 +337,7 @@ Partial Public Class BRSMain
                 MsgBox("Bitte wählen Sie eine oder mehrere Liegenschaft aus", MsgBoxStyle.Information)
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Report " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Report " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 
@@ -348,8 +348,8 @@ Partial Public Class BRSMain
             If _selrkvids <> String.Empty Then
 
                 Dim _lrows As String() = {"000000-000-000"}
-                Dim _freport As New ISH.BLL.LROOE.FReports(ISH.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ISH.BLL.LROOE.ReportWindowStyle.Window, ISH.BLL.LROOE.EnumReportAusgabe.Bildschirm)
-                _freport.Filter = ISH.BLL.LROOE.FReports.FilterScope.ZVAB
+                Dim _freport As New TORTERIO.BLL.DRARALIO.FReports(TORTERIO.PlugInLib.PlugInManager.ReportsPath, "BRANDDirekt", _lrows, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, TORTERIO.BLL.DRARALIO.ReportWindowStyle.Window, TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Bildschirm)
+                _freport.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.ZVAB
                 _freport.SQLParameters.Add("@jahr", Me.cmnuCmbJahr.SelectedItem.ToString)
                 _freport.ReportParameters.Add(New ReportParameter("Jahr", Me.cmnuCmbJahr.SelectedItem.ToString))
 
@@ -383,7 +383,7 @@ Partial Public Class BRSMain
                 MsgBox("Bitte wählen Sie eine oder mehrere Liegenschaft aus", MsgBoxStyle.Information)
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Report " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Report " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 End Class

@@ -1,18 +1,18 @@
-Imports ISH
-Imports ISH.PlugInLib
-Imports ISH.SessionValueChangedEventArgs
-Imports ISH.Forms
-Imports ISH.ADGV.AdvancedDataGridView
-Imports ISH.Tools
-Imports ISH.BLL.LROOE
-Imports ISH.Classes
-Imports ISH.Business
+Imports TORTERIO
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.SessionValueChangedEventArgs
+Imports TORTERIO.Forms
+Imports TORTERIO.ADGV.AdvancedDataGridView
+Imports TORTERIO.Tools
+Imports TORTERIO.BLL.DRARALIO
+Imports TORTERIO.Classes
+Imports TORTERIO.Business
 Imports Microsoft.Reporting.WinForms
-Imports ISH.BLL.VBA
-Imports ISH.BLL.FMLiegenschaftsLayer
+Imports TORTERIO.BLL.VBA
+Imports TORTERIO.BLL.FMLiegenschaftsLayer
 
 Partial Public Class BRSMain
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 
     Private Sub cmnQuartal4_Click(sender As Object, e As EventArgs) Handles cmnQuartal4.Click
@@ -25,7 +25,7 @@ Partial Public Class BRSMain
             Dim GegebeneObjekte As String() = New String() {"000000-000-000"}
             Dim ReportPath As String = PlugInManager.ReportsPath
 
-            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
+            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
             r.Filter = FReports.FilterScope.ohneObjektFilter
 
             ' SelectedItem must be set. Otherwise ToString throws, and the error goes to
@@ -162,7 +162,7 @@ Partial Public Class BRSMain
             Dim GegebeneObjekte As String() = New String() {"000000-000-000"}
             Dim ReportPath As String = PlugInManager.ReportsPath
 
-            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
+            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
             r.Filter = FReports.FilterScope.ohneObjektFilter
 
 
@@ -188,7 +188,7 @@ Partial Public Class BRSMain
             Dim GegebeneObjekte As String() = New String() {"000000-000-000"}
             Dim ReportPath As String = PlugInManager.ReportsPath
 
-            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
+            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
             r.Filter = FReports.FilterScope.ohneObjektFilter
 
             r.SQLParameters.Add("@jahr", cmnuCmbJahr.SelectedItem.ToString)
@@ -247,7 +247,7 @@ Partial Public Class BRSMain
     ''' exception text is shown as the error. Every failure path sets errorText, and one message box
     ''' at the end reports it.
     ''' </summary>
-    Private Sub OnSessionValueChanged(sender As Object, e As ISH.SessionValueChangedEventArgs)
+    Private Sub OnSessionValueChanged(sender As Object, e As TORTERIO.SessionValueChangedEventArgs)
         Dim key As String = e.Key
         If key = "Brand_ShowEigenkontrolle" Then
             'ErrorText an dieser Stelle besetzt erzeugt eine MsgBox mit dem Text am Ende
@@ -363,7 +363,7 @@ Partial Public Class BRSMain
             Dim GegebeneObjekte As String() = New String() {"000000-000-000"}
             Dim ReportPath As String = PlugInManager.ReportsPath
 
-            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
+            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
             r.Filter = FReports.FilterScope.ohneObjektFilter
 
             r.SQLParameters.Add("@selrkvids", selrkvids)
@@ -387,7 +387,7 @@ Partial Public Class BRSMain
             Dim GegebeneObjekte As String() = New String() {"000000-000-000"}
             Dim ReportPath As String = PlugInManager.ReportsPath
 
-            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
+            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
             r.Filter = FReports.FilterScope.ohneObjektFilter
 
             r.SQLParameters.Add("@selrkvids", selrkvids)
@@ -412,7 +412,7 @@ Partial Public Class BRSMain
             Dim GegebeneObjekte As String() = New String() {"000000-000-000"}
             Dim ReportPath As String = PlugInManager.ReportsPath
 
-            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
+            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
             r.Filter = FReports.FilterScope.ohneObjektFilter
 
             r.SQLParameters.Add("@selrkvids", selrkvids)
@@ -437,7 +437,7 @@ Partial Public Class BRSMain
             Dim GegebeneObjekte As String() = New String() {"000000-000-000"}
             Dim ReportPath As String = PlugInManager.ReportsPath
 
-            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
+            Dim r As FReports = New FReports(ReportPath, "BRANDDirekt", GegebeneObjekte, m_datasource.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.Maske)
             r.Filter = FReports.FilterScope.ohneObjektFilter
 
             r.SQLParameters.Add("@selrkvids", selrkvids)
@@ -482,7 +482,7 @@ Partial Public Class BRSMain
 
         Dim dt As DataTable = m_datasource.RunQuery(r)
 
-        Dim ex As New ISH.BLL.DatenExport.ExcelExport(dt)
+        Dim ex As New TORTERIO.BLL.DatenExport.ExcelExport(dt)
         ex.ShowUeberschrift = False
         ex.AutoSpaltenbreite = False
         ex.Startzeile = 1

@@ -1,10 +1,10 @@
-Imports ISH.PlugInLib
-Imports ISH.XMLStructure
-Imports ISH.XMLStructure.XMLDocument
-Imports ISH.ISH2DEngine.ISHGraphObjects
-Imports ISH.ISH2DEngine.ISHDocuments
-Imports ISH.ISHCollections
-Imports ISH.ISHModel
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.XMLStructure.XMLDocument
+Imports TORTERIO.TORTERIO2DEngine.TORTERIOGraphObjects
+Imports TORTERIO.TORTERIO2DEngine.TORTERIODocuments
+Imports TORTERIO.TORTERIOCollections
+Imports TORTERIO.TORTERIOModel
 
 ''' <summary>
 ''' Project: Brandschutz_TBA<br></br>
@@ -16,7 +16,7 @@ Imports ISH.ISHModel
 <PlugInLib.PlugInInfo("Brandschutz_Service", False, "Brandschutz Service.", True),
  PlugInLib.SecurityInfoAttribute("Brandschutz")>
 Public Class BrsMain_Service
-    Implements ISH.PlugInLib.IPlugIn
+    Implements TORTERIO.PlugInLib.IPlugIn
 
 
     Public Event PlugInClosed As PlugInLib.PlugInClosedHandler Implements PlugInLib.IPlugIn.PlugInClosed
@@ -31,10 +31,10 @@ Public Class BrsMain_Service
         ' The provider is registered once per process through the shared Instance, so further
         ' instances of this plug-in add no duplicate key. Without a PlugInManager nothing is
         ' registered. The data source is the default one of the project active at this moment.
-        If ISH.PlugInLib.PlugInManager.Instance IsNot Nothing Then
+        If TORTERIO.PlugInLib.PlugInManager.Instance IsNot Nothing Then
             If BrandschutzSearchProvider.Instance Is Nothing Then
                 BrandschutzSearchProvider.Instance = New BrandschutzSearchProvider(XMLProject.ActiveProject.DefaultDataSource)
-                ISH.PlugInLib.PlugInManager.Instance.SearchProviders.Add(BrandschutzSearchProvider.Instance.Id, BrandschutzSearchProvider.Instance)
+                TORTERIO.PlugInLib.PlugInManager.Instance.SearchProviders.Add(BrandschutzSearchProvider.Instance.Id, BrandschutzSearchProvider.Instance)
             End If
         End If
     End Sub
@@ -43,7 +43,7 @@ Public Class BrsMain_Service
     ''' <summary>
     ''' Nothing to set up here; the search provider is already registered in the constructor.
     ''' </summary>
-    Public Function InitializePlugIn(GraphDoc As ISHGDocument, CurrXMLDoc As XMLDoc) As Boolean Implements ISH.PlugInLib.IPlugIn.InitializePlugIn
+    Public Function InitializePlugIn(GraphDoc As TORTERIOGDocument, CurrXMLDoc As XMLDoc) As Boolean Implements TORTERIO.PlugInLib.IPlugIn.InitializePlugIn
         Return True
     End Function
 
@@ -51,7 +51,7 @@ Public Class BrsMain_Service
     ''' This plug-in has no form, menu or docking window; the getters return Nothing and the
     ''' setters discard the value.
     ''' </summary>
-    Public Property ContainerForm As System.Windows.Forms.Form Implements ISH.PlugInLib.IPlugIn.ContainerForm
+    Public Property ContainerForm As System.Windows.Forms.Form Implements TORTERIO.PlugInLib.IPlugIn.ContainerForm
         Get
             Return Nothing
         End Get
@@ -60,7 +60,7 @@ Public Class BrsMain_Service
         End Set
     End Property
 
-    Public Property ContainerFormMenu As System.Windows.Forms.MenuStrip Implements ISH.PlugInLib.IPlugIn.ContainerFormMenu
+    Public Property ContainerFormMenu As System.Windows.Forms.MenuStrip Implements TORTERIO.PlugInLib.IPlugIn.ContainerFormMenu
         Get
             Return Nothing
         End Get
@@ -69,7 +69,7 @@ Public Class BrsMain_Service
         End Set
     End Property
 
-    Public Property DockingForm As WeifenLuo.WinFormsUI.Docking.IDockContent Implements ISH.PlugInLib.IPlugIn.DockingForm
+    Public Property DockingForm As WeifenLuo.WinFormsUI.Docking.IDockContent Implements TORTERIO.PlugInLib.IPlugIn.DockingForm
         Get
             Return Nothing
         End Get
@@ -78,54 +78,54 @@ Public Class BrsMain_Service
         End Set
     End Property
 
-    Public Property PlugInManager As ISH.PlugInLib.PlugInManager Implements ISH.PlugInLib.IPlugIn.PlugInManager
+    Public Property PlugInManager As TORTERIO.PlugInLib.PlugInManager Implements TORTERIO.PlugInLib.IPlugIn.PlugInManager
         Get
             Return Nothing
         End Get
-        Set(ByVal value As ISH.PlugInLib.PlugInManager)
+        Set(ByVal value As TORTERIO.PlugInLib.PlugInManager)
 
         End Set
     End Property
 
 
 
-    Public Sub CollectedDataChanged(ByVal sender As Object) Implements ISH.PlugInLib.IPlugIn.CollectedDataChanged
+    Public Sub CollectedDataChanged(ByVal sender As Object) Implements TORTERIO.PlugInLib.IPlugIn.CollectedDataChanged
 
     End Sub
 
-    Public Sub GraphDocChanged(ByVal GraphDoc As ISHGDocument) Implements ISH.PlugInLib.IPlugIn.GraphDocChanged
+    Public Sub GraphDocChanged(ByVal GraphDoc As TORTERIOGDocument) Implements TORTERIO.PlugInLib.IPlugIn.GraphDocChanged
 
     End Sub
 
-    Public Sub InitializeContainerForm() Implements ISH.PlugInLib.IPlugIn.InitializeContainerForm
+    Public Sub InitializeContainerForm() Implements TORTERIO.PlugInLib.IPlugIn.InitializeContainerForm
 
     End Sub
 
-    Public Sub PublishInformation(ByVal Receiver As String, ByVal Sender As String, ByVal Key As String, ByVal Data As Object) Implements ISH.PlugInLib.IPlugIn.PublishInformation
+    Public Sub PublishInformation(ByVal Receiver As String, ByVal Sender As String, ByVal Key As String, ByVal Data As Object) Implements TORTERIO.PlugInLib.IPlugIn.PublishInformation
 
     End Sub
 
-    Public Sub SelectedGraphElementsChanged(ByVal Elements As ISH.ISHCollections.ISHHashArrayList) Implements ISH.PlugInLib.IPlugIn.SelectedGraphElementsChanged
+    Public Sub SelectedGraphElementsChanged(ByVal Elements As TORTERIO.TORTERIOCollections.TORTERIOHashArrayList) Implements TORTERIO.PlugInLib.IPlugIn.SelectedGraphElementsChanged
 
     End Sub
 
-    Public Sub UpgradeElementProperties(ByVal BaseElement As ISHGBase, ByVal Values As XMLStructure.ISHTypeDescriptor) Implements ISH.PlugInLib.IPlugIn.UpgradeElementProperties
+    Public Sub UpgradeElementProperties(ByVal BaseElement As TORTERIOGBase, ByVal Values As XMLStructure.TORTERIOTypeDescriptor) Implements TORTERIO.PlugInLib.IPlugIn.UpgradeElementProperties
 
     End Sub
 
-    Public Sub UpgradeTypeDescriptorBeforSelect(ByVal SelectedObject As XMLStructure.ISHTypeDescriptor) Implements ISH.PlugInLib.IPlugIn.UpgradeTypeDescriptorBeforSelect
+    Public Sub UpgradeTypeDescriptorBeforSelect(ByVal SelectedObject As XMLStructure.TORTERIOTypeDescriptor) Implements TORTERIO.PlugInLib.IPlugIn.UpgradeTypeDescriptorBeforSelect
 
     End Sub
 
-    Public Sub XMLDocChanged(ByVal CurrXMLDoc As XMLDoc) Implements ISH.PlugInLib.IPlugIn.XMLDocChanged
+    Public Sub XMLDocChanged(ByVal CurrXMLDoc As XMLDoc) Implements TORTERIO.PlugInLib.IPlugIn.XMLDocChanged
 
     End Sub
 
-    Public Function QueryInformation(ByVal Key As String, ByVal Queried As String, ByVal sender As String) As Object Implements ISH.PlugInLib.IPlugIn.QueryInformation
+    Public Function QueryInformation(ByVal Key As String, ByVal Queried As String, ByVal sender As String) As Object Implements TORTERIO.PlugInLib.IPlugIn.QueryInformation
         Return Nothing
     End Function
 
-    Public Function ShutDownPlugIn() As Boolean Implements ISH.PlugInLib.IPlugIn.ShutDownPlugIn
+    Public Function ShutDownPlugIn() As Boolean Implements TORTERIO.PlugInLib.IPlugIn.ShutDownPlugIn
         Return True
     End Function
 End Class
@@ -135,11 +135,11 @@ End Class
 ''' and personal assignment.
 ''' </summary>
 Public Class BrandschutzSearchProvider
-    Inherits ISH.Search.SearchProviderBase
+    Inherits TORTERIO.Search.SearchProviderBase
 
     Shared Property Instance As BrandschutzSearchProvider
 
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
 
 
     Private ReadOnly Property SQLOpen As String
@@ -185,7 +185,7 @@ Public Class BrandschutzSearchProvider
            ((pv.[Eigenkontrolle-Dezember]  = 1 and isnull(Dez,0) = 0) and (Jahr < year(GETDATE()) or (Jahr = year(GETDATE()) and MONTH(GETDATE()) > 12)))) then 1 else 0 end"
         End Get
     End Property
-    Public Sub New(ds As ISHDataSource)
+    Public Sub New(ds As TORTERIODataSource)
         ' A new Guid is made on every construction, so the provider Id differs between runs
         ' and is only valid as the key within this process.
         m_Id = Guid.NewGuid()
@@ -204,59 +204,59 @@ Public Class BrandschutzSearchProvider
     End Sub
 
     Private Sub AddParameters()
-        m_Parameters = New List(Of ISH.Search.ISearchParameter)
+        m_Parameters = New List(Of TORTERIO.Search.ISearchParameter)
 
-        m_Parameters.Add(New ISH.Search.SearchParameter("Objekttyp", "Objekttype",
+        m_Parameters.Add(New TORTERIO.Search.SearchParameter("Objekttyp", "Objekttype",
                                                         GetType(String), "",
                                                         True))
-        m_Parameters.Add(New ISH.Search.SearchParameter("Wirtschaftskoerper", "Wirtschaftskörper",
+        m_Parameters.Add(New TORTERIO.Search.SearchParameter("Wirtschaftskoerper", "Wirtschaftskörper",
                                                         GetType(String), "",
                                                         True))
-        m_Parameters.Add(New ISH.Search.SearchParameter("Bez", "Objektbezeichnung",
+        m_Parameters.Add(New TORTERIO.Search.SearchParameter("Bez", "Objektbezeichnung",
                                                         GetType(String), "",
                                                         True))
-        m_Parameters.Add(New ISH.Search.SearchParameter("norm.norm", "Norm",
+        m_Parameters.Add(New TORTERIO.Search.SearchParameter("norm.norm", "Norm",
                                                         GetType(String), "",
                                                         True))
-        m_Parameters.Add(New ISH.Search.SearchParameter("Obergruppenname", "Obergruppe",
+        m_Parameters.Add(New TORTERIO.Search.SearchParameter("Obergruppenname", "Obergruppe",
                                                         GetType(String), "",
                                                         True))
-        m_Parameters.Add(New ISH.Search.SearchParameter("Inhalt", "Inhalt",
+        m_Parameters.Add(New TORTERIO.Search.SearchParameter("Inhalt", "Inhalt",
                                                         GetType(String), "",
                                                         True))
-        m_Parameters.Add(New ISH.Search.SearchParameter("Zielsetzung", "Ziel",
+        m_Parameters.Add(New TORTERIO.Search.SearchParameter("Zielsetzung", "Ziel",
                                                         GetType(String), "",
                                                         True))
 
         ' Both year parameters bind to the column Jahr, and with the operands set below they
         ' form an inclusive range. For example, von 2020 and bis 2022 keeps 2020, 2021 and
         ' 2022. They are strings so that the $JAHR$ placeholders can be entered.
-        Dim searchparamvon As New ISH.Search.SearchParameter("vonJahr", "von Jahr",
+        Dim searchparamvon As New TORTERIO.Search.SearchParameter("vonJahr", "von Jahr",
                                                         GetType(String),
-                                                        ISH.Search.ISearchParameter.Dataxs.Equal,
+                                                        TORTERIO.Search.ISearchParameter.Dataxs.Equal,
                                                         "Geben Sie ein Jahr oder $JAHR$ für das aktuelle Jahr, $VORJAHR$ für das vorherige Jahr, $NACHJAHR$ für das nächste Jahr ein",
                                                         False,
                                                         "Jahr")
-        Dim searchparambis As New ISH.Search.SearchParameter("bisJahr", "bis Jahr",
+        Dim searchparambis As New TORTERIO.Search.SearchParameter("bisJahr", "bis Jahr",
                                                         GetType(String),
-                                                        ISH.Search.ISearchParameter.Dataxs.Equal,
+                                                        TORTERIO.Search.ISearchParameter.Dataxs.Equal,
                                                         "Geben Sie ein Jahr oder $JAHR$ für das aktuelle Jahr, $VORJAHR$ für das vorherige Jahr, $NACHJAHR$ für das nächste Jahr ein",
                                                         False,
                                                         "Jahr")
-        searchparamvon.SQLOperand = ISH.Search.ISearchParameter.Operand.GreaterThanOrEqual
-        searchparambis.SQLOperand = ISH.Search.ISearchParameter.Operand.LessThanOrEqual
+        searchparamvon.SQLOperand = TORTERIO.Search.ISearchParameter.Operand.GreaterThanOrEqual
+        searchparambis.SQLOperand = TORTERIO.Search.ISearchParameter.Operand.LessThanOrEqual
         ' These two compare the CASE expressions above, rather than a column, with the boolean
         ' value; each expression gives 1 or 0.
-        Dim searchparamoffen As New ISH.Search.SearchParameter("offen", "Offen",
+        Dim searchparamoffen As New TORTERIO.Search.SearchParameter("offen", "Offen",
                                                         GetType(Boolean),
                                                         Nothing,
-                                                        ISH.SearchTypeEnum.Bool, SQLOpen)
-        Dim searchparamueberfaellig As New ISH.Search.SearchParameter("Ueberfaellig", "Überfällig",
+                                                        TORTERIO.SearchTypeEnum.Bool, SQLOpen)
+        Dim searchparamueberfaellig As New TORTERIO.Search.SearchParameter("Ueberfaellig", "Überfällig",
                                                         GetType(Boolean),
                                                         Nothing,
-                                                        ISH.SearchTypeEnum.Bool, SQLUeberfaellig)
-        searchparamoffen.SQLOperand = ISH.Search.ISearchParameter.Operand.Equal
-        searchparamueberfaellig.SQLOperand = ISH.Search.ISearchParameter.Operand.Equal
+                                                        TORTERIO.SearchTypeEnum.Bool, SQLUeberfaellig)
+        searchparamoffen.SQLOperand = TORTERIO.Search.ISearchParameter.Operand.Equal
+        searchparamueberfaellig.SQLOperand = TORTERIO.Search.ISearchParameter.Operand.Equal
         m_Parameters.Add(searchparamvon)
         m_Parameters.Add(searchparambis)
 
@@ -264,12 +264,12 @@ Public Class BrandschutzSearchProvider
         m_Parameters.Add(searchparamueberfaellig)
     End Sub
 
-    Public Overrides Function Search(Parameter As List(Of ISH.Search.ISearchParameter)) As ISH.Search.ISearchResultList
+    Public Overrides Function Search(Parameter As List(Of TORTERIO.Search.ISearchParameter)) As TORTERIO.Search.ISearchResultList
         Try
-            Dim SecpolEigen = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzbuchEigenkontrolleMitPersonenzuweisung")
-            Dim sec As LROOESecurity.LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy("Brandschutz")
-            Dim SecpolBuch = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
-            Dim result = New ISH.Search.SearchResult
+            Dim SecpolEigen = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzbuchEigenkontrolleMitPersonenzuweisung")
+            Dim sec As DRARALIOSecurity.DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("Brandschutz")
+            Dim SecpolBuch = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+            Dim result = New TORTERIO.Search.SearchResult
             Dim ret As DataTable = Nothing
             Dim sqlwhere As String = ""
             ' A group level of exactly 9999 on BrandschutzBuch skips the query entirely. ret
@@ -291,12 +291,12 @@ Public Class BrandschutzSearchProvider
                         For Each row As DataRow In ret.Rows
                             Try
                                 If sec.GroupLevel < 9999 Then
-                                    Dim policy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend("Brandschutz", row.Item("LIEGID").ToString)
+                                    Dim policy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("Brandschutz", row.Item("LIEGID").ToString)
                                     If policy.AllowRead = False Then
                                         rowToRemove.Add(row)
                                     End If
                                 ElseIf SecpolBuch.GroupLevel < 9999 Then
-                                    Dim policy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend("BrandschutzBuch", row.Item("LIEGID").ToString)
+                                    Dim policy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("BrandschutzBuch", row.Item("LIEGID").ToString)
                                     If policy.AllowRead = False Then
                                         rowToRemove.Add(row)
                                     End If
@@ -320,7 +320,7 @@ Public Class BrandschutzSearchProvider
                     If SecpolEigen.GroupLevel > 100 AndAlso SecpolEigen.GroupLevel <> 9999 Then
                         Dim rowToRemove As New ArrayList
                         For Each row As DataRow In ret.Rows
-                            Dim user = LROOESecurityProvider.CurrentUser.PNR
+                            Dim user = DRARALIOSecurityProvider.CurrentUser.PNR
                             If row.Item("pnrs").ToString.Contains(user) = False Then
                                 rowToRemove.Add(row)
                             End If
@@ -349,7 +349,7 @@ Public Class BrandschutzSearchProvider
     ''' Columns passed True are visible. The False group holds AutoID, the month flags, the Ber
     ''' flags and SortDate, which are kept in the result but not shown.
     ''' </summary>
-    Sub AddResultColumns(ByRef result As ISH.Search.SearchResult)
+    Sub AddResultColumns(ByRef result As TORTERIO.Search.SearchResult)
         If result IsNot Nothing Then
             AddResultColumn(result, "rkv_id", "RKV-ID", GetType(String), True)
             AddResultColumn(result, "BrandBuchID", "Brandschutzbuch-ID", GetType(String), True)

@@ -27,7 +27,7 @@ Partial Class BrsAuswahl
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(BrsAuswahl))
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel()
-        Me.dgLiegenschaft = New ISH.ISH_DataGridView()
+        Me.dgLiegenschaft = New TORTERIO.TORTERIO_DataGridView()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.lbFilter = New System.Windows.Forms.Label()
         Me.cmdHelp = New System.Windows.Forms.Button()
@@ -35,7 +35,7 @@ Partial Class BrsAuswahl
         Me.picFilter = New System.Windows.Forms.PictureBox()
         Me.btnWeiter = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
-        Me.hlp = New ISH.BLL.ISHHelpProvider()
+        Me.hlp = New TORTERIO.BLL.TORTERIOHelpProvider()
         Me.TableLayoutPanel1.SuspendLayout()
         CType(Me.dgLiegenschaft, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.picFilter, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -208,7 +208,7 @@ Partial Class BrsAuswahl
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents cmdHelp As Windows.Forms.Button
     Friend WithEvents hlp As System.Windows.Forms.HelpProvider
-    Friend WithEvents dgLiegenschaft As ISH.ISH_DataGridView
+    Friend WithEvents dgLiegenschaft As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents Label1 As Windows.Forms.Label
     Friend WithEvents txtFilter As Windows.Forms.TextBox
     Friend WithEvents lbFilter As Windows.Forms.Label

@@ -1,8 +1,8 @@
-Imports ISH
-Imports ISH.BLL
-Imports ISH.RKVView.CommonUIControls
-Imports ISH.RKVView.CommonUIControls.Tools
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.BLL
+Imports TORTERIO.RKVView.CommonUIControls
+Imports TORTERIO.RKVView.CommonUIControls.Tools
+Imports TORTERIO.XMLStructure
 Imports System.Data.Common
 Imports System.Windows.Forms
 Imports System.Data
@@ -28,9 +28,9 @@ Public Class BrsAuswahl
     Public objektId As String
 
     'Deklaration einer Membervariable für die Struktur
-    Private m_DataSource As ISHDataSource
+    Private m_DataSource As TORTERIODataSource
     'Deklaration einer Membervariable für die Sicherheitsrichtlinie 
-    Private m_SecPolicy As LROOESecurityPolicy
+    Private m_SecPolicy As DRARALIOSecurityPolicy
     'Deklaration einer Membervariable für die DialogResult
     Private m_result As Windows.Forms.DialogResult
     'Datatable für Suche
@@ -73,7 +73,7 @@ Public Class BrsAuswahl
         End Set
     End Property
 
-    Public Sub New(ByVal autoid As String, ByVal DataSource As ISHDataSource, ByVal status As String, ByVal liegid As String)
+    Public Sub New(ByVal autoid As String, ByVal DataSource As TORTERIODataSource, ByVal status As String, ByVal liegid As String)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -161,7 +161,7 @@ Public Class BrsAuswahl
 
         ' The insert runs on the data source named in the settings, inside its own transaction.
         ' The SQL itself is built from m_DataSource.
-        Dim BrsDatasource As ISHDataSource = XMLProject.ActiveProject.GetDataSource(My.Settings.DataSource)
+        Dim BrsDatasource As TORTERIODataSource = XMLProject.ActiveProject.GetDataSource(My.Settings.DataSource)
 
         Dim transaction As DbTransaction = BrsDatasource.Connection.BeginTransaction()
         Dim cmd As DbCommand = BrsDatasource.Connection.CreateCommand()
@@ -195,7 +195,7 @@ Public Class BrsAuswahl
     End Sub
 
     Private Sub cmdHelp_Click(sender As Object, e As EventArgs) Handles cmdHelp.Click
-        ISH.PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/Brandschutzmanagement.chm::/Brandschutz.htm#BrandAdd")
+        TORTERIO.PlugInLib.PlugInManager.ShowHelp(Me, "ms-its:hilfesystem.chm::/Brandschutzmanagement.chm::/Brandschutz.htm#BrandAdd")
     End Sub
 
 #Region "Suchfelder"

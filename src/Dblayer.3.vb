@@ -1,5 +1,5 @@
-Imports ISH.PMRuntime.Import
-Imports ISH.XMLStructure
+Imports TORTERIO.PMRuntime.Import
+Imports TORTERIO.XMLStructure
 Imports GarlaRen.Brandschutz
 
 #Disable Warning BC42105 ' Funktion gibt nicht auf allen Codepfaden einen Wert zurück
@@ -13,7 +13,7 @@ Partial Public Class Dblayer
     ''' <summary>
     ''' Aktualisiert den Datensatz in T_Brandschutzbuch_Eigenkontrolle aufgrund übermittelter Datenzeile
     ''' </summary>
-    Public Shared Sub UpdateEigenkontrolleEingaben(ByVal ds As ISHDataSource, ByVal dr As DataRow, ByVal UserID As Integer)
+    Public Shared Sub UpdateEigenkontrolleEingaben(ByVal ds As TORTERIODataSource, ByVal dr As DataRow, ByVal UserID As Integer)
         Try
             Dim Zustaendig As String = ""
             Dim Kontrollejahr As Integer = 0
@@ -66,10 +66,10 @@ Partial Public Class Dblayer
     ''' <summary>
     ''' Sämtliche Eigenkontrollen für Brandschutzbuch auslesen
     ''' </summary>
-    Public Shared Function GetBrandEigenkontrollen(ByVal ds As ISHDataSource, ByVal BrandBuchId As Integer, ByVal jahr As String, _
+    Public Shared Function GetBrandEigenkontrollen(ByVal ds As TORTERIODataSource, ByVal BrandBuchId As Integer, ByVal jahr As String, _
                                                    ByVal OGrpID As Integer, ByVal RkvID As String, ByVal NormID As Integer, ByVal chkEinschraenkungMonat As Boolean, ByVal MonatBeginn As Integer, ByVal MonatEnde As Integer) As DataTable
         Try
-            Dim NormenSortieren As String = ISH.PropertyService.Get(Of String)("RKVView.Brandschutzmanagement.EigenkontrolleSort", "False")
+            Dim NormenSortieren As String = TORTERIO.PropertyService.Get(Of String)("RKVView.Brandschutzmanagement.EigenkontrolleSort", "False")
             Dim sqlstring As String = ""
             sqlstring &= " select distinct split.PNR,brandabschnitt,RKVID" & vbCrLf
             sqlstring &= "from t_brandschutzbuch_brandabschnitt" & vbCrLf
@@ -163,7 +163,7 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function GetEigenkontrolleSearch(ByVal ds As ISHDataSource, Optional ByVal sqlFilter As String = "") As DataTable
+    Public Shared Function GetEigenkontrolleSearch(ByVal ds As TORTERIODataSource, Optional ByVal sqlFilter As String = "") As DataTable
         Dim sqlstring As String = "select *,'Protokoll'  as mangel,norm.norm as normtext," & vbCrLf
         sqlstring &= "(select COUNT(autoid) from T_Brandschutzbuch_EigenkontrolleMangel where eigen.AutoID = T_Brandschutzbuch_EigenkontrolleMangel.EigenkontrolleID) as protokollcnt," & vbCrLf
         sqlstring &= "(select COUNT(autoid) from T_Brandschutzbuch_EigenkontrolleMangel where eigen.AutoID = T_Brandschutzbuch_EigenkontrolleMangel.EigenkontrolleID and isnull(IsMangel,0) <> 0) as mangelcnt," & vbCrLf
@@ -257,7 +257,7 @@ Partial Public Class Dblayer
         Return ds.RunQuery(sqlstring)
     End Function
 
-    Public Shared Function GetJahrEigenkontrolle(ByVal ds As ISHDataSource, ByVal LiegID As String) As DataTable
+    Public Shared Function GetJahrEigenkontrolle(ByVal ds As TORTERIODataSource, ByVal LiegID As String) As DataTable
         Try
             Dim sqlstring As String = "Select distinct jahr from T_Brandschutzbuch_Eigenkontrolle where rkv_id='" & Replace(LiegID, "'", "''") & "'"
             Return ds.RunQuery(sqlstring)

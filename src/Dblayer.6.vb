@@ -1,11 +1,11 @@
 Imports CommonUIControls
-Imports ISH
-Imports ISH.BLL.FMCommon
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.BLL.FMCommon
+Imports TORTERIO.XMLStructure
 
 Partial Public Class Dblayer
 
-    Public Shared Function DeleteNorm(ds As ISHDataSource, NormID As Integer) As Boolean
+    Public Shared Function DeleteNorm(ds As TORTERIODataSource, NormID As Integer) As Boolean
         Try
             ' A norm stays while any group still refers to it through normrefid.
             Dim sql As String = "select autoid from T_Brandschutzbuch_EigenkontrolleObergruppen where normrefid=" & NormID
@@ -24,7 +24,7 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function GetBSBVorgesetzer(ds As ISHDataSource, rkv_id As String, Jahr As String,
+    Public Shared Function GetBSBVorgesetzer(ds As TORTERIODataSource, rkv_id As String, Jahr As String,
                                                 Unterscheidung As EnumVorgesetzterUnterscheidung) As DataTable
         Try
             ' ident is the name of the creating user. The left join keeps sign-offs whose creator
@@ -44,9 +44,9 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Sub UpdateBSBVorgesetzterAnmerkung(ds As ISHDataSource, dr As DataRow)
+    Public Shared Sub UpdateBSBVorgesetzterAnmerkung(ds As TORTERIODataSource, dr As DataRow)
         Try
-            Dim update As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrolleVorgesetzter")
+            Dim update As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrolleVorgesetzter")
             ' Only the remark is written, keyed by autoid, so dr must carry both columns.
             update.AddDataParameter("anmerkung", dr("anmerkung").ToString)
             update.AddWhereParameter("autoid", dr("autoid"))
@@ -57,7 +57,7 @@ Partial Public Class Dblayer
         End Try
     End Sub
 
-    Public Shared Function DeleteVorgesetzterByAutoid(ds As ISHDataSource, Autoid As Integer) As Boolean
+    Public Shared Function DeleteVorgesetzterByAutoid(ds As TORTERIODataSource, Autoid As Integer) As Boolean
         Try
             ' Removes one quarter entry by its key. A missing autoid deletes nothing and still
             ' returns True.
@@ -71,7 +71,7 @@ Partial Public Class Dblayer
 
     End Function
 
-    Public Shared Function DeleteVorgesetzterBrandschutzbuch(ds As ISHDataSource, RKV_ID As String,
+    Public Shared Function DeleteVorgesetzterBrandschutzbuch(ds As TORTERIODataSource, RKV_ID As String,
                                             jahr As String) As Boolean
 
         Try
@@ -88,18 +88,18 @@ Partial Public Class Dblayer
 
     End Function
 
-    Public Shared Function InsertVorgesetzterQuartalseintrag(ds As ISHDataSource, Quartal As String, RKVID As String,
+    Public Shared Function InsertVorgesetzterQuartalseintrag(ds As TORTERIODataSource, Quartal As String, RKVID As String,
                                                         Jahr As String,
                                                         Unterscheidung As EnumVorgesetzterUnterscheidung) As Boolean
         Try
-            Dim insert As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrolleVorgesetzter")
+            Dim insert As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrolleVorgesetzter")
             insert.AddDataParameter("Quartal", Quartal)
             insert.AddDataParameter("rkv_id", RKVID)
             insert.AddDataParameter("jahr", Jahr)
             insert.AddDataParameter("Unterscheidung", Unterscheidung)
             ' The current user and time are stored as creator, as in the other inserts of this
             ' class.
-            insert.AddDataParameter("cruid", LROOESecurityProvider.CurrentUser.ID)
+            insert.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
             insert.AddDataParameter("crdat", Now)
             insert.PerformInsert()
             Return True
@@ -110,7 +110,7 @@ Partial Public Class Dblayer
 
     End Function
 
-    Public Shared Function GetVorlageEigenkontrolle(ds As ISHDataSource, VorlagenID As Integer) As DataTable
+    Public Shared Function GetVorlageEigenkontrolle(ds As TORTERIODataSource, VorlagenID As Integer) As DataTable
         Try
             Dim sql As String = ""
             sql &= "select  eigen.autoid,norm.norm,ober.Obergruppenname,eigen.Inhalt,eigen.Zielsetzung,eigen.Hinweis,eigen.KontrolleJahr    " & vbCrLf
@@ -146,12 +146,12 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function InsertVorlage(ds As ISHDataSource, Vorlagenname As String) As Boolean
+    Public Shared Function InsertVorlage(ds As TORTERIODataSource, Vorlagenname As String) As Boolean
         Try
-            Dim insert As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrollenVorlagen")
+            Dim insert As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrollenVorlagen")
             insert.AddDataParameter("vorlagenname", Vorlagenname)
             insert.AddDataParameter("crdat", Now)
-            insert.AddDataParameter("cruid", LROOESecurityProvider.CurrentUser.ID)
+            insert.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
             insert.PerformInsert()
             Return True
         Catch ex As Exception
@@ -160,7 +160,7 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function DeleteVorlage(ds As ISHDataSource, VorlagenID As Integer) As Boolean
+    Public Shared Function DeleteVorlage(ds As TORTERIODataSource, VorlagenID As Integer) As Boolean
         Try
             ' A template is deleted only while it has no assignments. A caller that wants it
             ' removed must first call DeleteZuwEigenkontrolleVorlage.
@@ -180,7 +180,7 @@ Partial Public Class Dblayer
 
     End Function
 
-    Public Shared Function UpdateVorlage(ds As ISHDataSource, VorlagenID As Integer, Vorlagenname As String) As Boolean
+    Public Shared Function UpdateVorlage(ds As TORTERIODataSource, VorlagenID As Integer, Vorlagenname As String) As Boolean
         Try
             Dim sql As String = "Update T_Brandschutzbuch_EigenkontrollenVorlagen set vorlagenname='" & Replace(Vorlagenname, "'", "''") & "' where autoid=" & VorlagenID
             ds.ExcecuteNonQuery(sql)
@@ -192,7 +192,7 @@ Partial Public Class Dblayer
 
     End Function
 
-    Public Shared Function GetVorlagennameEigenkontrollen(ds As ISHDataSource) As DataTable
+    Public Shared Function GetVorlagennameEigenkontrollen(ds As TORTERIODataSource) As DataTable
         Try
             Dim sql As String = "select * from T_Brandschutzbuch_EigenkontrollenVorlagen order by vorlagenname"
             Return ds.RunQuery(sql)
@@ -205,14 +205,14 @@ Partial Public Class Dblayer
     ''' <summary>
     ''' dr must carry the columns terjan through terdez, as the rows of GetVorlageEigenkontrolle do.
     ''' </summary>
-    Public Shared Function InsertZuwEigenkontrolleVorlage(ds As ISHDataSource, VorlagenID As Integer, EigenkontrolleID As Integer, dr As DataRow) As Boolean
+    Public Shared Function InsertZuwEigenkontrolleVorlage(ds As TORTERIODataSource, VorlagenID As Integer, EigenkontrolleID As Integer, dr As DataRow) As Boolean
         Try
             Dim sql As String = "select * from T_Brandschutzbuch_EigenkontrollenVorlagenZuw" & vbCrLf
             sql &= "where VorlagenID = " & VorlagenID & " And eigenkontrollenID = " & EigenkontrolleID & vbCrLf
             ' An existing check and template pair is left unchanged and still returns True, so
             ' edited month values are not written by this call.
             If ds.RunQuery(sql).Rows.Count = 0 Then
-                Dim insert As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrollenVorlagenZuw")
+                Dim insert As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrollenVorlagenZuw")
                 insert.AddDataParameter("VorlagenID", VorlagenID)
                 insert.AddDataParameter("EigenkontrollenID", EigenkontrolleID)
                 insert.AddDataParameter("jan", dr("terjan"))
@@ -227,7 +227,7 @@ Partial Public Class Dblayer
                 insert.AddDataParameter("okt", dr("terokt"))
                 insert.AddDataParameter("nov", dr("ternov"))
                 insert.AddDataParameter("dez", dr("terdez"))
-                insert.AddDataParameter("cruid", LROOESecurityProvider.CurrentUser.ID)
+                insert.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
                 insert.AddDataParameter("crdat", Now)
                 insert.PerformInsert()
             End If
@@ -239,7 +239,7 @@ Partial Public Class Dblayer
 
     End Function
 
-    Public Shared Function DeleteZuwEigenkontrolleVorlage(ds As ISHDataSource, VorlagenID As Integer) As Boolean
+    Public Shared Function DeleteZuwEigenkontrolleVorlage(ds As TORTERIODataSource, VorlagenID As Integer) As Boolean
         Try
             ' Removes every assignment of the template. This is the step DeleteVorlage needs
             ' before it will delete the template.
@@ -252,11 +252,11 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function InsertZuwLiegEigenkontrolle(m_ds As ISHDataSource, dr As DataGridViewRow, Jahr As String, VorlagenId As Integer) As Boolean
+    Public Shared Function InsertZuwLiegEigenkontrolle(m_ds As TORTERIODataSource, dr As DataGridViewRow, Jahr As String, VorlagenId As Integer) As Boolean
         Try
             If dr.Cells("colCHK").Value = True Then
                 Dim rkvid As String = ""
-                If ISH.BLL.FMBrandschutz.isBSBObjectDependent() Then
+                If TORTERIO.BLL.FMBrandschutz.isBSBObjectDependent() Then
                     ' In object-dependent mode, an ID containing "-000" is cut to its first six
                     ' characters, so "123456-000" becomes "123456", and any other ID is kept
                     ' whole. Otherwise the first six characters are always used. An ID shorter
@@ -301,7 +301,7 @@ Partial Public Class Dblayer
                     ' SaveTermine works on the copy and not on the template check.
                     dt.Columns.Add("autoid", GetType(Integer))
                     For Each drv As DataRow In dt.Rows
-                        Dim update As New ISH.BLL.InsertUpateManager(m_ds, "T_Brandschutzbuch_Eigenkontrolle")
+                        Dim update As New TORTERIO.BLL.InsertUpateManager(m_ds, "T_Brandschutzbuch_Eigenkontrolle")
                         drv("rkv_id") = rkvid
                         drv("jahr") = Jahr
                         update.AddDataParameter("rkv_id", rkvid)
@@ -319,7 +319,7 @@ Partial Public Class Dblayer
                         ' The new id is taken as the highest autoid in the table. This holds only
                         ' if no other insert into T_Brandschutzbuch_Eigenkontrolle lands between
                         ' PerformInsert and this read.
-                        Dim eigenID As Integer = ISH.BLL.FMCommon.GetMaxAutoIDFromTable(m_ds, "T_Brandschutzbuch_Eigenkontrolle", "autoid")
+                        Dim eigenID As Integer = TORTERIO.BLL.FMCommon.GetMaxAutoIDFromTable(m_ds, "T_Brandschutzbuch_Eigenkontrolle", "autoid")
                         drv("autoid") = eigenID
                         Dim id As Integer = SaveTermine(m_ds, drv)
                         ' kontrollejahr is overwritten with the id SaveTermine returns. The text
@@ -337,7 +337,7 @@ Partial Public Class Dblayer
 
     End Function
 
-    Public Shared Function GetBrandschutzplaeneManuell(ds As ISHDataSource, RKVID As String, CatID As String,
+    Public Shared Function GetBrandschutzplaeneManuell(ds As TORTERIODataSource, RKVID As String, CatID As String,
                                                  WID As String) As DataTable
         Try
             ' The left join keeps documents whose DocID has no ixDoc row, with their ixDoc columns
@@ -356,10 +356,10 @@ Partial Public Class Dblayer
     ''' taken from the settings, inside a transaction on that connection. If m_ds does not open,
     ''' nothing is written.
     ''' </summary>
-    Public Shared Sub Brandschutz_Anlegen(ByVal m_ds As ISHDataSource, ByVal LiegID As String, ByVal OBJID As String)
+    Public Shared Sub Brandschutz_Anlegen(ByVal m_ds As TORTERIODataSource, ByVal LiegID As String, ByVal OBJID As String)
         If m_ds.OpenConnection Then
 
-            Dim m_dsMisc As ISHDataSource = XMLProject.ActiveProject.GetDataSource(My.Settings.DataSource)
+            Dim m_dsMisc As TORTERIODataSource = XMLProject.ActiveProject.GetDataSource(My.Settings.DataSource)
 
             Dim trans As System.Data.Common.DbTransaction = m_dsMisc.Connection.BeginTransaction()
 

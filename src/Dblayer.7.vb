@@ -1,8 +1,8 @@
-Imports ISH.XMLStructure
-Imports ISH.BLL
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.BLL
 Imports PlugInLib.Common
 Imports System.Drawing.Imaging
-Imports ISH.BLL.LROOE
+Imports TORTERIO.BLL.DRARALIO
 Imports CommonLibrary
 
 '.NET 
@@ -14,15 +14,15 @@ Imports System.Windows.Forms
 Imports System.Data.SqlClient
 Imports Microsoft.Reporting.WinForms
 
-Imports LROOESecure
+Imports DRARALIOSecure
 Imports System.Linq
 
 Partial Public Class Dblayer
 
-    Public Shared Sub LoadParameterReportEmailTel(ds As ISH.XMLStructure.ISHDataSource, tRepform As LROOE.FReports)
+    Public Shared Sub LoadParameterReportEmailTel(ds As TORTERIO.XMLStructure.TORTERIODataSource, tRepform As DRARALIO.FReports)
         Try
             ' Only the first employee row for the current user's PNR is used.
-            Dim dtUser As DataTable = FMCommon.GetMitarbeiterDaten(ds, LROOESecurity.LROOESecurityProvider.CurrentUser.PNR)
+            Dim dtUser As DataTable = FMCommon.GetMitarbeiterDaten(ds, DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.PNR)
             If dtUser.Rows.Count > 0 Then
                 Dim drUser As DataRow = dtUser.Rows(0)
                 If drUser("klappe").ToString <> String.Empty Then
@@ -52,11 +52,11 @@ Partial Public Class Dblayer
         Catch ex As Exception
             ' Errors are shown to the user, and the report then gets whichever parameters were
             ' already added.
-            ISH.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Setzen der Parameter " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Setzen der Parameter " & ex.Message, ex)
         End Try
     End Sub
 
-    Public Shared Function InsertRundgangMitMangel(ds As ISH.XMLStructure.ISHDataSource, _
+    Public Shared Function InsertRundgangMitMangel(ds As TORTERIO.XMLStructure.TORTERIODataSource, _
                                 NachRundgangID As Integer, VonRundgangID As Integer, RkvID As String) As Boolean
         Try
             ' Collects unresolved defects (behoben 0 or NULL) from two sources: those recorded on
@@ -69,18 +69,18 @@ Partial Public Class Dblayer
             ' Each open defect gets one carry-over row linking the source and target rounds. An
             ' empty result inserts nothing and still returns True.
             For Each dr As DataRow In dt.Rows
-                Dim em As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_RundgangMangelUebernahme")
+                Dim em As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_RundgangMangelUebernahme")
                 em.AddDataParameter("VonRundgangID", VonRundgangID)
                 em.AddDataParameter("NachRundgangID", NachRundgangID)
                 em.AddDataParameter("MangelId", dr("autoid"))
-                em.AddDataParameter("CRUID", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
+                em.AddDataParameter("CRUID", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
                 em.AddDataParameter("CRDAT", Now)
                 em.PerformInsert()
             Next
             Return True
         Catch ex As Exception
             ' Any failure is logged, not shown, and reported to the caller as False.
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen eines Rundgang. ", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen eines Rundgang. ", ex)
             Return False
         End Try
 
@@ -251,7 +251,7 @@ Partial Public Class Dblayer
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Zusammensetzen des Filterstrings(Eigenkontrollen) " & vbCrLf &
+            TORTERIO.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Zusammensetzen des Filterstrings(Eigenkontrollen) " & vbCrLf &
                     ex.Message, ex)
         End Try
     End Function
@@ -261,7 +261,7 @@ Partial Public Class Dblayer
     ''' with "Eigenkontrolle-" plus Monat. The outcome is written into dr as the string "True" or
     ''' "False", in the column named by MonatDef.
     ''' </summary>
-    Public Shared Function GetEigenkontrollen(ds As ISH.XMLStructure.ISHDataSource, ByRef dr As DataRow, Monat As String, MonatDef As String) As DataTable
+    Public Shared Function GetEigenkontrollen(ds As TORTERIO.XMLStructure.TORTERIODataSource, ByRef dr As DataRow, Monat As String, MonatDef As String) As DataTable
         Try
             Dim sql As String
             sql = "select * from t_fm_termine where  Bereich='Brandschutzbuch'" & vbCrLf
@@ -276,12 +276,12 @@ Partial Public Class Dblayer
                 dr(MonatDef) = "False"
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucBrandschutzbuch), "Fehler beim Auslesen der Daten " & vbCrLf &
+            TORTERIO.LogHandler.ShowError(GetType(ucBrandschutzbuch), "Fehler beim Auslesen der Daten " & vbCrLf &
                      ex.Message, ex)
         End Try
     End Function
 
-    Public Shared Function Rundgangmangeldetail_LoadImages(ByVal ds As ISHDataSource, ByVal dr As DataRow) As DataTable
+    Public Shared Function Rundgangmangeldetail_LoadImages(ByVal ds As TORTERIODataSource, ByVal dr As DataRow) As DataTable
         Dim sqladd As String = ""
 
         ' Preview images are keyed by rkv_id and MangelID joined with "-". For example, rkv_id "X"
@@ -297,7 +297,7 @@ Partial Public Class Dblayer
         End If
     End Function
 
-    Public Shared Function OffeneMaengel_LoadImages(ByVal ds As ISHDataSource, ByVal dr As DataRow) As DataTable
+    Public Shared Function OffeneMaengel_LoadImages(ByVal ds As TORTERIODataSource, ByVal dr As DataRow) As DataTable
         Dim sqladd As String = ""
 
         ' Same lookup as for round defects, but the key uses the row's autoid, so the row passed
@@ -311,7 +311,7 @@ Partial Public Class Dblayer
             Return Nothing
         End If
     End Function
-    Public Shared Function OffeneMaengelEK_LoadImages(ByVal ds As ISHDataSource, ByVal dr As DataRow) As DataTable
+    Public Shared Function OffeneMaengelEK_LoadImages(ByVal ds As TORTERIODataSource, ByVal dr As DataRow) As DataTable
         Dim sqladd As String = ""
 
         ' Same key form as OffeneMaengel_LoadImages but with other category and WID values, so its
@@ -332,23 +332,23 @@ Partial Public Class Dblayer
     ''' Jahr is stored as given and is not derived from Datum, so the caller must keep the two
     ''' consistent.
     ''' </summary>
-    Public Shared Function InsertVeranstaltungsbuchDatum(ds As ISH.XMLStructure.ISHDataSource, Datum As Date, Jahr As String, RKVID As String) As Boolean
+    Public Shared Function InsertVeranstaltungsbuchDatum(ds As TORTERIO.XMLStructure.TORTERIODataSource, Datum As Date, Jahr As String, RKVID As String) As Boolean
         Try
-            Dim em As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Datum")
+            Dim em As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Datum")
             em.AddDataParameter("Datum", Datum)
             em.AddDataParameter("Jahr", Jahr)
             em.AddDataParameter("rkvid", RKVID)
-            em.AddDataParameter("CRUID", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
+            em.AddDataParameter("CRUID", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
             em.AddDataParameter("CRDAT", Now)
             em.PerformInsert()
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen von einem Datum", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen von einem Datum", ex)
             Return False
         End Try
     End Function
 
-    Public Shared Function DeleteVeranstaltungsbuchDatum(ds As ISH.XMLStructure.ISHDataSource, DatumAutoid As Integer) As Boolean
+    Public Shared Function DeleteVeranstaltungsbuchDatum(ds As TORTERIO.XMLStructure.TORTERIODataSource, DatumAutoid As Integer) As Boolean
         Try
             Dim sql As String
             ' The date row goes first, then the acceptances and persons that point to it through
@@ -363,12 +363,12 @@ Partial Public Class Dblayer
 
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Löschen von einem Datum", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Löschen von einem Datum", ex)
             Return False
         End Try
     End Function
 
-    Public Shared Function InsertVeranstaltungsbuchAbnahme(ds As ISH.XMLStructure.ISHDataSource, DatumRefId As Integer,
+    Public Shared Function InsertVeranstaltungsbuchAbnahme(ds As TORTERIO.XMLStructure.TORTERIODataSource, DatumRefId As Integer,
                                                            Beschreibung As String, Art As String, Beginn As String,
                                                            Ende As String, Dienstfuehrende As String, pers1 As String, pers2 As String,
                                                            pers3 As String, Bemerkung As String, BegehungUm As String,
@@ -376,7 +376,7 @@ Partial Public Class Dblayer
                                                            AbnahmeAutoid As Integer, besucher As String,
                                                            sicherheitsbeleuchtung As String) As Boolean
         Try
-            Dim em As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Abnahmen")
+            Dim em As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Abnahmen")
             em.AddDataParameter("datumrefid", DatumRefId)
             ' Every string argument must be non-Nothing. Calling ToString on Nothing throws, which
             ' is logged and returned as False.
@@ -395,8 +395,8 @@ Partial Public Class Dblayer
             em.AddDataParameter("bemerkung", Bemerkung.ToString)
             em.AddDataParameter("besucher", besucher.ToString)
             em.AddDataParameter("sicherheitsbeleuchtung", sicherheitsbeleuchtung.ToString)
-            em.AddDataParameter("cruid", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
-            em.AddDataParameter("chuid", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
+            em.AddDataParameter("cruid", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
+            em.AddDataParameter("chuid", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
             em.AddDataParameter("crdat", Now)
             em.AddDataParameter("chdat", Now)
             ' An AbnahmeAutoid of 0 means a new acceptance. Any other value updates the row with
@@ -410,12 +410,12 @@ Partial Public Class Dblayer
 
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen von einer Abnahme", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen von einer Abnahme", ex)
             Return False
         End Try
     End Function
 
-    Public Shared Function DeleteVeranstaltungsbuchAbnahme(ds As ISH.XMLStructure.ISHDataSource, AbnahmeAutoid As Integer) As Boolean
+    Public Shared Function DeleteVeranstaltungsbuchAbnahme(ds As TORTERIO.XMLStructure.TORTERIODataSource, AbnahmeAutoid As Integer) As Boolean
         Try
             Dim sql As String
             ' Only the acceptance row is removed. The date and its persons stay.
@@ -425,12 +425,12 @@ Partial Public Class Dblayer
 
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Löschen von einer Abnahme", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Löschen von einer Abnahme", ex)
             Return False
         End Try
     End Function
 
-    Public Shared Function GetVeranstaltungsdatum(ds As ISH.XMLStructure.ISHDataSource, DatumAutoid As String) As DataTable
+    Public Shared Function GetVeranstaltungsdatum(ds As TORTERIO.XMLStructure.TORTERIODataSource, DatumAutoid As String) As DataTable
         Try
             Dim sql As String
             sql = "select datum.*,ixuser.name,ix2.name as AbgezeichnetIdent from T_Brandschutzbuch_VB_Datum datum" & vbCrLf
@@ -451,7 +451,7 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function GetVeranstaltungsdatum(ds As ISH.XMLStructure.ISHDataSource) As DataTable
+    Public Shared Function GetVeranstaltungsdatum(ds As TORTERIO.XMLStructure.TORTERIODataSource) As DataTable
         Try
             Dim sql As String
             ' Returns every event-book date, unfiltered and without user names.
@@ -465,54 +465,54 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function SetQuittierung(ds As ISH.XMLStructure.ISHDataSource, DatumAutoid As Integer, Status As Boolean) As Boolean
+    Public Shared Function SetQuittierung(ds As TORTERIO.XMLStructure.TORTERIODataSource, DatumAutoid As Integer, Status As Boolean) As Boolean
         Try
-            Dim em As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Datum")
+            Dim em As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Datum")
             em.AddDataParameter("Quittiert", Status)
             ' True records the current user as acknowledger. False clears QuittiertVon to NULL, so
             ' GetVeranstaltungsdatum then returns no name for it.
             If Status = True Then
-                em.AddDataParameter("QuittiertVon", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
+                em.AddDataParameter("QuittiertVon", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
             Else
                 em.AddDataParameter("QuittiertVon", DBNull.Value)
             End If
-            em.AddDataParameter("cruid", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
-            em.AddDataParameter("chuid", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
+            em.AddDataParameter("cruid", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
+            em.AddDataParameter("chuid", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
             em.AddDataParameter("crdat", Now)
             em.AddDataParameter("chdat", Now)
             em.AddWhereParameter("autoid", DatumAutoid)
             em.PerformUpdate()
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Setzen der Quittierung", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Setzen der Quittierung", ex)
             Return False
         End Try
     End Function
-    Public Shared Function SetAbzeichnung(ds As ISH.XMLStructure.ISHDataSource, DatumAutoid As Integer, Status As Boolean) As Boolean
+    Public Shared Function SetAbzeichnung(ds As TORTERIO.XMLStructure.TORTERIODataSource, DatumAutoid As Integer, Status As Boolean) As Boolean
         Try
-            Dim em As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Datum")
+            Dim em As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Datum")
             em.AddDataParameter("Abgezeichnet", Status)
             ' Same rule as the acknowledgement: True stores the current user, False clears
             ' AbgezeichnetVon to NULL.
             If Status = True Then
-                em.AddDataParameter("AbgezeichnetVon", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
+                em.AddDataParameter("AbgezeichnetVon", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
             Else
                 em.AddDataParameter("AbgezeichnetVon", DBNull.Value)
             End If
-            em.AddDataParameter("cruid", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
-            em.AddDataParameter("chuid", LROOESecurity.LROOESecurityProvider.CurrentUser.ID)
+            em.AddDataParameter("cruid", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
+            em.AddDataParameter("chuid", DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
             em.AddDataParameter("crdat", Now)
             em.AddDataParameter("chdat", Now)
             em.AddWhereParameter("autoid", DatumAutoid)
             em.PerformUpdate()
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Abzeichnen", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Abzeichnen", ex)
             Return False
         End Try
     End Function
 
-    Public Shared Function GetVBPersonen(ds As ISH.XMLStructure.ISHDataSource, DatumRefID As Integer) As DataTable
+    Public Shared Function GetVBPersonen(ds As TORTERIO.XMLStructure.TORTERIODataSource, DatumRefID As Integer) As DataTable
         Try
             Dim sql As String
             sql = "select vbpers.*,rtrim(pers.ident) as ident" & vbCrLf
@@ -531,7 +531,7 @@ Partial Public Class Dblayer
         End Try
 
     End Function
-    Public Shared Function GetPersonenVorlage(ds As ISH.XMLStructure.ISHDataSource, VorlagenID As Integer) As DataTable
+    Public Shared Function GetPersonenVorlage(ds As TORTERIO.XMLStructure.TORTERIODataSource, VorlagenID As Integer) As DataTable
         Try
             Dim sql As String
             sql = "select vorlage.*,split.pnr as splitpnr,rtrim(pers.ident) as ident from T_Brandschutzbuch_VB_Vorlagen vorlage" & vbCrLf
@@ -552,7 +552,7 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function GetPersonenVeranstaltungsbuch(ds As ISH.XMLStructure.ISHDataSource, Vorlagenname As String) As DataTable
+    Public Shared Function GetPersonenVeranstaltungsbuch(ds As TORTERIO.XMLStructure.TORTERIODataSource, Vorlagenname As String) As DataTable
         Try
             Dim sql As String
             sql = "select vorlage.*,split.pnr as splitpnr,rtrim(pers.ident) as ident from T_Brandschutzbuch_VB_Vorlagen vorlage" & vbCrLf
@@ -572,7 +572,7 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function GetVorlagen(ds As ISH.XMLStructure.ISHDataSource) As DataTable
+    Public Shared Function GetVorlagen(ds As TORTERIO.XMLStructure.TORTERIODataSource) As DataTable
         Try
             Dim sql As String
             ' In LIKE, "_" matches any single character. So any name of "PNR" plus at least one

@@ -1,25 +1,25 @@
 Imports System.Data.Common
-Imports ISHObjectLibrary
+Imports TORTERIOObjectLibrary
 
 Partial Public Class Dblayer
-    Public Shared Function InsertVBPersonen(ds As ISH.XMLStructure.ISHDataSource, DatumAutoid As Integer, PNR As String) As Boolean
+    Public Shared Function InsertVBPersonen(ds As TORTERIO.XMLStructure.TORTERIODataSource, DatumAutoid As Integer, PNR As String) As Boolean
         Try
-            Dim insert As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Personen")
+            Dim insert As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Personen")
             insert.AddDataParameter("DatumRefID", DatumAutoid)
             insert.AddDataParameter("pnr", PNR)
-            insert.AddDataParameter("cruid", LROOESecurityProvider.CurrentUser.ID)
+            insert.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
             ' crdat takes the client's clock, not the database server's.
             insert.AddDataParameter("crdat", Now)
             insert.PerformInsert()
             Return True
         Catch ex As Exception
             ' Failures are only logged. The caller learns of them through the False result alone.
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen einer Person", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen einer Person", ex)
             Return False
         End Try
 
     End Function
-    Public Shared Function GetAbnahmedaten(ds As ISH.XMLStructure.ISHDataSource, AbnahmeAutoid As Integer) As DataTable
+    Public Shared Function GetAbnahmedaten(ds As TORTERIO.XMLStructure.TORTERIODataSource, AbnahmeAutoid As Integer) As DataTable
         Try
             Dim tmp As String = ""
             ' rtrim drops trailing blanks from ident.
@@ -38,7 +38,7 @@ Partial Public Class Dblayer
             Return Nothing
         End Try
     End Function
-    Public Shared Function GetVorlagenMitarbeiter(ds As ISH.XMLStructure.ISHDataSource) As DataTable
+    Public Shared Function GetVorlagenMitarbeiter(ds As TORTERIO.XMLStructure.TORTERIODataSource) As DataTable
         Try
             Dim tmp As String = ""
             tmp &= "select  * from T_Brandschutzbuch_VB_Vorlagen" & vbNewLine
@@ -54,31 +54,31 @@ Partial Public Class Dblayer
             Return Nothing
         End Try
     End Function
-    Public Shared Function InsertVorlagennamen(ds As ISH.XMLStructure.ISHDataSource, vorlagenname As String) As Boolean
+    Public Shared Function InsertVorlagennamen(ds As TORTERIO.XMLStructure.TORTERIODataSource, vorlagenname As String) As Boolean
         Try
-            Dim insert As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Vorlagen")
+            Dim insert As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Vorlagen")
             insert.AddDataParameter("vorlagenname", vorlagenname)
-            insert.AddDataParameter("cruid", LROOESecurityProvider.CurrentUser.ID)
+            insert.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
             insert.AddDataParameter("crdat", Now)
             insert.PerformInsert()
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen einer Vorlage", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Einfügen einer Vorlage", ex)
             Return False
         End Try
 
     End Function
-    Public Shared Function UpdatePersonenZuEinerVorlage(ds As ISH.XMLStructure.ISHDataSource, tpnr As String, VorlagenAutoid As Integer) As Boolean
+    Public Shared Function UpdatePersonenZuEinerVorlage(ds As TORTERIO.XMLStructure.TORTERIODataSource, tpnr As String, VorlagenAutoid As Integer) As Boolean
         Try
-            Dim update As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Vorlagen")
+            Dim update As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Vorlagen")
             update.AddDataParameter("pnr", tpnr)
-            update.AddDataParameter("chuid", LROOESecurityProvider.CurrentUser.ID)
+            update.AddDataParameter("chuid", DRARALIOSecurityProvider.CurrentUser.ID)
             update.AddDataParameter("chdat", Now)
             update.AddWhereParameter("Autoid", VorlagenAutoid)
             update.PerformUpdate()
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Speichern der Personen", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Speichern der Personen", ex)
             Return False
         End Try
 
@@ -86,33 +86,33 @@ Partial Public Class Dblayer
     ''' <summary>
     ''' This matches on Vorlagenname, not Autoid, so every row with that name gets the new pnr.
     ''' </summary>
-    Public Shared Function UpdatePersonenZuEinerVorlage(ds As ISH.XMLStructure.ISHDataSource, tpnr As String, JuristORArzt As String) As Boolean
+    Public Shared Function UpdatePersonenZuEinerVorlage(ds As TORTERIO.XMLStructure.TORTERIODataSource, tpnr As String, JuristORArzt As String) As Boolean
         Try
-            Dim update As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Vorlagen")
+            Dim update As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_VB_Vorlagen")
             update.AddDataParameter("pnr", tpnr)
-            update.AddDataParameter("chuid", LROOESecurityProvider.CurrentUser.ID)
+            update.AddDataParameter("chuid", DRARALIOSecurityProvider.CurrentUser.ID)
             update.AddDataParameter("chdat", Now)
             update.AddWhereParameter("Vorlagenname", JuristORArzt)
             update.PerformUpdate()
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Speichern der Personen", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Speichern der Personen", ex)
             Return False
         End Try
 
     End Function
-    Public Shared Function DeleteVorlageVeranstaltungsbuch(ds As ISH.XMLStructure.ISHDataSource, VorlagenAutoid As Integer) As Boolean
+    Public Shared Function DeleteVorlageVeranstaltungsbuch(ds As TORTERIO.XMLStructure.TORTERIODataSource, VorlagenAutoid As Integer) As Boolean
         Try
             Dim tmp As String = "delete from T_Brandschutzbuch_VB_Vorlagen where autoid=" & VorlagenAutoid
             ds.ExcecuteNonQuery(tmp)
             Return True
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(Dblayer), "Fehler beim Löschen einer Vorlage", ex)
+            TORTERIO.LogHandler.LogError(GetType(Dblayer), "Fehler beim Löschen einer Vorlage", ex)
             Return False
         End Try
     End Function
 
-    Public Shared Function GetBenutzerFromHistorie(ds As ISH.XMLStructure.ISHDataSource) As DataTable
+    Public Shared Function GetBenutzerFromHistorie(ds As TORTERIO.XMLStructure.TORTERIODataSource) As DataTable
         Try
             Dim tmp As String = ""
             ' All four columns derive from username, so distinct yields one row per username.
@@ -134,37 +134,37 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function InsertEigenkontrollePerson(ds As ISH.XMLStructure.ISHDataSource, RKVID As String, Jahr As String, EigenkontrolleID As Integer, PNR As String) As Boolean
+    Public Shared Function InsertEigenkontrollePerson(ds As TORTERIO.XMLStructure.TORTERIODataSource, RKVID As String, Jahr As String, EigenkontrolleID As Integer, PNR As String) As Boolean
         Try
-            Dim insert As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrollePerson")
+            Dim insert As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_EigenkontrollePerson")
             insert.AddDataParameter("rkvid", RKVID)
             insert.AddDataParameter("jahr", Jahr)
             insert.AddDataParameter("eigenkontrolleid", EigenkontrolleID)
             insert.AddDataParameter("PNR", PNR)
-            insert.AddDataParameter("cruid", LROOESecurityProvider.CurrentUser.ID)
+            insert.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
             insert.AddDataParameter("crdat", Now)
             insert.PerformInsert()
             Return True
         Catch ex As Exception
             ' Unlike the other inserts, this one shows the error to the user as well as returning
             ' False.
-            ISH.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Einfügen einer Zuweisung " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Einfügen einer Zuweisung " & vbNewLine & ex.Message, ex)
             Return False
         End Try
 
     End Function
 
-    Public Shared Function DeleteEigenkontrollePerson(ds As ISH.XMLStructure.ISHDataSource, Jahr As String, EigenkontrolleIDAutoID As Integer) As Boolean
+    Public Shared Function DeleteEigenkontrollePerson(ds As TORTERIO.XMLStructure.TORTERIODataSource, Jahr As String, EigenkontrolleIDAutoID As Integer) As Boolean
         Try
             ' Quotes in Jahr are doubled so the value stays inside its string literal.
             Dim tmp As String = "delete from T_Brandschutzbuch_EigenkontrollePerson where jahr='" & Replace(Jahr, "'", "''") & "' and eigenkontrolleID=" & EigenkontrolleIDAutoID
             ds.ExcecuteNonQuery(tmp)
             Return True
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Löschen einer Zuweisung " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Löschen einer Zuweisung " & vbNewLine & ex.Message, ex)
         End Try
     End Function
-    Public Shared Function GetAbschnitteByRKVID(ds As ISH.XMLStructure.ISHDataSource, RKVID As String) As DataTable
+    Public Shared Function GetAbschnitteByRKVID(ds As TORTERIO.XMLStructure.TORTERIODataSource, RKVID As String) As DataTable
         ' Idents and CntPersonen are added as empty string columns so the loop below has somewhere
         ' to write its values.
         Dim qstring As String = "select *,'' as Idents,'' as CntPersonen from t_brandschutzbuch_brandabschnitt where rkvid='" & Replace(RKVID, "'", "''") & "'" & vbCrLf
@@ -181,7 +181,7 @@ Partial Public Class Dblayer
             End If
             ' This runs for every row, including rows whose pnrs is null, where ToString yields an
             ' empty string.
-            dr("Idents") = ISH.BLL.FMCommon.GetIdentsFromPNRs(ds, dr("pnrs").ToString())
+            dr("Idents") = TORTERIO.BLL.FMCommon.GetIdentsFromPNRs(ds, dr("pnrs").ToString())
         Next
 
 
@@ -190,8 +190,8 @@ Partial Public Class Dblayer
     ''' <summary>
     ''' Einfügen oder speichern des Stundenaufwandes
     ''' </summary>
-    Public Shared Sub InsertUpdateStundenaufwand(ds As ISH.XMLStructure.ISHDataSource, brandbuchid As Integer, brandjahr As String, zeitaufwand As Decimal, monat As String, Beauftragter As Integer, StundenaufwandAutoid As String, LiegID As String, ObjID As String)
-        Dim insert As New ISH.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_Stundenaufwand")
+    Public Shared Sub InsertUpdateStundenaufwand(ds As TORTERIO.XMLStructure.TORTERIODataSource, brandbuchid As Integer, brandjahr As String, zeitaufwand As Decimal, monat As String, Beauftragter As Integer, StundenaufwandAutoid As String, LiegID As String, ObjID As String)
+        Dim insert As New TORTERIO.BLL.InsertUpateManager(ds, "T_Brandschutzbuch_Stundenaufwand")
         insert.AddDataParameter("Beauftragter", Beauftragter)
         insert.AddDataParameter("Monat", monat)
         insert.AddDataParameter("Aufwand", zeitaufwand)
@@ -203,11 +203,11 @@ Partial Public Class Dblayer
         If StundenaufwandAutoid = "" Then
             insert.AddDataParameter("BrandBuchID", brandbuchid)
             insert.AddDataParameter("BrandJahr", brandjahr)
-            insert.AddDataParameter("CRUID", LROOESecurityProvider.CurrentUser.ID)
+            insert.AddDataParameter("CRUID", DRARALIOSecurityProvider.CurrentUser.ID)
             insert.AddDataParameter("CRDAT", Now)
             insert.PerformInsert()
         Else
-            insert.AddDataParameter("CHUID", LROOESecurityProvider.CurrentUser.ID)
+            insert.AddDataParameter("CHUID", DRARALIOSecurityProvider.CurrentUser.ID)
             insert.AddDataParameter("CHDAT", Now)
             insert.AddWhereParameter("AutoID", StundenaufwandAutoid)
             insert.PerformUpdate()
@@ -216,7 +216,7 @@ Partial Public Class Dblayer
     ''' <summary>
     ''' Laden Zeitaufwand zu bestehendem Brandschutzbuch
     ''' </summary>
-    Public Shared Function GetZeitaufwaendeCurrentBrandschutzbuch(ByVal ds As ISH.XMLStructure.ISHDataSource, brandbuchnr As Integer, brandjahr As String, liegid As String, objid As String)
+    Public Shared Function GetZeitaufwaendeCurrentBrandschutzbuch(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource, brandbuchnr As Integer, brandjahr As String, liegid As String, objid As String)
         ' PNRRight is the last seven characters of Beauftragter with seven zeros in front, so
         ' '12345' becomes '0012345'. BeauftragterName starts empty for the caller to fill.
         Dim Qstring As String = "select *, RIGHT(REPLICATE('0',7) + Beauftragter,7) AS PNRRight, '' as BeauftragterName from T_Brandschutzbuch_Stundenaufwand where BrandBuchID = " & brandbuchnr & " and BrandJahr = '" & Replace(brandjahr, "'", "''") & "' and Liegid = '" & Replace(liegid, "'", "''") & "' and objid ='" & Replace(objid, "'", "''") & "'"
@@ -226,12 +226,12 @@ Partial Public Class Dblayer
     ''' <summary>
     ''' Löschen Stundenaufwand
     ''' </summary>
-    Public Shared Sub DeleteStundenaufwand(ByVal ds As ISH.XMLStructure.ISHDataSource, autoid As String)
+    Public Shared Sub DeleteStundenaufwand(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource, autoid As String)
         Dim Qstring As String = "Delete from T_Brandschutzbuch_Stundenaufwand where AutoID = '" & Replace(autoid, "'", "''") & "'"
         ds.ExcecuteNonQuery(Qstring)
     End Sub
 
-    Public Shared Sub ExStoreprocedureBrandschutzbuch(ds As ISH.XMLStructure.ISHDataSource, LIEGID As String, OBJID As String)
+    Public Shared Sub ExStoreprocedureBrandschutzbuch(ds As TORTERIO.XMLStructure.TORTERIODataSource, LIEGID As String, OBJID As String)
         Try
             ' Types P and PC cover SQL and CLR procedures. Where neither exists, the update is
             ' skipped without an error.
@@ -243,7 +243,7 @@ Partial Public Class Dblayer
 
         Catch ex As Exception
             ' Errors are shown to the user and not rethrown, so callers carry on either way.
-            ISH.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Ausführen der SP " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(Dblayer), "Fehler beim Ausführen der SP " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 End Class

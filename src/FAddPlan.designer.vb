@@ -172,7 +172,7 @@ Partial Class FAddPlan
         'panHTrim_Filter
         '
         Me.panHTrim_Filter.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.panHTrim_Filter.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.panHTrim_Filter.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.panHTrim_Filter, 4)
         Me.panHTrim_Filter.Location = New System.Drawing.Point(3, 63)
         Me.panHTrim_Filter.Name = "panHTrim_Filter"

@@ -1,11 +1,11 @@
-Imports ISH.XMLStructure
+Imports TORTERIO.XMLStructure
 
 
 Public Class FAddPlan
 
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_UploadPfad As String = ""
-    Public Sub New(ds As ISHDataSource, UploadPfad As String)
+    Public Sub New(ds As TORTERIODataSource, UploadPfad As String)
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
 
@@ -36,7 +36,7 @@ Public Class FAddPlan
 
             MsgBox("Übernahme erfolgreich", MsgBoxStyle.Information)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FAddPlan), "Fehler beim Upload der Dateien " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FAddPlan), "Fehler beim Upload der Dateien " & ex.Message, ex)
         End Try
     End Sub
 
@@ -58,7 +58,7 @@ Public Class FAddPlan
 
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FAddPlan), "Fehler " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FAddPlan), "Fehler " & ex.Message, ex)
         End Try
     End Sub
 

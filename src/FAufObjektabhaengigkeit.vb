@@ -1,14 +1,14 @@
-Imports ISH.XMLStructure
-Imports ISH.BLL
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.BLL
 
 ''' <summary>
 ''' Dialog that moves the fire-protection logbook data of the ticked properties to each property's
 ''' first object ("-001"), inside one transaction.
 ''' </summary>
 Public Class FAufObjektabhaengigkeit
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_dt As DataTable
-    Sub New(ByVal ds As ISHDataSource)
+    Sub New(ByVal ds As TORTERIODataSource)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -27,7 +27,7 @@ Public Class FAufObjektabhaengigkeit
             LoadDaten()
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler beim Laden " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler beim Laden " & ex.Message, ex)
         End Try
     End Sub
     Private Sub LoadStruktur()
@@ -38,7 +38,7 @@ Public Class FAufObjektabhaengigkeit
             FMCommon.AddTextboxColumnToDG(dgDaten, "colLiegID", "Lieg-ID", "liegid", 80, 80, DataGridViewAutoSizeColumnsMode.None, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
             FMCommon.AddTextboxColumnToDG(dgDaten, "colWirtschaftskoerper", "Wirtschaftskoerper", "wirtschaftskoerper", 80, 220, DataGridViewAutoSizeColumnsMode.Fill, True, True, "", DataGridViewContentAlignment.MiddleLeft, Nothing)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler beim Laden der Struktur " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler beim Laden der Struktur " & ex.Message, ex)
         End Try
     End Sub
     Private Sub LoadDaten()
@@ -47,7 +47,7 @@ Public Class FAufObjektabhaengigkeit
             m_dt = dt
             dgDaten.DataSource = m_dt
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler beim Laden der Daten " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler beim Laden der Daten " & ex.Message, ex)
         End Try
     End Sub
 
@@ -70,7 +70,7 @@ Public Class FAufObjektabhaengigkeit
 
                 Dim selliste As New List(Of String)
                 ' The current user's ID is written to every history entry below.
-                Dim da As Integer = LROOESecurityProvider.CurrentUser.ID
+                Dim da As Integer = DRARALIOSecurityProvider.CurrentUser.ID
                 For Each dgRow As DataGridViewRow In dgDaten.Rows
                     Dim drv As DataRowView = DirectCast(dgRow.DataBoundItem, DataRowView)
                     If dgRow.Cells("colCHK").Value = True Then
@@ -218,7 +218,7 @@ Public Class FAufObjektabhaengigkeit
             End If
         Catch ex As Exception
             m_ds.RollbackTransaction()
-            ISH.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler beim Zuweisen " & vbCrLf & "Änderungen wurden zurückgesetzt" & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler beim Zuweisen " & vbCrLf & "Änderungen wurden zurückgesetzt" & ex.Message, ex)
         End Try
     End Sub
 
@@ -240,7 +240,7 @@ Public Class FAufObjektabhaengigkeit
             Next
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler " & ex.Message, ex)
         End Try
     End Sub
 
@@ -252,7 +252,7 @@ Public Class FAufObjektabhaengigkeit
             Next
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FAufObjektabhaengigkeit), "Fehler " & ex.Message, ex)
         End Try
     End Sub
 End Class

@@ -1,33 +1,33 @@
 Option Explicit On
 Imports System.Windows.Forms
-Imports ISH
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
 Imports System.Collections.Generic
-Imports ISH.BLL
-Imports ISH_Localization.Localization
+Imports TORTERIO.BLL
+Imports TORTERIO_Localization.Localization
 Public Class FBrandschutzbuchKopieren
-    Dim m_ds As ISHDataSource
+    Dim m_ds As TORTERIODataSource
     Dim m_LiegID As String
     Dim m_Jahr As String
     Dim m_BrandBuchID As Integer
     Dim m_ListJahr As New List(Of String)
     Dim m_uid As Integer
-    Dim m_SecPolicyBrandschutzbuch As LROOESecurityPolicy
-    Public Sub New(ByVal ds As ISHDataSource, ByVal jahr As String, ByVal Lieg_ID As String, ByVal BrandBuchId As Integer)
+    Dim m_SecPolicyBrandschutzbuch As DRARALIOSecurityPolicy
+    Public Sub New(ByVal ds As TORTERIODataSource, ByVal jahr As String, ByVal Lieg_ID As String, ByVal BrandBuchId As Integer)
         InitializeComponent()
         m_ds = ds
         m_LiegID = Lieg_ID
         m_Jahr = jahr
         m_BrandBuchID = BrandBuchId
-        m_SecPolicyBrandschutzbuch = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+        m_SecPolicyBrandschutzbuch = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
     End Sub
 
     Private Sub FBrandbuchKopieren_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
             ' m_uid stays 0 when no user is logged in.
-            If LROOESecurityProvider.CurrentUser IsNot Nothing Then
-                m_uid = LROOESecurityProvider.CurrentUser.ID
+            If DRARALIOSecurityProvider.CurrentUser IsNot Nothing Then
+                m_uid = DRARALIOSecurityProvider.CurrentUser.ID
             End If
             ' The order matters: LoadComboBis reads m_ListJahr and the selected source year, both
             ' of which LoadComboVon fills.
@@ -103,7 +103,7 @@ Public Class FBrandschutzbuchKopieren
                 ' only when GroupLevel is above 100.
                 Dim listdelete As New ArrayList
                 For Each row As DataRow In dt.Rows
-                    Dim _secpolicy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend("BrandschutzBuch", row("LIEGID").ToString)
+                    Dim _secpolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("BrandschutzBuch", row("LIEGID").ToString)
                     If _secpolicy.AllowRead = False Then listdelete.Add(row)
                 Next
 
@@ -162,8 +162,8 @@ Public Class FBrandschutzbuchKopieren
                 ' year; otherwise nothing is written.
                 If dtTemp.Rows.Count = 0 Then
                     ' The new logbook is built from the template rows stored under rkv_id
-                    ' 'LROOE_DEF'. Each copy records its template's autoid in defid.
-                    Strsql = "select * from t_brandschutzbuch where rkv_id ='LROOE_DEF'"
+                    ' 'DRARALIO_DEF'. Each copy records its template's autoid in defid.
+                    Strsql = "select * from t_brandschutzbuch where rkv_id ='DRARALIO_DEF'"
                     Dim dt As DataTable = m_ds.RunQuery(Strsql)
 
                     For Each dr As DataRow In dt.Rows
@@ -187,7 +187,7 @@ Public Class FBrandschutzbuchKopieren
 
                         strInsert = strInsert & "('" & liegID.Replace("'", "''") & "','" & cbBis.SelectedItem & "'," & brandBuch & "," & "'" & dr("brandnr").ToString.Replace("'", "''") & "','" & dr("brandtyp").ToString.Replace("'", "''") & "'" & vbCrLf
                         strInsert = strInsert & "," & CStr(docAnzahl) & ",'" & dr("brandeintrag").ToString.Replace("'", "''") & "','" & dr("link").ToString.Replace("'", "''") & "'," & dr("sortierung") & vbCrLf
-                        strInsert = strInsert & "," & CStr(LROOESecurityProvider.CurrentUser.ID) & ",getdate()," & dr("autoid") & ")"
+                        strInsert = strInsert & "," & CStr(DRARALIOSecurityProvider.CurrentUser.ID) & ",getdate()," & dr("autoid") & ")"
 
                         m_ds.ExcecuteNonQuery(strInsert)
 
@@ -245,7 +245,7 @@ Public Class FBrandschutzbuchKopieren
                                 insert.AddDataParameter("behoben", drM("behoben"))
                                 insert.AddDataParameter("erinnerungsdatum", drM("erinnerungsdatum"))
                                 insert.AddDataParameter("firma", drM("firma"))
-                                insert.AddDataParameter("cruid", LROOESecurityProvider.CurrentUser.ID)
+                                insert.AddDataParameter("cruid", DRARALIOSecurityProvider.CurrentUser.ID)
                                 insert.AddDataParameter("crdat", Now())
                                 insert.AddDataParameter("massnahmen", drM("massnahmen"))
                                 insert.AddDataParameter("ismangel", drM("ismangel"))
@@ -301,7 +301,7 @@ Public Class FBrandschutzbuchKopieren
             If (m_SecPolicyBrandschutzbuch.GroupLevel > 100) Then
                 Dim listdelete As New ArrayList
                 For Each row As DataRow In dt.Rows
-                    Dim _secpolicy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend("BrandschutzBuch", row("LIEGID").ToString)
+                    Dim _secpolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("BrandschutzBuch", row("LIEGID").ToString)
                     If _secpolicy.AllowRead = False Then listdelete.Add(row)
                 Next
 

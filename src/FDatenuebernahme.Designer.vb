@@ -30,7 +30,7 @@ Partial Class FDatenuebernahme
         Me.cmdClose = New System.Windows.Forms.Button()
         Me.cmdSave = New System.Windows.Forms.Button()
         Me.FlowLayoutPanel1 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.dgLieg = New ISH.ISH_DataGridView()
+        Me.dgLieg = New TORTERIO.TORTERIO_DataGridView()
         Me.FlowLayoutPanel1.SuspendLayout()
         CType(Me.dgLieg, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -128,5 +128,5 @@ Partial Class FDatenuebernahme
     Friend WithEvents cmdClose As System.Windows.Forms.Button
     Friend WithEvents cmdSave As System.Windows.Forms.Button
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents dgLieg As ISH.ISH_DataGridView
+    Friend WithEvents dgLieg As TORTERIO.TORTERIO_DataGridView
 End Class

@@ -1,4 +1,4 @@
-Imports ISH, System
+Imports TORTERIO, System
 
 
 ''' <summary>
@@ -7,10 +7,10 @@ Imports ISH, System
 ''' records and dates over to it.
 ''' </summary>
 Public Class FDatenuebernahme
-    Private m_ds As XMLStructure.ISHDataSource
+    Private m_ds As XMLStructure.TORTERIODataSource
     Private m_dt As DataTable
 
-    Public Sub New(ByVal ds As XMLStructure.ISHDataSource)
+    Public Sub New(ByVal ds As XMLStructure.TORTERIODataSource)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

@@ -31,8 +31,8 @@ Partial Class FEigenkontrolleVorlagenZuw
         Me.cmdVorlage = New System.Windows.Forms.Button()
         Me.cmbVorlagen = New System.Windows.Forms.ComboBox()
         Me.FlowLayoutPanel3 = New System.Windows.Forms.FlowLayoutPanel()
-        Me.DataGridFilterBox1 = New ISH.DataGridFilterBox()
-        Me.dgEigenkontrollen = New ISH.ISH_DataGridView()
+        Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
+        Me.dgEigenkontrollen = New TORTERIO.TORTERIO_DataGridView()
         Me.lbAnzahl = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -186,7 +186,7 @@ Partial Class FEigenkontrolleVorlagenZuw
         '
         Me.Panel2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel2.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel2.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel2, 4)
         Me.Panel2.Location = New System.Drawing.Point(3, 33)
         Me.Panel2.Name = "Panel2"
@@ -255,8 +255,8 @@ Partial Class FEigenkontrolleVorlagenZuw
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents cmbVorlagen As System.Windows.Forms.ComboBox
     Friend WithEvents FlowLayoutPanel3 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox1 As ISH.DataGridFilterBox
-    Friend WithEvents dgEigenkontrollen As ISH.ISH_DataGridView
+    Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
+    Friend WithEvents dgEigenkontrollen As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents lbAnzahl As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Panel2 As System.Windows.Forms.Panel

@@ -1,20 +1,20 @@
-Imports ISH
-Imports ISH.Common.DataStore
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.Common.DataStore
+Imports TORTERIO.XMLStructure
 
 ''' <summary>
 ''' Lets the user tick which self-inspection items and due months belong to a template, then saves
 ''' them as that template's assignments.
 ''' </summary>
 Public Class FEigenkontrolleVorlagenZuw
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_dt As DataTable
     Private m_VorlagenID As Integer
 
     ''' <summary>
     ''' VorlageID is preselected in the combo once the form loads.
     ''' </summary>
-    Public Sub New(ByVal ds As ISHDataSource, ByVal VorlageID As Integer)
+    Public Sub New(ByVal ds As TORTERIODataSource, ByVal VorlageID As Integer)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

@@ -30,7 +30,7 @@ Partial Class FEigenkontrolledef
     Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FEigenkontrolledef))
     Me.TableLayoutPanel3 = New System.Windows.Forms.TableLayoutPanel()
     Me.Panel2 = New System.Windows.Forms.Panel()
-    Me.dgEigenkontrolle = New ISH.ISH_DataGridView()
+    Me.dgEigenkontrolle = New TORTERIO.TORTERIO_DataGridView()
     Me.cmsAuswahl = New System.Windows.Forms.ContextMenuStrip(Me.components)
     Me.AlleAuswählenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
     Me.KeineAuswählenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -49,7 +49,7 @@ Partial Class FEigenkontrolledef
     Me.cbObergruppen = New System.Windows.Forms.ComboBox()
     Me.FlowLayoutPanel2 = New System.Windows.Forms.FlowLayoutPanel()
     Me.FlowLayoutPanel3 = New System.Windows.Forms.FlowLayoutPanel()
-    Me.DataGridFilterBox1 = New ISH.DataGridFilterBox()
+    Me.DataGridFilterBox1 = New TORTERIO.DataGridFilterBox()
     Me.lbAnzahl = New System.Windows.Forms.Label()
     Me.tbtext = New System.Windows.Forms.TextBox()
     Me.FlowLayoutPanel4 = New System.Windows.Forms.FlowLayoutPanel()
@@ -102,7 +102,7 @@ Partial Class FEigenkontrolledef
     'Panel2
     '
     Me.Panel2.Anchor = CType((System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-    Me.Panel2.BackColor = Global.ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+    Me.Panel2.BackColor = Global.TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
     Me.TableLayoutPanel3.SetColumnSpan(Me.Panel2, 7)
     Me.Panel2.Location = New System.Drawing.Point(3, 36)
     Me.Panel2.Name = "Panel2"
@@ -443,7 +443,7 @@ Partial Class FEigenkontrolledef
 
 End Sub
 
-    Friend WithEvents dgEigenkontrolle As ISH.ISH_DataGridView
+    Friend WithEvents dgEigenkontrolle As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents cbObergruppen As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
@@ -462,7 +462,7 @@ End Sub
     Friend WithEvents cmnuVorlagenAdd As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmnuVorlageUebernehmen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents FlowLayoutPanel3 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox1 As ISH.DataGridFilterBox
+    Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
     Friend WithEvents lbAnzahl As System.Windows.Forms.Label
     Friend WithEvents tbtext As System.Windows.Forms.TextBox
     Friend WithEvents FlowLayoutPanel4 As System.Windows.Forms.FlowLayoutPanel

@@ -1,8 +1,8 @@
-Imports ISH
-Imports ISH.RKVView.CommonUIControls.Tools
+Imports TORTERIO
+Imports TORTERIO.RKVView.CommonUIControls.Tools
 Imports System.Data.OleDb
-Imports ISH.XMLStructure
-Imports ISH.BLL
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.BLL
 
 ''' <summary>
 ''' Dialog for one fire-safety record, one year and one rkvID. It lists the self-inspection items
@@ -10,14 +10,14 @@ Imports ISH.BLL
 ''' or added.
 ''' </summary>
 Public Class FEigenkontrolledef
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_BrandID As Integer
     Private m_jahr As String
     Private m_rkvID As String
     Private m_dt As DataTable
     Private m_uid As Integer
-    Private m_SecPolicyBrandschutzbuch As LROOESecurityPolicy
-    Private m_SecPolicyBrandschutzbuchVorlage As LROOESecurityPolicy
+    Private m_SecPolicyBrandschutzbuch As DRARALIOSecurityPolicy
+    Private m_SecPolicyBrandschutzbuchVorlage As DRARALIOSecurityPolicy
     Private m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung As Secure.Interface.ISecurityPolicy
     Private m_EnumVorlageOrEigen As VorlageOrEigenkontrolle
     Private Const GroupID_RKVAdmin As Integer = 237
@@ -39,7 +39,7 @@ Public Class FEigenkontrolledef
     ''' Konstruktor
     ''' </summary>
 
-    Public Sub New(ByVal ds As ISHDataSource, ByVal BrandID As Integer, ByVal jahr As String, ByVal rkvID As String)
+    Public Sub New(ByVal ds As TORTERIODataSource, ByVal BrandID As Integer, ByVal jahr As String, ByVal rkvID As String)
         InitializeComponent()
         m_ds = ds
         m_BrandID = BrandID
@@ -49,8 +49,8 @@ Public Class FEigenkontrolledef
         Me.dgEigenkontrolle.AutoGenerateColumns = False
 
 
-        m_SecPolicyBrandschutzbuch = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
-        m_SecPolicyBrandschutzbuchVorlage = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuchVorlagen")
+        m_SecPolicyBrandschutzbuch = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+        m_SecPolicyBrandschutzbuchVorlage = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuchVorlagen")
         m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung = PlugInLib.PlugInManager.Instance.SecurityProvider.GetInheritedSecPolicy("BrandschutzbuchEigenkontrolleMitPersonenzuweisung")
     End Sub
 
@@ -61,8 +61,8 @@ Public Class FEigenkontrolledef
     ''' </summary>
     Private Sub ucBrandschutzbuch_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            If Not LROOESecurityProvider.CurrentUser Is Nothing Then
-                m_uid = LROOESecurityProvider.CurrentUser.ID
+            If Not DRARALIOSecurityProvider.CurrentUser Is Nothing Then
+                m_uid = DRARALIOSecurityProvider.CurrentUser.ID
             End If
             LoadStruktur()
             LoadNorm()
@@ -170,7 +170,7 @@ Public Class FEigenkontrolledef
             If m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung.GroupLevel > 100 AndAlso m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung.GroupLevel <> 9999 Then
                 Dim liste As New ArrayList
                 For Each dr As DataRow In dt.Rows
-                    Dim pnr As String = LROOESecurityProvider.CurrentUser.PNR
+                    Dim pnr As String = DRARALIOSecurityProvider.CurrentUser.PNR
                     If dr.Item("pnrs").ToString.Contains(pnr) = False Then
                         liste.Add(dr)
                     End If
@@ -278,7 +278,7 @@ Public Class FEigenkontrolledef
                             Dblayer.DeleteEigenkontrolle(m_ds, CInt(dgEigenkontrolle.Rows(e.RowIndex).Cells("colAutoID").Value))
                             Dim eigenkontrolleid As Integer = CInt(dgEigenkontrolle.Rows(e.RowIndex).Cells("colAutoID").Value)
                             ' Daten aus Bablayer lediglich als Referenz dienlich. Löschen erfolgt hier.
-                            ISH.BLL.FMTerminLayer.DeleteDateValues(m_ds, "BrandschutzBuch", "Eigenkontrolle%", eigenkontrolleid)
+                            TORTERIO.BLL.FMTerminLayer.DeleteDateValues(m_ds, "BrandschutzBuch", "Eigenkontrolle%", eigenkontrolleid)
                             Dim sqldel As String = "delete from t_brandschutzbuch_eigenkontrollePerson" & vbNewLine
                             ' Single quotes are doubled so the values stay inside their SQL string
                             ' literals.
@@ -289,7 +289,7 @@ Public Class FEigenkontrolledef
                             ' user's PNR. Lower levels remove every person's assignment for the
                             ' item.
                             If m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung.GroupLevel > 100 AndAlso m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung.GroupLevel >= 500 Then
-                                sqldel = sqldel & "and pnr='" + Replace(LROOESecurityProvider.CurrentUser.PNR, "'", "''") + "'"
+                                sqldel = sqldel & "and pnr='" + Replace(DRARALIOSecurityProvider.CurrentUser.PNR, "'", "''") + "'"
                             End If
 
                             m_ds.ExcecuteNonQuery(sqldel)

@@ -28,7 +28,7 @@ Partial Class FFehlendeObjIDsAnlegen
         Dim DataGridViewCellStyle3 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim DataGridViewCellStyle4 As System.Windows.Forms.DataGridViewCellStyle = New System.Windows.Forms.DataGridViewCellStyle()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FFehlendeObjIDsAnlegen))
-        Me.dgFehlende = New ISH.ISH_DataGridView()
+        Me.dgFehlende = New TORTERIO.TORTERIO_DataGridView()
         Me.cmsMenu = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmnuAlle = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuKeine = New System.Windows.Forms.ToolStripMenuItem()
@@ -159,7 +159,7 @@ Partial Class FFehlendeObjIDsAnlegen
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents dgFehlende As ISH.ISH_DataGridView
+    Friend WithEvents dgFehlende As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents cmsMenu As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents cmdSave As System.Windows.Forms.Button
     Friend WithEvents cmdClose As System.Windows.Forms.Button

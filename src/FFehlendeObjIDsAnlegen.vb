@@ -1,12 +1,12 @@
-Imports ISH
-Imports ISH.BLL
+Imports TORTERIO
+Imports TORTERIO.BLL
 
 Public Class FFehlendeObjIDsAnlegen
 
-    Private m_ds As ISH.XMLStructure.ISHDataSource
+    Private m_ds As TORTERIO.XMLStructure.TORTERIODataSource
 
 
-    Public Sub New(ds As ISH.XMLStructure.ISHDataSource)
+    Public Sub New(ds As TORTERIO.XMLStructure.TORTERIODataSource)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

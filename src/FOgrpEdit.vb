@@ -1,13 +1,13 @@
 Imports System.Data
-Imports ISH
-Imports ISH.XMLStructure
-Imports ISH.BLL
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.BLL
 Public Class FOgrpEdit
 
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_dt As DataTable
 
-    Sub New(ByVal ds As ISHDataSource)
+    Sub New(ByVal ds As TORTERIODataSource)
         MyBase.New()
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()

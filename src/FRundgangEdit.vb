@@ -1,17 +1,17 @@
 Imports System.Windows
-Imports ISH
-Imports ISH.BLL
-Imports ISH.Forms
-Imports ISH.PlugInLib
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.BLL
+Imports TORTERIO.Forms
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.XMLStructure
 
 Public Class FRundgangedit
 
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_RundgangID As Integer
     Private m_status As ModeEnumRundgang
     Private m_UID As Integer
-    Private m_SecPolicyBrandschutzbuch As LROOESecurityPolicy
+    Private m_SecPolicyBrandschutzbuch As DRARALIOSecurityPolicy
     Private m_LiegID As String
     Private m_BrandbuchID As Integer
     Private m_jahr As String
@@ -23,7 +23,7 @@ Public Class FRundgangedit
     Private m_pluginmanager As PlugInManager
     Private m_FormUebung As Form
     Private m_FormEigenkontrolle As Form
-    Sub New(ByVal ds As ISHDataSource, ByVal RundgangID As Integer, ByVal tenum As ModeEnumRundgang, LiegID As String, brandbuchID As Integer, jahr As String, Uebernahme As EnumRundgangMangelUebernahme, MangelVonRundgangID As Integer, pluginManager As PlugInManager)
+    Sub New(ByVal ds As TORTERIODataSource, ByVal RundgangID As Integer, ByVal tenum As ModeEnumRundgang, LiegID As String, brandbuchID As Integer, jahr As String, Uebernahme As EnumRundgangMangelUebernahme, MangelVonRundgangID As Integer, pluginManager As PlugInManager)
 
 
         ' Dieser Aufruf ist für den Designer erforderlich.
@@ -34,7 +34,7 @@ Public Class FRundgangedit
         m_RundgangID = RundgangID
         m_status = tenum
 
-        m_SecPolicyBrandschutzbuch = ISH.LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+        m_SecPolicyBrandschutzbuch = TORTERIO.DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
         m_LiegID = LiegID
         m_BrandbuchID = brandbuchID
         m_jahr = jahr
@@ -45,7 +45,7 @@ Public Class FRundgangedit
 
         Loaddaten()
         cmdSave.Enabled = False
-        m_UID = ISH.LROOESecurityProvider.CurrentUser.ID
+        m_UID = TORTERIO.DRARALIOSecurityProvider.CurrentUser.ID
         AddHandler tbDauerStunden.ValueChanged, AddressOf tbDauerStunden_ValueChanged
         AddHandler NUDDauer.ValueChanged, AddressOf tbDauerStunden_ValueChanged
     End Sub
@@ -86,7 +86,7 @@ Public Class FRundgangedit
             Else
                 lbVorh.Text = ""
                 lbBehoben.Text = ""
-                tbVonWem.Text = ISH.LROOESecurityProvider.CurrentUser.Name
+                tbVonWem.Text = TORTERIO.DRARALIOSecurityProvider.CurrentUser.Name
                 If m_Kunde = SOLVALIX Then
                     cmbArtSolvalix.Text = "Eigenkontrolle"
                 End If
@@ -96,7 +96,7 @@ Public Class FRundgangedit
             cmdSave.Enabled = False
             LoadBerechtigung()
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Laden der Daten", ex)
+            TORTERIO.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Laden der Daten", ex)
         End Try
     End Sub
 
@@ -150,7 +150,7 @@ Public Class FRundgangedit
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Laden der Art", ex)
+            TORTERIO.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Laden der Art", ex)
         End Try
     End Sub
 
@@ -229,7 +229,7 @@ Public Class FRundgangedit
             m_result = DialogResult.OK
         Catch ex As Exception
             MsgBox("Fehler beim Hinzufügen" & ex.Message, MsgBoxStyle.Critical)
-            ISH.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Speichern", ex)
+            TORTERIO.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Speichern", ex)
         End Try
     End Sub
 
@@ -317,7 +317,7 @@ Public Class FRundgangedit
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Mangel hinzufügen", ex)
+            TORTERIO.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Mangel hinzufügen", ex)
 
         End Try
     End Sub
@@ -334,7 +334,7 @@ Public Class FRundgangedit
             m_FormUebung.Controls.Add(uebung)
             m_FormUebung.ShowDialog(Me)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRundgangedit), "Fehler " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRundgangedit), "Fehler " & vbNewLine & ex.Message, ex)
 
         End Try
     End Sub
@@ -351,7 +351,7 @@ Public Class FRundgangedit
             m_FormEigenkontrolle.Controls.Add(EK)
             m_FormEigenkontrolle.ShowDialog(Me)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRundgangedit), "Fehler " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRundgangedit), "Fehler " & vbNewLine & ex.Message, ex)
 
         End Try
     End Sub
@@ -359,14 +359,14 @@ Public Class FRundgangedit
         Try
             m_FormUebung.Close()
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRundgangedit), " " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRundgangedit), " " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub EigenkontrolleEnde()
         Try
             m_FormEigenkontrolle.Close()
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRundgangedit), " " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRundgangedit), " " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
 End Class

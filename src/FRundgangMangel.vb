@@ -8,9 +8,9 @@ Public Class FRundgangMangel
     Private m_RundgangID As Integer
     Private m_dt As DataTable
     Private m_uid As Integer
-    Private m_SecPolicyBrandschutzbuch As LROOESecurityPolicy
-    Private m_SecPolicyBrandschutzbuchExtraBericht As LROOESecurityPolicy
-    Private m_SecPolicyVerantwortlicherPflichtfeld As LROOESecurityPolicy
+    Private m_SecPolicyBrandschutzbuch As DRARALIOSecurityPolicy
+    Private m_SecPolicyBrandschutzbuchExtraBericht As DRARALIOSecurityPolicy
+    Private m_SecPolicyVerantwortlicherPflichtfeld As DRARALIOSecurityPolicy
     ''' <summary>
     ''' This is returned to the caller on close. It becomes OK after an add, a delete or a
     ''' successful save, so the caller can tell that data changed.
@@ -32,11 +32,11 @@ Public Class FRundgangMangel
         m_RundgangID = RundgangID
 
         'Store security policy
-        m_SecPolicyBrandschutzbuch = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
-        m_SecPolicyBrandschutzbuchExtraBericht = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuchExtraReports")
-        m_SecPolicyVerantwortlicherPflichtfeld = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzbuchRundgangMangelPflichtfeld")
+        m_SecPolicyBrandschutzbuch = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+        m_SecPolicyBrandschutzbuchExtraBericht = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuchExtraReports")
+        m_SecPolicyVerantwortlicherPflichtfeld = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzbuchRundgangMangelPflichtfeld")
 
-        m_uid = LROOESecurityProvider.CurrentUser.ID
+        m_uid = DRARALIOSecurityProvider.CurrentUser.ID
         m_RKVID = RKVID
 
         ' Only the columns defined in LoadStruktur appear. Otherwise every field of m_dt, such as
@@ -482,7 +482,7 @@ Public Class FRundgangMangel
 
                     ' A work order is requested at once. Clearing createauftrag only changes the
                     ' displayed row and is not saved.
-                    Call FMBrandschutz.CreateMangelCreatedPMEvent(m_ds, CInt(dv("autoid")), "Brandschutzrundgangmangel", LROOESecurityProvider.CurrentUser.ID)
+                    Call FMBrandschutz.CreateMangelCreatedPMEvent(m_ds, CInt(dv("autoid")), "Brandschutzrundgangmangel", DRARALIOSecurityProvider.CurrentUser.ID)
 
                     System.Windows.Forms.MessageBox.Show("Ein Auftrag zu diesem Mangel wird angelegt.", _
                                                          "Auftrag wird erstellt", _
@@ -501,8 +501,8 @@ Public Class FRundgangMangel
                     Else
                         id = m_RKVID & "-000-" & row.Cells("colAutoID").Value
                     End If
-                    Dim sec As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
-                    Dim fdocs As TORTERIO.BLL.LROOE.FDoc = New TORTERIO.BLL.LROOE.FDoc(m_ds, m_PlugInManager, DOC_CAT, DOC_WID_ITEM_Mangel, id, sec.AllowWrite)
+                    Dim sec As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+                    Dim fdocs As TORTERIO.BLL.DRARALIO.FDoc = New TORTERIO.BLL.DRARALIO.FDoc(m_ds, m_PlugInManager, DOC_CAT, DOC_WID_ITEM_Mangel, id, sec.AllowWrite)
                     fdocs.DocServerPath = DocServerLib.DocServer.SettingDocServerPath
                     fdocs.DocServerVerifyPath = DocServerLib.DocServer.SettingDocServerVerifyPath
                     fdocs.DocServerTimeOut = DocServerLib.DocServer.SettingDocServerTimeOut

@@ -34,7 +34,7 @@ Partial Class FStundenaufwand
         Me.nudAufwand = New System.Windows.Forms.NumericUpDown()
         Me.btnAdd = New System.Windows.Forms.Button()
         Me.Panel1 = New System.Windows.Forms.Panel()
-        Me.dgStundenaufwand = New ISH.ISH_DataGridView()
+        Me.dgStundenaufwand = New TORTERIO.TORTERIO_DataGridView()
         CType(Me.nudAufwand, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.dgStundenaufwand, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -107,7 +107,7 @@ Partial Class FStundenaufwand
         '
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel1.Location = New System.Drawing.Point(5, 39)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(605, 3)
@@ -173,5 +173,5 @@ Partial Class FStundenaufwand
     Friend WithEvents nudAufwand As NumericUpDown
     Friend WithEvents btnAdd As Button
     Friend WithEvents Panel1 As Panel
-    Friend WithEvents dgStundenaufwand As ISH.ISH_DataGridView
+    Friend WithEvents dgStundenaufwand As TORTERIO.TORTERIO_DataGridView
 End Class

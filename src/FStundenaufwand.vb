@@ -1,5 +1,5 @@
-Imports ISH.XMLStructure
-Imports ISH.RKVView.CommonUIControls.Tools
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.RKVView.CommonUIControls.Tools
 
 ''' <summary>
 ''' Dialog for the hours per responsible person and month of one fire-safety book and year. Every
@@ -7,7 +7,7 @@ Imports ISH.RKVView.CommonUIControls.Tools
 ''' </summary>
 Public Class FStundenaufwand
 
-    Dim m_ds As ISHDataSource
+    Dim m_ds As TORTERIODataSource
     Dim m_BrandBuchID As Integer
     Dim m_BrandJahr As String
     Dim m_rkvid As String
@@ -19,7 +19,7 @@ Public Class FStundenaufwand
     ''' <summary>
     ''' The ids are only stored here. Nothing is loaded until the Load event.
     ''' </summary>
-    Public Sub New(ByVal ds As ISHDataSource, ByVal brandbuchid As Integer, ByVal brandjahr As String, ByVal rkvid As String, ByVal objid As String)
+    Public Sub New(ByVal ds As TORTERIODataSource, ByVal brandbuchid As Integer, ByVal brandjahr As String, ByVal rkvid As String, ByVal objid As String)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -47,7 +47,7 @@ Public Class FStundenaufwand
 
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FStundenaufwand), "Fehler beim Laden der Stundenaufwände " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FStundenaufwand), "Fehler beim Laden der Stundenaufwände " & ex.Message, ex)
         End Try
     End Sub
     Private Sub LoadDGStruktur()
@@ -69,7 +69,7 @@ Public Class FStundenaufwand
             For Each dr As DataRow In dt.Rows
                 Dim beauftr As String = dr("PNRRight")
                 ' Resolves the ";"-separated PNR list into display names for the grid column.
-                dr("BeauftragterName") = ISH.BLL.FMPerson.PNRs2Names(m_ds, beauftr, ";")
+                dr("BeauftragterName") = TORTERIO.BLL.FMPerson.PNRs2Names(m_ds, beauftr, ";")
 
             Next
             ' The name fill marks every row Modified. AcceptChanges resets this, so that
@@ -149,7 +149,7 @@ Public Class FStundenaufwand
                 For Each pnr As String In beaufArray
                     If pnr <> "" Then
                         If Not result.ContainsKey(pnr) Then
-                            result.Add(pnr, ISH.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
+                            result.Add(pnr, TORTERIO.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
                         End If
                     End If
                 Next
@@ -158,7 +158,7 @@ Public Class FStundenaufwand
                 For Each pnr As String In vertretArray
                     If pnr <> "" Then
                         If Not result.ContainsKey(pnr) Then
-                            result.Add(pnr, ISH.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
+                            result.Add(pnr, TORTERIO.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
                         End If
                     End If
                 Next
@@ -179,7 +179,7 @@ Public Class FStundenaufwand
                 For Each pnr As String In bsbArray
                     If pnr <> "" Then
                         If Not result.ContainsKey(pnr) Then
-                            result.Add(pnr, ISH.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
+                            result.Add(pnr, TORTERIO.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
                         End If
                     End If
                 Next
@@ -188,7 +188,7 @@ Public Class FStundenaufwand
                 For Each pnr As String In bsbBeaufArray
                     If pnr <> "" Then
                         If Not result.ContainsKey(pnr) Then
-                            result.Add(pnr, ISH.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
+                            result.Add(pnr, TORTERIO.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
                         End If
                     End If
                 Next
@@ -197,7 +197,7 @@ Public Class FStundenaufwand
                 For Each pnr As String In persErinnBeaufArray
                     If pnr <> "" Then
                         If Not result.ContainsKey(pnr) Then
-                            result.Add(pnr, ISH.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
+                            result.Add(pnr, TORTERIO.BLL.FMPerson.PNRs2Names(m_ds, pnr, ";"))
                         End If
                     End If
                 Next
@@ -245,7 +245,7 @@ Public Class FStundenaufwand
                 End If
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FStundenaufwand), "Fehler beim Updaten der Daten " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FStundenaufwand), "Fehler beim Updaten der Daten " & ex.Message, ex)
         End Try
     End Sub
 
@@ -263,7 +263,7 @@ Public Class FStundenaufwand
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FStundenaufwand), "Fehler beim Hinzufügen eines Stundenaufwandes " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FStundenaufwand), "Fehler beim Hinzufügen eines Stundenaufwandes " & ex.Message, ex)
         End Try
         ' Outside the Try, so the grid is reloaded even after a failed insert.
         LoadDGDaten()

@@ -36,7 +36,7 @@ Partial Class FVBEingabe
         Me.lbQuittiert = New System.Windows.Forms.Label()
         Me.chkAbgezeichnet = New System.Windows.Forms.CheckBox()
         Me.lbabgezeichnet = New System.Windows.Forms.Label()
-        Me.dgPersonen = New ISH.ISH_DataGridView()
+        Me.dgPersonen = New TORTERIO.TORTERIO_DataGridView()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.FlowLayoutPanel2 = New System.Windows.Forms.FlowLayoutPanel()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -266,7 +266,7 @@ Partial Class FVBEingabe
         '
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.TableLayoutPanel1.SetColumnSpan(Me.Panel1, 2)
         Me.Panel1.Location = New System.Drawing.Point(3, 183)
         Me.Panel1.Name = "Panel1"
@@ -375,7 +375,7 @@ Partial Class FVBEingabe
 
     End Sub
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents dgPersonen As ISH.ISH_DataGridView
+    Friend WithEvents dgPersonen As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents AddPNR As System.Windows.Forms.Button
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
     Friend WithEvents cmdClose As System.Windows.Forms.Button

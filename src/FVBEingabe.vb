@@ -1,14 +1,14 @@
-Imports ISH
-Imports ISH.BLL
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.BLL
+Imports TORTERIO.XMLStructure
 
 Imports Secure.Interface
 Imports DRARALIOSecure
-Imports ISH.BLL.Persons
+Imports TORTERIO.BLL.Persons
 
 
 Public Class FVBEingabe
-    Dim m_ds As ISHDataSource
+    Dim m_ds As TORTERIODataSource
     Dim m_dt As DataTable
     Dim m_Jahr As String = "" 'übergebenes Jahr
     Dim m_RKVID As String = "" 'aktuelle RKV
@@ -28,7 +28,7 @@ Public Class FVBEingabe
     ''' </summary>
     Public Shared istGesperrt As Boolean = False
 
-    Public Sub New(ByVal ds As ISHDataSource, ByVal jahr As String, ByVal RKVID As String, ByVal DatumRefID As Integer, ByVal pluginManager As PlugInLib.PlugInManager, ByVal SecPol As DRARALIOSecurityPolicy)
+    Public Sub New(ByVal ds As TORTERIODataSource, ByVal jahr As String, ByVal RKVID As String, ByVal DatumRefID As Integer, ByVal pluginManager As PlugInLib.PlugInManager, ByVal SecPol As DRARALIOSecurityPolicy)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -72,7 +72,7 @@ Public Class FVBEingabe
     End Sub
     Private Sub LoadStruktur()
         Try
-            ISH.BLL.FMCommon.AddTextboxColumnToDG(dgPersonen, "colAutoID", "ID", "autoid", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False)
+            TORTERIO.BLL.FMCommon.AddTextboxColumnToDG(dgPersonen, "colAutoID", "ID", "autoid", 10, 50, DataGridViewAutoSizeColumnsMode.None, True, False)
             FMCommon.AddTextboxColumnToDG(dgPersonen, "colVon", "Von", "Von", 50, 80, DataGridViewAutoSizeColumnsMode.None, False, True)
             FMCommon.AddTextboxColumnToDG(dgPersonen, "colBis", "Bis", "Bis", 50, 80, DataGridViewAutoSizeColumnsMode.None, False, True)
             FMCommon.AddTextboxColumnToDG(dgPersonen, "colVon2", "Von", "Von2", 50, 80, DataGridViewAutoSizeColumnsMode.None, False, True)
@@ -295,7 +295,7 @@ Public Class FVBEingabe
             Dim blnChaned As Boolean = False
             For Each row As DataRow In m_dt.Rows
                 If row.RowState = DataRowState.Modified Then
-                    Dim InsertUpdate As New ISH.BLL.InsertUpateManager(m_ds, "T_Brandschutzbuch_VB_Personen")
+                    Dim InsertUpdate As New TORTERIO.BLL.InsertUpateManager(m_ds, "T_Brandschutzbuch_VB_Personen")
 
                     'Von-Spalte
                     InsertUpdate.AddDataParameter("von", row("von").ToString())
@@ -467,14 +467,14 @@ Public Class FVBEingabe
         Try
             Dim myPNR() As String = {"000000-000-000"}
             Dim ReportsPath As String = PlugInLib.PlugInManager.ReportsPath
-            Dim report As ISH.BLL.DRARALIO.FReports = New ISH.BLL.DRARALIO.FReports(ReportsPath,
+            Dim report As TORTERIO.BLL.DRARALIO.FReports = New TORTERIO.BLL.DRARALIO.FReports(ReportsPath,
                                                         "BRANDDirekt", myPNR, m_ds.Connection, "",
                                                         DRARALIOSecure.DRARALIOSecurityProvider.CurrentUser.Name,
-                                                        ISH.BLL.DRARALIO.ReportWindowStyle.FormReplaceControls,
-                                                        ISH.BLL.DRARALIO.EnumReportAusgabe.Preview)
+                                                        TORTERIO.BLL.DRARALIO.ReportWindowStyle.FormReplaceControls,
+                                                        TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Preview)
             ' The report has no person filter. It is restricted to this date through the
             ' @DatumRefID parameter alone.
-            report.Filter = ISH.BLL.DRARALIO.FReports.FilterScope.NoFilter
+            report.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.NoFilter
             report.SQLParameters.Add("@DatumRefID", m_DatumRefID)
             report.SelectedReport = "Veranstaltungsbuch"
             ' This locks the report selection to "Veranstaltungsbuch".

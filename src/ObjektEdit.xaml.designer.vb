@@ -2,9 +2,9 @@ Partial Public Class ucEdit
     Inherits System.Windows.Controls.UserControl
     Implements System.Windows.Markup.IComponentConnector
     
-    Friend WithEvents BrandVerhuetungSelbstWar As Global.ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungSelbstWar As Global.TORTERIO.BLL.ucDateBox
     
-    Friend WithEvents BrandSafe As Global.ISH.BLL.ucDateBox
+    Friend WithEvents BrandSafe As Global.TORTERIO.BLL.ucDateBox
     
     Friend WithEvents txtGebgeschuetzt As System.Windows.Controls.TextBox
     
@@ -32,31 +32,31 @@ Partial Public Class ucEdit
     
     Friend WithEvents txtAnzahlBFS As System.Windows.Controls.TextBox
     
-    Friend WithEvents BrandfallsteuerungPruef As Global.ISH.BLL.ucDateBox
+    Friend WithEvents BrandfallsteuerungPruef As Global.TORTERIO.BLL.ucDateBox
     
-    Friend WithEvents BrandfallsteuerungWar As Global.ISH.BLL.ucDateBox
+    Friend WithEvents BrandfallsteuerungWar As Global.TORTERIO.BLL.ucDateBox
     
     Friend WithEvents Expander13 As System.Windows.Controls.Expander
     
     Friend WithEvents txtAnzahlFBR As System.Windows.Controls.TextBox
     
-    Friend WithEvents FestBRSRauchPruef As Global.ISH.BLL.ucDateBox
+    Friend WithEvents FestBRSRauchPruef As Global.TORTERIO.BLL.ucDateBox
     
     Friend WithEvents Expander14 As System.Windows.Controls.Expander
     
     Friend WithEvents txtAnzahlBRV As System.Windows.Controls.TextBox
     
-    Friend WithEvents BrandrauchverduennungPruef As Global.ISH.BLL.ucDateBox
+    Friend WithEvents BrandrauchverduennungPruef As Global.TORTERIO.BLL.ucDateBox
     
-    Friend WithEvents BrandrauchverduennungWar As Global.ISH.BLL.ucDateBox
+    Friend WithEvents BrandrauchverduennungWar As Global.TORTERIO.BLL.ucDateBox
     
     Friend WithEvents Expander15 As System.Windows.Controls.Expander
     
     Friend WithEvents txtAnzahlRAA As System.Windows.Controls.TextBox
     
-    Friend WithEvents RauchableitungsanlagePruef As Global.ISH.BLL.ucDateBox
+    Friend WithEvents RauchableitungsanlagePruef As Global.TORTERIO.BLL.ucDateBox
     
-    Friend WithEvents RauchableitungsanlageWar As Global.ISH.BLL.ucDateBox
+    Friend WithEvents RauchableitungsanlageWar As Global.TORTERIO.BLL.ucDateBox
     
     Friend WithEvents Expander16 As System.Windows.Controls.Expander
     
@@ -68,9 +68,9 @@ Partial Public Class ucEdit
     
     Friend WithEvents lbDokumenteObjektfunkanlage As System.Windows.Documents.Run
     
-    Friend WithEvents ObjektfunkanlagePruef As Global.ISH.BLL.ucDateBox
+    Friend WithEvents ObjektfunkanlagePruef As Global.TORTERIO.BLL.ucDateBox
     
-    Friend WithEvents ObjektfunkanlageWar As Global.ISH.BLL.ucDateBox
+    Friend WithEvents ObjektfunkanlageWar As Global.TORTERIO.BLL.ucDateBox
     
     Friend WithEvents Expander11 As System.Windows.Controls.Expander
     
@@ -86,7 +86,7 @@ Partial Public Class ucEdit
     
     Friend WithEvents chkBK_elektrisch As System.Windows.Controls.CheckBox
     
-    Friend WithEvents BrandschutzklappeWar As Global.ISH.BLL.ucDateBox
+    Friend WithEvents BrandschutzklappeWar As Global.TORTERIO.BLL.ucDateBox
     
     Friend WithEvents Expander1 As System.Windows.Controls.Expander
     
@@ -108,7 +108,7 @@ Partial Public Class ucEdit
     
     Friend WithEvents txtrisikoort As System.Windows.Controls.TextBox
     
-    Friend WithEvents Feuerloescher As Global.ISH.BLL.ucDateBox
+    Friend WithEvents Feuerloescher As Global.TORTERIO.BLL.ucDateBox
     
     Friend WithEvents Label1 As System.Windows.Controls.Label
     

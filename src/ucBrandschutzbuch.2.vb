@@ -1,8 +1,8 @@
-Imports ISH
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
 
-Imports ISH.BLL
-Imports ISH.PlugInLib
+Imports TORTERIO.BLL
+Imports TORTERIO.PlugInLib
 
 Imports System.Collections.Generic
 
@@ -46,7 +46,7 @@ Partial Public Class ucBrandschutzbuch
 #End Region
 
 #Region "constructor"
-	Public Sub New(ByVal ds As ISHDataSource, ByVal pluginmanager As PlugInManager, ByVal BrandAutoId As Integer, ByVal liegid As String, ByVal objId As String)
+	Public Sub New(ByVal ds As TORTERIODataSource, ByVal pluginmanager As PlugInManager, ByVal BrandAutoId As Integer, ByVal liegid As String, ByVal objId As String)
 
 		m_ds = ds
 		m_brandAutoID = BrandAutoId
@@ -81,9 +81,9 @@ Partial Public Class ucBrandschutzbuch
 		' would also be added.
 		dgBrandbuch.AutoGenerateColumns = False
 
-		m_SecPolicyBrandschutzbuch = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
-		m_SecPolicyVorgesetzter = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuchVorgesetzter")
-		m_SecPolicyBrandschutzbuchDefinitionBearbeiten = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuchDefBearbeiten")
+		m_SecPolicyBrandschutzbuch = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+		m_SecPolicyVorgesetzter = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuchVorgesetzter")
+		m_SecPolicyBrandschutzbuchDefinitionBearbeiten = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuchDefBearbeiten")
 	End Sub
 
 #End Region
@@ -282,7 +282,7 @@ Partial Public Class ucBrandschutzbuch
 	Private Sub LoadDic()
 		Try
 
-			Dim sqlselect As String = "select * from t_brandschutzbuch where rkv_id = 'LROOE_DEF'"
+			Dim sqlselect As String = "select * from t_brandschutzbuch where rkv_id = 'DRARALIO_DEF'"
 			Dim ds As DataTable = m_ds.RunQuery(sqlselect)
 
 			For Each row As DataRow In ds.Rows

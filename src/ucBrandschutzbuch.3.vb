@@ -138,12 +138,12 @@ Partial Public Class ucBrandschutzbuch
                             Change = False
                             Delete = False
                         End If
-                        Dim objdocSecPolicy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend("Brandschutz", m_RKVID)
-                        Dim docSecPolicy = LROOESecurityProvider.GetInheritedSecPolicy("Brandschutz")
+                        Dim objdocSecPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend("Brandschutz", m_RKVID)
+                        Dim docSecPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("Brandschutz")
 
                         ' Each document-server setting falls back to the given default when the
                         ' property is not set.
-                        Dim frm = New TORTERIO.BLL.LROOE.FDoc(m_ds, m_pluginmanager, m_DocCatID, TORTERIO.BLL.LROOE.calvotoModuls.calvotoBrandschutz, m_RKVID & "-" & m_ObjID, (objdocSecPolicy.AllowWrite Or docSecPolicy.AllowWrite)) With {
+                        Dim frm = New TORTERIO.BLL.DRARALIO.FDoc(m_ds, m_pluginmanager, m_DocCatID, TORTERIO.BLL.DRARALIO.calvotoModuls.calvotoBrandschutz, m_RKVID & "-" & m_ObjID, (objdocSecPolicy.AllowWrite Or docSecPolicy.AllowWrite)) With {
                             .DocServerPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente"),
                             .DocServerVerifyPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify"),
                             .DocServerTimeOut = TORTERIO.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120),

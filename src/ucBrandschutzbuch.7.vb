@@ -1,9 +1,9 @@
-Imports ISH
-Imports ISH.BLL
-Imports ISH.PlugInLib
-Imports ISH.BLL.LROOE
-Imports ISH.Resources.ResourceManager
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.BLL
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.BLL.DRARALIO
+Imports TORTERIO.Resources.ResourceManager
+Imports TORTERIO.XMLStructure
 
 Partial Public Class ucBrandschutzbuch
     Inherits System.Windows.Forms.UserControl
@@ -15,8 +15,8 @@ Partial Public Class ucBrandschutzbuch
             Dim paramInnen As String() = {"000000-000-000"}
             Dim reppath As String = PlugInManager.ReportsPath
 
-            Dim r As New FReports(reppath, "BRANDB", paramInnen, m_ds.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.DO_PREVIEW)
-            r.Filter = ISH.BLL.LROOE.FReports.FilterScope.RKVID
+            Dim r As New FReports(reppath, "BRANDB", paramInnen, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.DO_PREVIEW)
+            r.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.RKVID
 
             r.SQLParameters.Add("@selrkvids", m_RKVID)
             r.SQLParameters.Add("@brandbuchid", m_BrandbuchId)
@@ -114,8 +114,8 @@ Partial Public Class ucBrandschutzbuch
             Dim paramInnen As String() = {"000000-000-000"}
             Dim reppath As String = PlugInManager.ReportsPath
 
-            Dim r As New FReports(reppath, "BRANDB", paramInnen, m_ds.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.DO_PREVIEW)
-            r.Filter = ISH.BLL.LROOE.FReports.FilterScope.RKVID
+            Dim r As New FReports(reppath, "BRANDB", paramInnen, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.DO_PREVIEW)
+            r.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.RKVID
 
             ' This report receives only the ID. Year and log book are not passed.
             r.SQLParameters.Add("@id", m_RKVID)
@@ -165,7 +165,7 @@ Partial Public Class ucBrandschutzbuch
     ''' "Brandschutzbuch &lt;Jahr&gt; / &lt;that text&gt;". If a lookup throws, both shared values
     ''' keep their previous contents.
     ''' </summary>
-    Public Shared Sub LoadUeberschrift(ds As ISHDataSource, LiegID As String, ObjID As String, Jahr As String)
+    Public Shared Sub LoadUeberschrift(ds As TORTERIODataSource, LiegID As String, ObjID As String, Jahr As String)
         Try
             BSBAdresse = BLL.FMLiegenschaftsLayer.GetLiegDaten(ds, LiegID, False, False) + ";  Objekt(" + ObjID + "): " _
             + BLL.FMObjektLayer.GetObjektDaten(ds, LiegID + "-" + ObjID.ToString(), False)
@@ -177,7 +177,7 @@ Partial Public Class ucBrandschutzbuch
 
     Private Sub cmnuVerantwortlicher_Click(sender As Object, e As EventArgs) Handles cmnuVerantwortlicher.Click
         ' The lookup list is opened with the current user's ID and shown modally.
-        Dim frmLookup As Form = New ISH.BLL.FLookup(m_ds, "Brandschutz", "Rundgangmangel", "Behebungsverantwortlicher", LROOESecurityProvider.CurrentUser.ID, "value_str")
+        Dim frmLookup As Form = New TORTERIO.BLL.FLookup(m_ds, "Brandschutz", "Rundgangmangel", "Behebungsverantwortlicher", DRARALIOSecurityProvider.CurrentUser.ID, "value_str")
         frmLookup.StartPosition = FormStartPosition.CenterParent
         frmLookup.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
         frmLookup.ShowDialog()
@@ -188,8 +188,8 @@ Partial Public Class ucBrandschutzbuch
             Dim paramInnen As String() = {"000000-000-000"}
             Dim reppath As String = PlugInManager.ReportsPath
 
-            Dim r As New FReports(reppath, "BRANDB", paramInnen, m_ds.Connection, "", LROOESecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.DO_PREVIEW)
-            r.Filter = ISH.BLL.LROOE.FReports.FilterScope.RKVID
+            Dim r As New FReports(reppath, "BRANDB", paramInnen, m_ds.Connection, "", DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.Normal, EnumReportAusgabe.DO_PREVIEW)
+            r.Filter = TORTERIO.BLL.DRARALIO.FReports.FilterScope.RKVID
 
             ' Substring throws when m_RKVID is shorter than 6 characters. The Catch below reports
             ' it as a report error.

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Windows
-Imports ISH.BLL
+Imports TORTERIO.BLL
 
 Partial Public Class ucEdit
     Inherits System.Windows.Controls.UserControl
@@ -8,13 +8,13 @@ Partial Public Class ucEdit
 #Region "Member Declaration"
 
 
-    Dim m_DateBoxes As New List(Of ISH.BLL.ucDateBox)
+    Dim m_DateBoxes As New List(Of TORTERIO.BLL.ucDateBox)
     Dim m_spanne_dic As New Dictionary(Of Integer, String)
     ''' <summary>
     ''' Fills m_DateBoxes before LoadDaten runs, because LoadDaten walks that list. Any exception in
     ''' here, including from the rights check, skips LoadDaten entirely.
     ''' </summary>
-    Public Sub New(ByVal AutoID As String, ByVal DataSource As ISH.XMLStructure.ISHDataSource, ByVal PlugInManager As ISH.PlugInLib.PlugInManager, ByVal Status As String, LiegID As String, ObjID As String)
+    Public Sub New(ByVal AutoID As String, ByVal DataSource As TORTERIO.XMLStructure.TORTERIODataSource, ByVal PlugInManager As TORTERIO.PlugInLib.PlugInManager, ByVal Status As String, LiegID As String, ObjID As String)
         Try
 
             InitializeComponent()
@@ -25,8 +25,8 @@ Partial Public Class ucEdit
             m_ObjID = ObjID
             m_AutoID = AutoID
             m_PluginManager = PlugInManager
-            Dim basePolicy As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicy(Me.ProvidedName)
-            Dim LROOESEcPolicy As LROOESecurityPolicy = LROOESecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, LiegID)
+            Dim basePolicy As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy(Me.ProvidedName)
+            Dim LROOESEcPolicy As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicyProjectDependend(ProvidedName, LiegID)
             ' Controls are hidden only when both checks deny writing. A project-dependent write
             ' right alone keeps editing on, even if the base policy denies it or has a group level
             ' above 100.
@@ -58,18 +58,18 @@ Partial Public Class ucEdit
             Dim termine_command As String = $"select * from t_fm_termine where bereich='Brandschutz' and zuid={m_AutoID.ToString}"
             m_DataSource.RunQuery(termine_command)
 
-            For Each dbox As ISH.BLL.ucDateBox In m_DateBoxes
+            For Each dbox As TORTERIO.BLL.ucDateBox In m_DateBoxes
                 dbox.IdNum = brDT.Rows(0)("auto_ID")
                 ' Example: LIEGID "A10" with Objekt_ID "002" gives the IdText "A10-002".
                 dbox.IdText = brDT.Rows(0)("LIEGID") & "-" & brDT.Rows(0)("Objekt_ID")
 
-                Dim _terminlayer_value As ISH.BLL.PM.Parameters.Termin = ISH.BLL.FMTerminLayer.LoadDateValues(m_DataSource, dbox.Bereich, dbox.Name, dbox.IdNum, dbox.IdText)
+                Dim _terminlayer_value As TORTERIO.BLL.PM.Parameters.Termin = TORTERIO.BLL.FMTerminLayer.LoadDateValues(m_DataSource, dbox.Bereich, dbox.Name, dbox.IdNum, dbox.IdText)
                 If _terminlayer_value IsNot Nothing Then
                     ' An empty date string leaves that box property as it was and does not clear
                     ' it.
-                    If _terminlayer_value.Datum1 <> String.Empty Then dbox.LastCheck = ISH.BLL.FMTerminLayer.FromX14Date(_terminlayer_value.Datum1).Value
-                    If _terminlayer_value.ErledigungsDT <> String.Empty Then dbox.NextCheck = ISH.BLL.FMTerminLayer.FromX14Date(_terminlayer_value.ErledigungsDT).Value
-                    If _terminlayer_value.ErinnerungsDT <> String.Empty Then dbox.DateRemind = ISH.BLL.FMTerminLayer.FromX14Date(_terminlayer_value.ErinnerungsDT).Value
+                    If _terminlayer_value.Datum1 <> String.Empty Then dbox.LastCheck = TORTERIO.BLL.FMTerminLayer.FromX14Date(_terminlayer_value.Datum1).Value
+                    If _terminlayer_value.ErledigungsDT <> String.Empty Then dbox.NextCheck = TORTERIO.BLL.FMTerminLayer.FromX14Date(_terminlayer_value.ErledigungsDT).Value
+                    If _terminlayer_value.ErinnerungsDT <> String.Empty Then dbox.DateRemind = TORTERIO.BLL.FMTerminLayer.FromX14Date(_terminlayer_value.ErinnerungsDT).Value
                     dbox.Intervall = _terminlayer_value.Intervall1
                     dbox.InterUnit = _terminlayer_value.Einheit1
                     ' This is switched on only after the loaded values are assigned. Boxes with no
@@ -148,7 +148,7 @@ Partial Public Class ucEdit
                 End If
             Next
 
-            Dim res = ISH.BLL.Localization.ISHResourceManager.SR
+            Dim res = TORTERIO.BLL.Localization.TORTERIOResourceManager.SR
             lbBSBgesAuftrag.Content = res.GetResource(LocalizationEnum.lbBSBgesAuftrag)
             lbBrandschutzbeauftragter.Content = res.GetResource(LocalizationEnum.lbBrandschutzbeauftragter)
             lbBSBStellvertreter.Content = res.GetResource(LocalizationEnum.lbBSBStellvertreter)

@@ -1,10 +1,10 @@
 Imports CommonUIControls
 Imports Microsoft.Win32
-Imports ISH.BLL
+Imports TORTERIO.BLL
 Imports System.Windows.Controls
 Imports System.Windows
 Imports System.Windows.Documents
-Imports ISHObjectLibrary
+Imports TORTERIOObjectLibrary
 Partial Public Class ucEdit
     Inherits System.Windows.Controls.UserControl
     Implements System.Windows.Markup.IComponentConnector

@@ -1,6 +1,6 @@
 Imports System.Windows.Controls
 
-Imports ISH.BLL
+Imports TORTERIO.BLL
 
 Partial Public Class ucEdit
     Inherits System.Windows.Controls.UserControl
@@ -36,7 +36,7 @@ Partial Public Class ucEdit
             ' declared type must change with it. The same holds for every branch in this method. A
             ' target of Nothing would store Nothing without an error, and the failure would only
             ' show later when the field is used.
-            Me.ErrWpf = CType(target, ISH.Wpf.Common.ErrorProvider)
+            Me.ErrWpf = CType(target, TORTERIO.Wpf.Common.ErrorProvider)
             Return
         End If
         If (connectionId = 2) Then
@@ -272,7 +272,7 @@ Partial Public Class ucEdit
             ' inspection-date field in this method casts to that type. So each date element in the
             ' XAML must be a ucDateBox or a type derived from it, or the cast fails when the
             ' screen loads.
-            Me.elAnlagePruef = CType(target, ISH.BLL.ucDateBox)
+            Me.elAnlagePruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 43) Then
@@ -317,12 +317,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 51) Then
 
-            Me.elAnlageFluchtweg = CType(target, ISH.BLL.ucDateBox)
+            Me.elAnlageFluchtweg = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 52) Then
 
-            Me.elAnlageFluchtwegRev = CType(target, ISH.BLL.ucDateBox)
+            Me.elAnlageFluchtwegRev = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 53) Then
@@ -342,17 +342,17 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 56) Then
 
-            Me.elAnlageNotbeleuchtungPr = CType(target, ISH.BLL.ucDateBox)
+            Me.elAnlageNotbeleuchtungPr = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 57) Then
 
-            Me.elAnlageNotbeleuchtungRev = CType(target, ISH.BLL.ucDateBox)
+            Me.elAnlageNotbeleuchtungRev = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 58) Then
 
-            Me.DokBauBrand = CType(target, ISH.BLL.ucDateBox)
+            Me.DokBauBrand = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 59) Then
@@ -397,7 +397,7 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 67) Then
 
-            Me.BlitzschutzPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.BlitzschutzPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 68) Then
@@ -527,17 +527,17 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 93) Then
 
-            Me.BrandVerhuetungSelbstPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungSelbstPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 94) Then
 
-            Me.BrandVerhuetungSelbstWar = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungSelbstWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 95) Then
 
-            Me.BrandSafe = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandSafe = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 96) Then
@@ -607,12 +607,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 109) Then
 
-            Me.BrandfallsteuerungPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandfallsteuerungPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 110) Then
 
-            Me.BrandfallsteuerungWar = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandfallsteuerungWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 111) Then
@@ -627,7 +627,7 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 113) Then
 
-            Me.FestBRSRauchPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.FestBRSRauchPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 114) Then
@@ -642,12 +642,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 116) Then
 
-            Me.BrandrauchverduennungPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandrauchverduennungPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 117) Then
 
-            Me.BrandrauchverduennungWar = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandrauchverduennungWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 118) Then
@@ -662,12 +662,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 120) Then
 
-            Me.RauchableitungsanlagePruef = CType(target, ISH.BLL.ucDateBox)
+            Me.RauchableitungsanlagePruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 121) Then
 
-            Me.RauchableitungsanlageWar = CType(target, ISH.BLL.ucDateBox)
+            Me.RauchableitungsanlageWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 122) Then
@@ -697,12 +697,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 127) Then
 
-            Me.ObjektfunkanlagePruef = CType(target, ISH.BLL.ucDateBox)
+            Me.ObjektfunkanlagePruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 128) Then
 
-            Me.ObjektfunkanlageWar = CType(target, ISH.BLL.ucDateBox)
+            Me.ObjektfunkanlageWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 129) Then
@@ -742,7 +742,7 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 136) Then
 
-            Me.BrandschutzklappeWar = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandschutzklappeWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 137) Then
@@ -797,7 +797,7 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 147) Then
 
-            Me.Feuerloescher = CType(target, ISH.BLL.ucDateBox)
+            Me.Feuerloescher = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 148) Then
@@ -900,7 +900,7 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 167) Then
 
-            Me.BrandVerhuetungLtgPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungLtgPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 168) Then
@@ -909,22 +909,22 @@ Partial Public Class ucEdit
             ' separate fields with separate ids. The same holds for the Wandhydrant boxes at ids
             ' 179 to 182. Nothing in this method links their values, so any relation between the
             ' dates lies outside Connect.
-            Me.BrandVerhuetungLtgPruef2Jahre = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungLtgPruef2Jahre = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 169) Then
 
-            Me.BrandVerhuetungLtgPruef4Jahre = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungLtgPruef4Jahre = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 170) Then
 
-            Me.BrandVerhuetungLtgPruef5Jahre = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungLtgPruef5Jahre = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 171) Then
 
-            Me.BrandVerhuetungLtgWar = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungLtgWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 172) Then
@@ -964,27 +964,27 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 179) Then
 
-            Me.WandhydrantPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.WandhydrantPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 180) Then
 
-            Me.WandhydrantPruef2Jahre = CType(target, ISH.BLL.ucDateBox)
+            Me.WandhydrantPruef2Jahre = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 181) Then
 
-            Me.WandhydrantPruef4Jahre = CType(target, ISH.BLL.ucDateBox)
+            Me.WandhydrantPruef4Jahre = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 182) Then
 
-            Me.WandhydrantPruef5Jahre = CType(target, ISH.BLL.ucDateBox)
+            Me.WandhydrantPruef5Jahre = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 183) Then
 
-            Me.WandhydrantWar = CType(target, ISH.BLL.ucDateBox)
+            Me.WandhydrantWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 184) Then
@@ -1039,12 +1039,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 194) Then
 
-            Me.BrandVerhuetungSprinklerPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungSprinklerPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 195) Then
 
-            Me.BrandVerhuetungSprinklerWar = CType(target, ISH.BLL.ucDateBox)
+            Me.BrandVerhuetungSprinklerWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 196) Then
@@ -1089,12 +1089,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 204) Then
 
-            Me.DruckbelueftungPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.DruckbelueftungPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 205) Then
 
-            Me.DruckbelueftungWar = CType(target, ISH.BLL.ucDateBox)
+            Me.DruckbelueftungWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 206) Then
@@ -1144,12 +1144,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 215) Then
 
-            Me.GasloeschanlagePruef = CType(target, ISH.BLL.ucDateBox)
+            Me.GasloeschanlagePruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 216) Then
 
-            Me.GasloeschanlageWar = CType(target, ISH.BLL.ucDateBox)
+            Me.GasloeschanlageWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 217) Then
@@ -1219,12 +1219,12 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 230) Then
 
-            Me.RauchWaermeAnlagePruef = CType(target, ISH.BLL.ucDateBox)
+            Me.RauchWaermeAnlagePruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 231) Then
 
-            Me.RauchWaermeAnlageWar = CType(target, ISH.BLL.ucDateBox)
+            Me.RauchWaermeAnlageWar = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 232) Then
@@ -1267,7 +1267,7 @@ Partial Public Class ucEdit
             ' TBPruef here and TFPruef at id 247 are ucDateBox controls, even though their
             ' prefixes look like the TextBox prefix tb. Code that treats them as TextBox would
             ' fail the cast.
-            Me.TBPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.TBPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 240) Then
@@ -1307,17 +1307,17 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 247) Then
 
-            Me.TFPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.TFPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 248) Then
 
-            Me.BREPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.BREPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 249) Then
 
-            Me.BRERevision = CType(target, ISH.BLL.ucDateBox)
+            Me.BRERevision = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 250) Then
@@ -1377,7 +1377,7 @@ Partial Public Class ucEdit
         End If
         If (connectionId = 261) Then
 
-            Me.STERPruef = CType(target, ISH.BLL.ucDateBox)
+            Me.STERPruef = CType(target, TORTERIO.BLL.ucDateBox)
             Return
         End If
         If (connectionId = 262) Then

@@ -2,13 +2,13 @@ Option Explicit On
 
 Imports GarlaRen.Controls
 Imports GarlaRen.Quellen
-Imports ISH.BLL
-Imports ISH.XMLStructure
-Imports ISH.PlugInLib
+Imports TORTERIO.BLL
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.PlugInLib
 Imports GarlaRen.Masken_Daten
-Imports ISH.Objects
-Imports ISH.Wpf.Common
-Imports ISH.Consts
+Imports TORTERIO.Objects
+Imports TORTERIO.Wpf.Common
+Imports TORTERIO.Consts
 Imports System.Windows
 Imports System.Windows.Controls
 
@@ -45,8 +45,8 @@ Partial Public Class ucEdit
     ''' Nothing in these declarations assigns a value, so the reference and string fields start as
     ''' Nothing and m_AutoID as 0.
     ''' </summary>
-    Private m_DataSource As ISHDataSource
-    Private m_SecPolicy As LROOESecurityPolicy
+    Private m_DataSource As TORTERIODataSource
+    Private m_SecPolicy As DRARALIOSecurityPolicy
     Private m_PluginManager As PlugInManager
     Private m_AutoID As Integer
     ''' <summary>
@@ -101,7 +101,7 @@ Partial Public Class ucEdit
 
     Friend WithEvents cmdPersErinnerung As System.Windows.Controls.Image
 
-    Friend WithEvents elAnlagePruef As ISH.BLL.ucDateBox
+    Friend WithEvents elAnlagePruef As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents DocFluchtweg As System.Windows.Controls.TextBlock
 
@@ -119,9 +119,9 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkFluchtwegSelbstProtokoll As System.Windows.Controls.CheckBox
 
-    Friend WithEvents elAnlageFluchtweg As ISH.BLL.ucDateBox
+    Friend WithEvents elAnlageFluchtweg As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents elAnlageFluchtwegRev As ISH.BLL.ucDateBox
+    Friend WithEvents elAnlageFluchtwegRev As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents DocNotbeleuchtung As System.Windows.Controls.TextBlock
 
@@ -129,11 +129,11 @@ Partial Public Class ucEdit
 
     Friend WithEvents lbDokumenteNotbeleuchtung As System.Windows.Documents.Run
 
-    Friend WithEvents elAnlageNotbeleuchtungPr As ISH.BLL.ucDateBox
+    Friend WithEvents elAnlageNotbeleuchtungPr As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents elAnlageNotbeleuchtungRev As ISH.BLL.ucDateBox
+    Friend WithEvents elAnlageNotbeleuchtungRev As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents DokBauBrand As ISH.BLL.ucDateBox
+    Friend WithEvents DokBauBrand As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents txtBskurzebeschr As System.Windows.Controls.TextBox
 
@@ -159,7 +159,7 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkBlitzschutz As System.Windows.Controls.CheckBox
 
-    Friend WithEvents BlitzschutzPruef As ISH.BLL.ucDateBox
+    Friend WithEvents BlitzschutzPruef As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents chkbrandodgefaehr As System.Windows.Controls.CheckBox
 
@@ -211,7 +211,7 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkselbsttbma As System.Windows.Controls.CheckBox
 
-    Friend WithEvents BrandVerhuetungSelbstPruef As ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungSelbstPruef As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents tbLT_EntnahmestellePro As System.Windows.Controls.TextBox
 
@@ -223,15 +223,15 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkLT_VertraglicheBindung As System.Windows.Controls.CheckBox
 
-    Friend WithEvents BrandVerhuetungLtgPruef As ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungLtgPruef As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents BrandVerhuetungLtgPruef2Jahre As ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungLtgPruef2Jahre As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents BrandVerhuetungLtgPruef4Jahre As ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungLtgPruef4Jahre As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents BrandVerhuetungLtgPruef5Jahre As ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungLtgPruef5Jahre As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents BrandVerhuetungLtgWar As ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungLtgWar As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents tbWand_HydrantAnzahl As System.Windows.Controls.TextBox
 
@@ -247,15 +247,15 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkWand_VertraglicheBindung As System.Windows.Controls.CheckBox
 
-    Friend WithEvents WandhydrantPruef As ISH.BLL.ucDateBox
+    Friend WithEvents WandhydrantPruef As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents WandhydrantPruef2Jahre As ISH.BLL.ucDateBox
+    Friend WithEvents WandhydrantPruef2Jahre As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents WandhydrantPruef4Jahre As ISH.BLL.ucDateBox
+    Friend WithEvents WandhydrantPruef4Jahre As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents WandhydrantPruef5Jahre As ISH.BLL.ucDateBox
+    Friend WithEvents WandhydrantPruef5Jahre As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents WandhydrantWar As ISH.BLL.ucDateBox
+    Friend WithEvents WandhydrantWar As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents tbSpa_Anzahl As System.Windows.Controls.TextBox
 
@@ -277,9 +277,9 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkSpa_VertraglicheBindung As System.Windows.Controls.CheckBox
 
-    Friend WithEvents BrandVerhuetungSprinklerPruef As ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungSprinklerPruef As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents BrandVerhuetungSprinklerWar As ISH.BLL.ucDateBox
+    Friend WithEvents BrandVerhuetungSprinklerWar As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents chkCO2loesch As System.Windows.Controls.CheckBox
 
@@ -297,9 +297,9 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkDB_VertraglicheBindung As System.Windows.Controls.CheckBox
 
-    Friend WithEvents DruckbelueftungPruef As ISH.BLL.ucDateBox
+    Friend WithEvents DruckbelueftungPruef As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents DruckbelueftungWar As ISH.BLL.ucDateBox
+    Friend WithEvents DruckbelueftungWar As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents tbGA_Anzahl As System.Windows.Controls.TextBox
 
@@ -319,9 +319,9 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkGA_VertraglicheBindung As System.Windows.Controls.CheckBox
 
-    Friend WithEvents GasloeschanlagePruef As ISH.BLL.ucDateBox
+    Friend WithEvents GasloeschanlagePruef As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents GasloeschanlageWar As ISH.BLL.ucDateBox
+    Friend WithEvents GasloeschanlageWar As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents tbRWA_Anzahl As System.Windows.Controls.TextBox
 
@@ -349,9 +349,9 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkRWA_VertraglicheBindung As System.Windows.Controls.CheckBox
 
-    Friend WithEvents RauchWaermeAnlagePruef As ISH.BLL.ucDateBox
+    Friend WithEvents RauchWaermeAnlagePruef As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents RauchWaermeAnlageWar As ISH.BLL.ucDateBox
+    Friend WithEvents RauchWaermeAnlageWar As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents tbBTAnzahl As System.Windows.Controls.TextBox
 
@@ -367,7 +367,7 @@ Partial Public Class ucEdit
 
     Friend WithEvents tbBTDurchschnittlicheKosten As System.Windows.Controls.TextBox
 
-    Friend WithEvents TBPruef As ISH.BLL.ucDateBox
+    Friend WithEvents TBPruef As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents tbFTAnzahl As System.Windows.Controls.TextBox
 
@@ -383,11 +383,11 @@ Partial Public Class ucEdit
 
     Friend WithEvents tbFTDurchschnittlicheKosten As System.Windows.Controls.TextBox
 
-    Friend WithEvents TFPruef As ISH.BLL.ucDateBox
+    Friend WithEvents TFPruef As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents BREPruef As ISH.BLL.ucDateBox
+    Friend WithEvents BREPruef As TORTERIO.BLL.ucDateBox
 
-    Friend WithEvents BRERevision As ISH.BLL.ucDateBox
+    Friend WithEvents BRERevision As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents chkBRENatuerlicheRauch As System.Windows.Controls.CheckBox
 
@@ -411,7 +411,7 @@ Partial Public Class ucEdit
 
     Friend WithEvents chkBREVertraglicheBindung As System.Windows.Controls.CheckBox
 
-    Friend WithEvents STERPruef As ISH.BLL.ucDateBox
+    Friend WithEvents STERPruef As TORTERIO.BLL.ucDateBox
 
     Friend WithEvents tbSTERAnzahl As System.Windows.Controls.TextBox
 

@@ -1,4 +1,4 @@
-Imports ISH.RKVView.CommonUIControls.Tools
+Imports TORTERIO.RKVView.CommonUIControls.Tools
 
 Partial Public Class ucFreigabeschein
     Inherits UserControl
@@ -358,7 +358,7 @@ Partial Public Class ucFreigabeschein
                     tbFreigabeName.Tag = dr("FreigabeName").ToString()
                     ' The phone number is looked up from the person number held in the release
                     ' name's Tag.
-                    tbTelefonnummer.Text = ISH.BLL.FMPerson.SelectKlappeFromPNR(m_ds, tbFreigabeName.Tag, True)
+                    tbTelefonnummer.Text = TORTERIO.BLL.FMPerson.SelectKlappeFromPNR(m_ds, tbFreigabeName.Tag, True)
 
 
                     'Startdatum

@@ -1,12 +1,12 @@
 Imports Secure.Interface
 Imports System.ComponentModel
-Imports ISH
-Imports ISH.BLL
-Imports ISH.BLL.Persons
-Imports ISH.XMLStructure
-Imports ISH.PlugInLib
+Imports TORTERIO
+Imports TORTERIO.BLL
+Imports TORTERIO.BLL.Persons
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.PlugInLib
 
-Imports ISH.ISH_Localization
+Imports TORTERIO.TORTERIO_Localization
 Imports System.Data
 
 Partial Public Class ucFreigabeschein
@@ -66,7 +66,7 @@ Partial Public Class ucFreigabeschein
         OpenPersSelection(tbFreigabeName, 1)
         ' The phone number is read from the Tag after the dialog, so a cancelled selection reloads
         ' it for the previous person.
-        tbTelefonnummer.Text = ISH.BLL.FMPerson.SelectKlappeFromPNR(m_ds, tbFreigabeName.Tag, True)
+        tbTelefonnummer.Text = TORTERIO.BLL.FMPerson.SelectKlappeFromPNR(m_ds, tbFreigabeName.Tag, True)
     End Sub
 
     Private Sub bBrandrisikoName_Click(sender As Object, e As EventArgs) Handles bBrandrisikoName.Click
@@ -115,7 +115,7 @@ Partial Public Class ucFreigabeschein
                     If dtNachkontrolle.Rows.Count > 0 Then
                         m_dt = dtNachkontrolle
                         dgNachkontrolle.DataSource = m_dt
-                        ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgNachkontrolle, m_dt)
+                        TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgNachkontrolle, m_dt)
                     End If
                     MsgBox("Das Löschen war erfolgreich", MsgBoxStyle.Information)
                 End If
@@ -264,7 +264,7 @@ Partial Public Class ucFreigabeschein
                 If dtNachkontrolle.Rows.Count > 0 Then
                     m_dt = dtNachkontrolle
                     dgNachkontrolle.DataSource = m_dt
-                    ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgNachkontrolle, m_dt)
+                    TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgNachkontrolle, m_dt)
                 End If
 
             Else
@@ -354,7 +354,7 @@ Partial Public Class ucFreigabeschein
                     If dtMassnahmen.Rows.Count > 0 Then
                         m_dtMassnahmen = dtMassnahmen
                         dgMassnahmen.DataSource = m_dtMassnahmen
-                        ISH.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgMassnahmen, m_dtMassnahmen)
+                        TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgMassnahmen, m_dtMassnahmen)
                     End If
                     bSpeichern.Enabled = True
                 End If
@@ -437,7 +437,7 @@ Partial Public Class ucFreigabeschein
     Private Sub lbAddDoc_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lbAddDoc.LinkClicked
         ' The document key joins the reference and the id, e.g. reference 5 and id 12 give
         ' "Freigabeschein-5-12". With no id yet, the key ends in "-".
-        Dim Doc As New ISH.BLL.LROOE.FDoc(m_ds, m_PluginManager, 1460, 25, "Freigabeschein-" & m_FreigabescheinReference & "-" & m_FreigabescheinId, True) With {.DocServerPath = DocServerLib.DocServer.SettingDocServerPath, .DocServerVerifyPath = DocServerLib.DocServer.SettingDocServerVerifyPath, .DocServerTimeOut = DocServerLib.DocServer.SettingDocServerTimeOut, .DocServerUse = DocServerLib.DocServer.SettingUseDocServer,
+        Dim Doc As New TORTERIO.BLL.DRARALIO.FDoc(m_ds, m_PluginManager, 1460, 25, "Freigabeschein-" & m_FreigabescheinReference & "-" & m_FreigabescheinId, True) With {.DocServerPath = DocServerLib.DocServer.SettingDocServerPath, .DocServerVerifyPath = DocServerLib.DocServer.SettingDocServerVerifyPath, .DocServerTimeOut = DocServerLib.DocServer.SettingDocServerTimeOut, .DocServerUse = DocServerLib.DocServer.SettingUseDocServer,
                                                           .DocAssignType = BLL.Documents.DocumentAssignType.PlugIn9
                                }
         Doc.ShowDialog()

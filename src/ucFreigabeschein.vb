@@ -1,9 +1,9 @@
-Imports ISH.ISHUtil
-Imports ISH.PlugInLib
-Imports ISH.RKVView.Classes.BaseUtils
+Imports TORTERIO.TORTERIOUtil
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.RKVView.Classes.BaseUtils
 Imports Secure.Interface
-Imports ISH.Utilities
-Imports ISH.XMLStructure
+Imports TORTERIO.Utilities
+Imports TORTERIO.XMLStructure
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class ucFreigabeschein
@@ -21,7 +21,7 @@ Partial Public Class ucFreigabeschein
     Friend WithEvents nudNachkontrolleStunden As System.Windows.Forms.NumericUpDown
     Friend WithEvents lbNachkontrolleDauerText As System.Windows.Forms.Label
     Friend WithEvents lbNachkontrolleStunden As System.Windows.Forms.Label
-    Friend WithEvents dgNachkontrolle As ISH.ISH_DataGridView
+    Friend WithEvents dgNachkontrolle As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents rbKeinRisiko As System.Windows.Forms.RadioButton
     Friend WithEvents rbKeineBrandWache As System.Windows.Forms.RadioButton
@@ -30,7 +30,7 @@ Partial Public Class ucFreigabeschein
     Friend WithEvents cmsMassnahmenComboBox As System.Windows.Forms.ToolStripComboBox
     Friend WithEvents cmsMassnahmeAdd As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
-    Friend WithEvents dgMassnahmen As ISH.ISH_DataGridView
+    Friend WithEvents dgMassnahmen As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents tbFirmaDurchfuehrenden As System.Windows.Forms.TextBox
     Friend WithEvents tbFirmaDurchfuehrendenEigen As System.Windows.Forms.TextBox
@@ -52,7 +52,7 @@ Partial Public Class ucFreigabeschein
     ''' so a host that never handles it gets no notice.
     ''' </summary>
     Public Event FreigabescheinEnde As FreigabescheinEndeEventHandler
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     ''' <summary>
     ''' Both tables are Nothing until assigned, so any code that runs before they are filled must
     ''' allow for Nothing.

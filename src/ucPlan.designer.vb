@@ -26,7 +26,7 @@ Partial Class ucPlan
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(ucPlan))
         Me.cmdClose = New System.Windows.Forms.Button
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel
-        Me.ListView1 = New ISH.ISH_ListView
+        Me.ListView1 = New TORTERIO.TORTERIO_ListView
         Me.lbBrandschutzbuch = New System.Windows.Forms.Label
         Me.lbUeberschrift = New System.Windows.Forms.Label
         Me.Timer1 = New System.Windows.Forms.Timer(Me.components)

@@ -9,12 +9,12 @@ Public Class ucPlan
 
     Private Const Brandschutzplaene_Custom As String = "RKVView.FMSTree.FOLDER_BRANDSCHUTZPLAENE_CUSTOM"
     Public Event PlanEnde(ByVal sender As Object, ByVal e As System.EventArgs)
-    Private m_pluginmanager As ISH.PlugInLib.PlugInManager
+    Private m_pluginmanager As TORTERIO.PlugInLib.PlugInManager
     Private m_rkvid As String = ""
     Private m_jahr As String = ""
-    Private m_ds As ISH.XMLStructure.ISHDataSource
+    Private m_ds As TORTERIO.XMLStructure.TORTERIODataSource
     Private m_BSPlanverzeichnisBrandschutzplaene As String = ""
-    Private m_SecPolicy_AddBrandschutzplan As LROOESecurityPolicy
+    Private m_SecPolicy_AddBrandschutzplan As DRARALIOSecurityPolicy
     ''' <summary>
     ''' Index of the next ListView row to fill. It must equal ListView1.Items.Count before each
     ''' loader runs, because the loaders address the new row as Items(m_idx).
@@ -24,7 +24,7 @@ Public Class ucPlan
     Public Const DOC_WID_PLAN = 440
 
 #Region "New"
-    Sub New(ByVal pluginmanager As ISH.PlugInLib.PlugInManager, ByVal rkvid As String, ByVal jahr As String, ByVal ds As ISH.XMLStructure.ISHDataSource)
+    Sub New(ByVal pluginmanager As TORTERIO.PlugInLib.PlugInManager, ByVal rkvid As String, ByVal jahr As String, ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource)
 
         ' This call is required by the Windows Form Designer.
         Try
@@ -35,14 +35,14 @@ Public Class ucPlan
             m_ds = ds
 
             'User hat hier Berechtigung selber einen eigenen Plan einzufügen.
-            m_SecPolicy_AddBrandschutzplan = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuchAddPlan")
+            m_SecPolicy_AddBrandschutzplan = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuchAddPlan")
 
-            ISH.BLL.FMDocuments.CreateWord(m_ds, 701, DOC_WID_PLAN, "Brandschutzpläne")
+            TORTERIO.BLL.FMDocuments.CreateWord(m_ds, 701, DOC_WID_PLAN, "Brandschutzpläne")
 
-            m_OrdnerFuerBSPlaene = ISH.PropertyService.Get(Of String)("RKVView.FMSTree.FOLDER_BRANDSCHUTZPLAENE", "BRANDSCHUTZPLAENE")
+            m_OrdnerFuerBSPlaene = TORTERIO.PropertyService.Get(Of String)("RKVView.FMSTree.FOLDER_BRANDSCHUTZPLAENE", "BRANDSCHUTZPLAENE")
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucPlan), "Fehler im New " & vbCrLf & ex.Message,
+            TORTERIO.LogHandler.ShowError(GetType(ucPlan), "Fehler im New " & vbCrLf & ex.Message,
                               ex)
         End Try
 
@@ -71,7 +71,7 @@ Public Class ucPlan
 
 
             ' A configured custom folder name takes priority over searching the FMS tree.
-            Dim BSPlanverzeichnisCustomName As String = ISH.PropertyService.Get(Of String)(Brandschutzplaene_Custom, "")
+            Dim BSPlanverzeichnisCustomName As String = TORTERIO.PropertyService.Get(Of String)(Brandschutzplaene_Custom, "")
 
             If BSPlanverzeichnisCustomName <> "" Then
 
@@ -156,7 +156,7 @@ Public Class ucPlan
             Next
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucPlan), "Fehler " & ex.Message,
+            TORTERIO.LogHandler.ShowError(GetType(ucPlan), "Fehler " & ex.Message,
                               ex)
         End Try
     End Sub
@@ -188,7 +188,7 @@ Public Class ucPlan
             Next
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucPlan), "Fehler " & ex.Message,
+            TORTERIO.LogHandler.ShowError(GetType(ucPlan), "Fehler " & ex.Message,
                               ex)
         End Try
     End Sub
@@ -202,7 +202,7 @@ Public Class ucPlan
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucPlan), "Fehler " & ex.Message,
+            TORTERIO.LogHandler.ShowError(GetType(ucPlan), "Fehler " & ex.Message,
                               ex)
         End Try
     End Sub
@@ -265,7 +265,7 @@ Public Class ucPlan
                 ' viewer. Everything else is handed to the Windows file association.
                 If Path.GetExtension(ListView1.SelectedItems(0).Tag) = ".dwf" Then
                     m_pluginmanager.OpenDrawing(Me.ListView1.SelectedItems(0).Tag)
-                    ISH.SessionService.Set("Brandschutz", "RKVView_ViewerDoc_Foreground", 1)
+                    TORTERIO.SessionService.Set("Brandschutz", "RKVView_ViewerDoc_Foreground", 1)
 
                 Else
 
@@ -277,7 +277,7 @@ Public Class ucPlan
                 End If
             ElseIf IsNumeric(ListView1.SelectedItems(0).Tag) Then
                 Dim docid As Integer = ListView1.SelectedItems(0).Tag
-                ISH.BLL.Documents.DocumentHelper.OpenDocument(docid, m_ds)
+                TORTERIO.BLL.Documents.DocumentHelper.OpenDocument(docid, m_ds)
 
             End If
         Catch ex As Exception
@@ -319,12 +319,12 @@ Public Class ucPlan
             ' This can be empty when no plan folder was found.
             Dim Verzeichnis As String = m_BSPlanverzeichnisBrandschutzplaene
 
-            Dim frm As New ISH.BLL.LROOE.FDoc(m_ds, m_pluginmanager, 701, ucPlan.DOC_WID_PLAN, m_rkvid.ToString, True, Verzeichnis)
+            Dim frm As New TORTERIO.BLL.DRARALIO.FDoc(m_ds, m_pluginmanager, 701, ucPlan.DOC_WID_PLAN, m_rkvid.ToString, True, Verzeichnis)
 
-            frm.DocServerPath = ISH.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
-            frm.DocServerVerifyPath = ISH.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify")
-            frm.DocServerTimeOut = ISH.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120)
-            frm.DocServerUse = ISH.PropertyService.Get(Of Boolean)("RKVView.Documents.UseDocServer", True)
+            frm.DocServerPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
+            frm.DocServerVerifyPath = TORTERIO.PropertyService.Get(Of String)("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify")
+            frm.DocServerTimeOut = TORTERIO.PropertyService.Get(Of Integer)("RKVView.Documents.Timeout", 120)
+            frm.DocServerUse = TORTERIO.PropertyService.Get(Of Boolean)("RKVView.Documents.UseDocServer", True)
 
             Dim l As New List(Of String)
             l.Add("pdf")
@@ -345,7 +345,7 @@ Public Class ucPlan
             LoadBrandschutzplaeneManuell()
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucPlan), "Fehler beim Hinzufügen " & ex.Message,
+            TORTERIO.LogHandler.ShowError(GetType(ucPlan), "Fehler beim Hinzufügen " & ex.Message,
                               ex)
         End Try
     End Sub

@@ -60,7 +60,7 @@ Partial Class ucVeranstaltungsbuchDetail
         Me.Label13 = New System.Windows.Forms.Label()
         Me.cmbArzt = New System.Windows.Forms.ComboBox()
         Me.cmbJurist = New System.Windows.Forms.ComboBox()
-        Me.ComboLookupValueArt = New ISH.BLL.ComboLookupValues()
+        Me.ComboLookupValueArt = New TORTERIO.BLL.ComboLookupValues()
         Me.cms = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmnuVeranstaltungDel = New System.Windows.Forms.ToolStripMenuItem()
         Me.TableLayoutPanel1.SuspendLayout()
@@ -583,7 +583,7 @@ Partial Class ucVeranstaltungsbuchDetail
     Friend WithEvents cmbArzt As ComboBox
     Friend WithEvents cmbJurist As ComboBox
     Friend WithEvents pbVergleich As PictureBox
-    Friend WithEvents ComboLookupValueArt As ISH.BLL.ComboLookupValues
+    Friend WithEvents ComboLookupValueArt As TORTERIO.BLL.ComboLookupValues
     Friend WithEvents tbBesucher As TextBox
     Friend WithEvents Label14 As Label
     Friend WithEvents tbSicherheitsbeleuchtung As TextBox

@@ -3,19 +3,19 @@
 ''' the record given by AbnahmeAutoId and then applies the user's rights.
 ''' </summary>
 Public Class ucVeranstaltungsbuchDetail
-    Private m_ds As ISH.XMLStructure.ISHDataSource
+    Private m_ds As TORTERIO.XMLStructure.TORTERIODataSource
     Private m_DatumRefID As Integer
     Private m_AbnahmeAutoid As Integer
-    Private m_Pluginmanager As ISH.PlugInLib.PlugInManager
-    Private m_SecPol As LROOESecurityPolicy
-    Private m_SecPolVB As LROOESecurityPolicy
+    Private m_Pluginmanager As TORTERIO.PlugInLib.PlugInManager
+    Private m_SecPol As DRARALIOSecurityPolicy
+    Private m_SecPolVB As DRARALIOSecurityPolicy
     Private m_enumMode As EnumMode
     Private m_rkvid As String = ""
     Public Delegate Sub UpdateTabPageTextEventHandler(sender As Object, e As EventArgs)
     Public Event UpdateTabPageText As UpdateTabPageTextEventHandler
 
-    Public Sub New(ByVal ds As ISH.XMLStructure.ISHDataSource, beschreibung As String, ByVal DatumRefID As Integer, _
-                   Mode As EnumMode, AbnahmeAutoId As Integer, ByVal pluginmanager As ISH.PlugInLib.PlugInManager, rkvid As String, SecPol As LROOESecurityPolicy)
+    Public Sub New(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource, beschreibung As String, ByVal DatumRefID As Integer, _
+                   Mode As EnumMode, AbnahmeAutoId As Integer, ByVal pluginmanager As TORTERIO.PlugInLib.PlugInManager, rkvid As String, SecPol As DRARALIOSecurityPolicy)
 
         ' Dieser Aufruf ist für den Designer erforderlich.
         InitializeComponent()
@@ -27,7 +27,7 @@ Public Class ucVeranstaltungsbuchDetail
         m_Pluginmanager = pluginmanager
         m_rkvid = rkvid
         m_SecPol = SecPol
-        m_SecPolVB = LROOESecurityProvider.GetInheritedSecPolicy("BrandschutzBuchVeranstaltungsbuch")
+        m_SecPolVB = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuchVeranstaltungsbuch")
         m_enumMode = Mode
         ' Only a new record takes the passed description. Edit mode overwrites the fields from the
         ' database on Load.
@@ -50,7 +50,7 @@ Public Class ucVeranstaltungsbuchDetail
             ' real user edit.
             cmdSave.Enabled = False
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Laden  " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Laden  " & vbCrLf & ex.Message, ex)
         End Try
 
     End Sub
@@ -59,7 +59,7 @@ Public Class ucVeranstaltungsbuchDetail
     Private Sub LoadCombos()
         Try
             Dim dt As DataTable = Dblayer.GetVBPersonen(m_ds, m_DatumRefID)
-            ISH.BLL.FMCommon.InsertLeerzeileToDatatable(dt, "pnr", "ident", "Bitte wählen")
+            TORTERIO.BLL.FMCommon.InsertLeerzeileToDatatable(dt, "pnr", "ident", "Bitte wählen")
             cmbDienstfuehrender.ValueMember = "pnr"
             cmbDienstfuehrender.DisplayMember = "ident"
             cmbDienstfuehrender.DataSource = dt
@@ -82,7 +82,7 @@ Public Class ucVeranstaltungsbuchDetail
             Dim dr As DataRow
             cmbArzt.ValueMember = "splitpnr"
             cmbArzt.DisplayMember = "ident"
-            ISH.BLL.FMCommon.InsertLeerzeileToDatatable(dt, "splitpnr", "ident", "Bitte wählen")
+            TORTERIO.BLL.FMCommon.InsertLeerzeileToDatatable(dt, "splitpnr", "ident", "Bitte wählen")
             dr = dt.NewRow
             dr.Item("splitpnr") = "123"
             dr.Item("ident") = "Sanitätsdienst"
@@ -93,11 +93,11 @@ Public Class ucVeranstaltungsbuchDetail
             dt = Dblayer.GetPersonenVeranstaltungsbuch(m_ds, "pnr_jurist")
             cmbJurist.ValueMember = "splitpnr"
             cmbJurist.DisplayMember = "ident"
-            ISH.BLL.FMCommon.InsertLeerzeileToDatatable(dt, "Splitpnr", "ident", "Bitte wählen")
+            TORTERIO.BLL.FMCommon.InsertLeerzeileToDatatable(dt, "Splitpnr", "ident", "Bitte wählen")
             cmbJurist.DataSource = dt
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 
@@ -128,7 +128,7 @@ Public Class ucVeranstaltungsbuchDetail
                 End With
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Laden der Daten " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Laden der Daten " & vbCrLf & ex.Message, ex)
         End Try
 
     End Sub
@@ -150,7 +150,7 @@ Public Class ucVeranstaltungsbuchDetail
                 cmnuVeranstaltungDel.Enabled = (False)
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Laden der Berechtigung " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Laden der Berechtigung " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 
@@ -170,7 +170,7 @@ Public Class ucVeranstaltungsbuchDetail
                 RaiseEvent UpdateTabPageText(Me, Nothing)
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Speichern " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Speichern " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 
@@ -205,7 +205,7 @@ Public Class ucVeranstaltungsbuchDetail
                 End If
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Löschen einer Veranstaltung" & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler beim Löschen einer Veranstaltung" & vbCrLf & ex.Message, ex)
         End Try
     End Sub
     Private Sub lbDokumente_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lbDokumente.LinkClicked
@@ -215,12 +215,12 @@ Public Class ucVeranstaltungsbuchDetail
             If m_SecPolVB.GroupLevel <= 100 Then
                 ' Documents are keyed as rkvid, a dash, then the record id. For example, rkvid
                 ' "A7" with id 42 gives "A7-42".
-                Dim docs As New ISH.BLL.LROOE.FDoc(m_ds, m_Pluginmanager, 701, 150, m_rkvid & "-" & m_AbnahmeAutoid, True)
-                docs.DocServerPath = ISH.PropertyService.Get("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
-                docs.DocServerVerifyPath = ISH.PropertyService.Get("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify")
-                docs.DocServerTimeOut = ISH.PropertyService.Get("RKVView.Documents.Timeout", 120)
-                docs.DocServerUse = ISH.PropertyService.Get("RKVView.Documents.UseDocServer", True)
-                docs.DocAssignType = ISH.BLL.Documents.DocumentAssignType.OE
+                Dim docs As New TORTERIO.BLL.DRARALIO.FDoc(m_ds, m_Pluginmanager, 701, 150, m_rkvid & "-" & m_AbnahmeAutoid, True)
+                docs.DocServerPath = TORTERIO.PropertyService.Get("RKVView.Documents.DocServerPath", "L:\RKVView_Dokumente")
+                docs.DocServerVerifyPath = TORTERIO.PropertyService.Get("RKVView.Documents.DocServerVerifyPath", "L:\RKVView_Dokumente\Verify")
+                docs.DocServerTimeOut = TORTERIO.PropertyService.Get("RKVView.Documents.Timeout", 120)
+                docs.DocServerUse = TORTERIO.PropertyService.Get("RKVView.Documents.UseDocServer", True)
+                docs.DocAssignType = TORTERIO.BLL.Documents.DocumentAssignType.OE
                 ' A locked book hides adding and removing documents, even for users with write
                 ' rights.
                 If FVBEingabe.istGesperrt Then
@@ -237,7 +237,7 @@ Public Class ucVeranstaltungsbuchDetail
                 docs = Nothing
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler bei den Dokumenten " & vbCrLf & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(ucVeranstaltungsbuchDetail), "Fehler bei den Dokumenten " & vbCrLf & ex.Message, ex)
         End Try
     End Sub
 
@@ -246,7 +246,7 @@ Public Class ucVeranstaltungsbuchDetail
     End Sub
 
     Private Sub pbVergleich_Click(sender As Object, e As EventArgs) Handles pbVergleich.Click
-        Dim Frm As Form = New ISH.BLL.FLookup(m_ds, "Brandschutz", "Veranstaltungsbuch", "Art", LROOESecurityProvider.CurrentUser.ID, "value_str")
+        Dim Frm As Form = New TORTERIO.BLL.FLookup(m_ds, "Brandschutz", "Veranstaltungsbuch", "Art", DRARALIOSecurityProvider.CurrentUser.ID, "value_str")
         Dim DisplayIcon As Drawing.Icon = Drawing.Icon.FromHandle(My.Resources.Resources.PlugInIcon.GetHicon)
         Frm.StartPosition = FormStartPosition.CenterParent
         Frm.Icon = DisplayIcon
