@@ -47,7 +47,7 @@ Partial Public Class BRSMain
     End Sub
 #End Region
 
-    Private Sub FSWAlleEigenkontrollenSetzenToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles FSWAlleEigenkontrollenSetzenToolStripMenuItem.Click
+    Private Sub FSWAlleEigenkontrollenSetzenToolStripMenuItem_Click(sender As Object, e As System.EventArgs) Handles JALLERIXAlleEigenkontrollenSetzenToolStripMenuItem.Click
         ' One transaction spans every property. Any exception rolls back all schedules already
         ' written, so none of them persist.
         m_datasource.BeginTransaction()
@@ -224,7 +224,7 @@ Partial Public Class BRSMain
 
 
 
-    Private Sub cmnuProzesseErstellenSolvalix_Click(sender As Object, e As System.EventArgs) Handles cmnuProzesseErstellenSolvalix.Click
+    Private Sub cmnuProzesseErstellenSolvalix_Click(sender As Object, e As System.EventArgs) Handles cmnuProzesseErstellenOebb.Click
 
     End Sub
 

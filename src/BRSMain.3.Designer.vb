@@ -19,7 +19,6 @@ Partial Class BRSMain
     Friend WithEvents ES1undES2 As ToolStripMenuItem
     Friend WithEvents cmdSaveView As Button
     Friend WithEvents DataGridViewTextBoxColumn11 As DataGridViewTextBoxColumn
-    Friend WithEvents FSWAlleEigenkontrollenSetzenToolStripMenuItem As ToolStripMenuItem
     Friend WithEvents DataGridViewTextBoxColumn12 As DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn13 As DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewTextBoxColumn14 As DataGridViewTextBoxColumn

@@ -175,11 +175,7 @@ Partial Public Class BRSMain
                 End If
                 ElementHost1.Dock = DockStyle.Fill
                 ElementHost1.Visible = True
-                Dim _BrsEdit As New ucEdit(autoID, m_datasource, PlugInManager, status, liegid, objektId)
-                _BrsEdit.Height = 400
-                _BrsEdit.Width = 300
-                ElementHost1.Child = _BrsEdit
-                AddHandler _BrsEdit.editfinalized, AddressOf BrsEditFinalized
+                ShowBrsEdit(autoID, status, liegid, objektId)
             ElseIf status = "neu" Then
                 m_BrsAuswahl = New BrsAuswahl(autoID, m_datasource, status, liegid)
                 m_BrsAuswahl.Dock = DockStyle.Fill
@@ -194,6 +190,17 @@ Partial Public Class BRSMain
             End If
         End If
         ResumeLayout()
+    End Sub
+    ''' <summary>
+    ''' Puts the WPF edit view of the entry into ElementHost1. Kept apart from SelectActivePanel, because a method
+    ''' naming a WPF type cannot be compiled where WPF is missing (Mono), and the other panels must still open.
+    ''' </summary>
+    Private Sub ShowBrsEdit(ByVal autoID As String, ByVal status As String, ByVal liegid As String, ByVal objektId As String)
+        Dim _BrsEdit As New ucEdit(autoID, m_datasource, PlugInManager, status, liegid, objektId)
+        _BrsEdit.Height = 400
+        _BrsEdit.Width = 300
+        ElementHost1.Child = _BrsEdit
+        AddHandler _BrsEdit.editfinalized, AddressOf BrsEditFinalized
     End Sub
     Private Sub BrsEditFinalized(ByVal sender As Object, ByVal e As System.EventArgs)
         panBrand.Visible = True

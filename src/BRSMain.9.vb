@@ -58,7 +58,7 @@ Partial Public Class BRSMain
             Dblayer.LoadParameterReportEmailTel(m_datasource, r)
             ' The handler is attached before RunReport, so it is in place when the report data is
             ' loaded. That is when the address rows are added.
-            AddHandler r.UpdateReportDataSet, AddressOf UpdateReportDatasetFuerQuartalsbericht
+            AddHandler r.UpdateReportDataSetEvent, AddressOf UpdateReportDatasetFuerQuartalsbericht
 
             r.SelectedReport = "Quartalsübersicht mehrere Liegenschaften"
             ' The report is fixed by SelectedReport and the choice is locked, so the window only

@@ -97,7 +97,7 @@ Partial Public Class BRSMain
     Friend WithEvents cmnuBSBRundgangMangelSumme As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BrandschutzbuchProzesseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents BrandschutzbuchEigenkontrollenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents cmnuProzesseErstellenSolvalix As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmnuProzesseErstellenOebb As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmnuAlleRundgangmaengel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmnuHistorie As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmnuQuartalsbericht As System.Windows.Forms.ToolStripMenuItem

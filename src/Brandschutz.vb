@@ -527,3 +527,116 @@ Public Class CalendarCell
     End Sub
 
 End Class
+
+''' <summary>
+''' The date picker a CalendarCell edits with: a DateTimePicker that the grid hosts as its editing control. An empty
+''' Value shows a blank box; KeyDownCallback receives the keys pressed while editing.
+''' </summary>
+Public Class CalendarEditingControl
+    Inherits DateTimePicker
+    Implements IDataGridViewEditingControl
+
+    Private m_Grid As DataGridView
+    Private m_RowIndex As Integer
+    Private m_Changed As Boolean
+    Private m_Empty As Boolean
+
+    Property KeyDownCallback As KeyEventHandler
+
+    Public Sub New()
+        Me.Format = DateTimePickerFormat.Short
+    End Sub
+
+    Public Shadows Property Value As Date?
+        Get
+            If m_Empty Then Return Nothing
+            Return MyBase.Value
+        End Get
+        Set(value As Date?)
+            m_Empty = Not value.HasValue
+            If value.HasValue Then MyBase.Value = value.Value
+            Me.Format = If(m_Empty, DateTimePickerFormat.Custom, DateTimePickerFormat.Short)
+            Me.CustomFormat = " "
+        End Set
+    End Property
+
+    Public Property EditingControlFormattedValue As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
+        Get
+            Return If(m_Empty, "", MyBase.Value.ToShortDateString())
+        End Get
+        Set(value As Object)
+            If TypeOf value Is String AndAlso value.ToString() <> "" Then Me.Value = CDate(value)
+        End Set
+    End Property
+
+    Public Function GetEditingControlFormattedValue(context As DataGridViewDataErrorContexts) As Object Implements IDataGridViewEditingControl.GetEditingControlFormattedValue
+        Return EditingControlFormattedValue
+    End Function
+
+    Public Sub ApplyCellStyleToEditingControl(style As DataGridViewCellStyle) Implements IDataGridViewEditingControl.ApplyCellStyleToEditingControl
+        Me.Font = style.Font
+    End Sub
+
+    Public Property EditingControlRowIndex As Integer Implements IDataGridViewEditingControl.EditingControlRowIndex
+        Get
+            Return m_RowIndex
+        End Get
+        Set(value As Integer)
+            m_RowIndex = value
+        End Set
+    End Property
+
+    Public Function EditingControlWantsInputKey(key As Keys, dataGridViewWantsInputKey As Boolean) As Boolean Implements IDataGridViewEditingControl.EditingControlWantsInputKey
+        Select Case key And Keys.KeyCode
+            Case Keys.Left, Keys.Up, Keys.Down, Keys.Right, Keys.Home, Keys.End, Keys.PageDown, Keys.PageUp, Keys.Back, Keys.Delete
+                Return True
+        End Select
+        Return Not dataGridViewWantsInputKey
+    End Function
+
+    Public Sub PrepareEditingControlForEdit(selectAll As Boolean) Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
+    End Sub
+
+    Public ReadOnly Property RepositionEditingControlOnValueChange As Boolean Implements IDataGridViewEditingControl.RepositionEditingControlOnValueChange
+        Get
+            Return False
+        End Get
+    End Property
+
+    Public Property EditingControlDataGridView As DataGridView Implements IDataGridViewEditingControl.EditingControlDataGridView
+        Get
+            Return m_Grid
+        End Get
+        Set(value As DataGridView)
+            m_Grid = value
+        End Set
+    End Property
+
+    Public Property EditingControlValueChanged As Boolean Implements IDataGridViewEditingControl.EditingControlValueChanged
+        Get
+            Return m_Changed
+        End Get
+        Set(value As Boolean)
+            m_Changed = value
+        End Set
+    End Property
+
+    Public ReadOnly Property EditingPanelCursor As Cursor Implements IDataGridViewEditingControl.EditingPanelCursor
+        Get
+            Return MyBase.Cursor
+        End Get
+    End Property
+
+    Protected Overrides Sub OnValueChanged(e As EventArgs)
+        m_Empty = False
+        Me.Format = DateTimePickerFormat.Short
+        m_Changed = True
+        If m_Grid IsNot Nothing Then m_Grid.NotifyCurrentCellDirty(True)
+        MyBase.OnValueChanged(e)
+    End Sub
+
+    Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
+        MyBase.OnKeyDown(e)
+        If KeyDownCallback IsNot Nothing Then KeyDownCallback.Invoke(Me, e)
+    End Sub
+End Class

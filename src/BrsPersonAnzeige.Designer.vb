@@ -34,7 +34,7 @@ Partial Class BrsPersonAnzeige
         Me.colID = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colObjTyp = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.colSchulungsname = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.colSchulungsDT = New TORTERIO.CalendarColumn()
+        Me.colSchulungsDT = New GarlaRen.CalendarColumn()
         Me.colDelete = New System.Windows.Forms.DataGridViewImageColumn()
         Me.colFill = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Panel2 = New System.Windows.Forms.Panel()
@@ -404,7 +404,7 @@ Partial Class BrsPersonAnzeige
     Friend WithEvents colID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colObjTyp As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colSchulungsname As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents colSchulungsDT As TORTERIO.CalendarColumn
+    Friend WithEvents colSchulungsDT As GarlaRen.CalendarColumn
     Friend WithEvents colDelete As System.Windows.Forms.DataGridViewImageColumn
     Friend WithEvents colFill As System.Windows.Forms.DataGridViewTextBoxColumn
 End Class

@@ -138,7 +138,7 @@ Public Class BrsPersonAnzeige
         Dim sql As String
 
         Try
-            If TextboxEintrag(tbSchulungsname.Text, "Der Schulungsname ") Then
+            If BRSMain.TextboxEintrag(tbSchulungsname.Text, "Der Schulungsname ") Then
                 If m_DataSource.OpenConnection Then
                     Dim cmd As DbCommand = m_DataSource.Connection.CreateCommand
                     ' Concatenating m_mode writes the numeric enum value into objecttype, which

@@ -275,58 +275,7 @@ Partial Public Class Dblayer
                     ' Every copied check is linked through brandbuchid to the value autoID holds
                     ' after this call.
                     InsertBrandschutzbuch(m_ds, rkvid, Jahr, autoID)
-                    ' The empty rkv_id and jahr columns are placeholders that the loop fills per
-                    ' row, so SaveTermine receives the target property and year. Only checks
-                    ' assigned to this template are read, and the month columns come from that
-                    ' template's assignment.
-                    sql = "Select '' as rkv_id,'' as jahr, eigen.obergrpid,eigen.inhalt,eigen.zielsetzung,eigen.hinweis,eigen.kontrollejahr,eigen.zustaendig,eigen.sortierung,eigen.anmerkung,  obergruppenname" & vbCrLf
-                    sql &= ",(select jan from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terjan" & vbCrLf
-                    sql &= ",(select feb from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terfeb" & vbCrLf
-                    sql &= ",(select mar from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as termar" & vbCrLf
-                    sql &= ",(select apr from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terapr" & vbCrLf
-                    sql &= ",(select mai from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as termai" & vbCrLf
-                    sql &= ",(select jun from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terjun" & vbCrLf
-                    sql &= ",(select jul from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terjul" & vbCrLf
-                    sql &= ",(select aug from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as teraug" & vbCrLf
-                    sql &= ",(select sep from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as tersep" & vbCrLf
-                    sql &= ",(select okt from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terokt" & vbCrLf
-                    sql &= ",(select nov from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as ternov" & vbCrLf
-                    sql &= ",(select dez from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terdez" & vbCrLf
-                    sql &= " from T_Brandschutzbuch_Eigenkontrolle eigen" & vbCrLf
-                    sql &= "left join T_Brandschutzbuch_EigenkontrolleObergruppen ogrp on ogrp.autoid = eigen.obergrpid" & vbCrLf
-                    sql &= " where eigen.autoid in (select EigenkontrollenID from T_Brandschutzbuch_EigenkontrollenVorlagenZuw" & vbCrLf
-                    sql &= " where vorlagenid=" & VorlagenId & ")"
-                    Dim dt As DataTable = m_ds.RunQuery(sql)
-                    ' The query does not select autoid. This column receives the new row's id, so
-                    ' SaveTermine works on the copy and not on the template check.
-                    dt.Columns.Add("autoid", GetType(Integer))
-                    For Each drv As DataRow In dt.Rows
-                        Dim update As New TORTERIO.BLL.InsertUpateManager(m_ds, "T_Brandschutzbuch_Eigenkontrolle")
-                        drv("rkv_id") = rkvid
-                        drv("jahr") = Jahr
-                        update.AddDataParameter("rkv_id", rkvid)
-                        update.AddDataParameter("jahr", Jahr)
-                        update.AddDataParameter("obergrpid", drv("obergrpid"))
-                        update.AddDataParameter("brandbuchid", autoID)
-                        update.AddDataParameter("inhalt", drv("inhalt").ToString)
-                        update.AddDataParameter("zielsetzung", drv("zielsetzung").ToString)
-                        update.AddDataParameter("hinweis", drv("hinweis").ToString)
-                        update.AddDataParameter("kontrollejahr", drv("kontrollejahr").ToString)
-                        update.AddDataParameter("zustaendig", drv("zustaendig").ToString)
-                        update.AddDataParameter("sortierung", drv("sortierung").ToString)
-                        update.AddDataParameter("anmerkung", drv("anmerkung").ToString)
-                        update.PerformInsert()
-                        ' The new id is taken as the highest autoid in the table. This holds only
-                        ' if no other insert into T_Brandschutzbuch_Eigenkontrolle lands between
-                        ' PerformInsert and this read.
-                        Dim eigenID As Integer = TORTERIO.BLL.FMCommon.GetMaxAutoIDFromTable(m_ds, "T_Brandschutzbuch_Eigenkontrolle", "autoid")
-                        drv("autoid") = eigenID
-                        Dim id As Integer = SaveTermine(m_ds, drv)
-                        ' kontrollejahr is overwritten with the id SaveTermine returns. The text
-                        ' copied into it by the insert above lasts only until this update.
-                        Dim SQL3 As String = "update T_Brandschutzbuch_Eigenkontrolle set  kontrollejahr=" & id & " where autoid = " & drv("autoid")
-                        m_ds.ExcecuteNonQuery(SQL3)
-                    Next
+                    InsertEigenkontrollenAusVorlage(m_ds, rkvid, Jahr, autoID, VorlagenId)
 
                 End If
             End If
@@ -336,6 +285,66 @@ Partial Public Class Dblayer
         End Try
 
     End Function
+
+    ''' <summary>
+    ''' Copies the checks assigned to a template, with the template's months, into the logbook brandbuchID of
+    ''' rkvid and Jahr, and creates their dates.
+    ''' </summary>
+    Public Shared Sub InsertEigenkontrollenAusVorlage(m_ds As TORTERIODataSource, rkvid As String, Jahr As String, autoID As Integer, VorlagenId As Integer)
+        Dim sql As String
+        ' The empty rkv_id and jahr columns are placeholders that the loop fills per
+        ' row, so SaveTermine receives the target property and year. Only checks
+        ' assigned to this template are read, and the month columns come from that
+        ' template's assignment.
+        sql = "Select '' as rkv_id,'' as jahr, eigen.obergrpid,eigen.inhalt,eigen.zielsetzung,eigen.hinweis,eigen.kontrollejahr,eigen.zustaendig,eigen.sortierung,eigen.anmerkung,  obergruppenname" & vbCrLf
+        sql &= ",(select jan from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terjan" & vbCrLf
+        sql &= ",(select feb from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terfeb" & vbCrLf
+        sql &= ",(select mar from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as termar" & vbCrLf
+        sql &= ",(select apr from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terapr" & vbCrLf
+        sql &= ",(select mai from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as termai" & vbCrLf
+        sql &= ",(select jun from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terjun" & vbCrLf
+        sql &= ",(select jul from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terjul" & vbCrLf
+        sql &= ",(select aug from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as teraug" & vbCrLf
+        sql &= ",(select sep from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as tersep" & vbCrLf
+        sql &= ",(select okt from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terokt" & vbCrLf
+        sql &= ",(select nov from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as ternov" & vbCrLf
+        sql &= ",(select dez from T_Brandschutzbuch_EigenkontrollenVorlagenZuw zuw where eigen.AutoID=zuw.eigenkontrollenid and vorlagenid=" & VorlagenId & ") as terdez" & vbCrLf
+        sql &= " from T_Brandschutzbuch_Eigenkontrolle eigen" & vbCrLf
+        sql &= "left join T_Brandschutzbuch_EigenkontrolleObergruppen ogrp on ogrp.autoid = eigen.obergrpid" & vbCrLf
+        sql &= " where eigen.autoid in (select EigenkontrollenID from T_Brandschutzbuch_EigenkontrollenVorlagenZuw" & vbCrLf
+        sql &= " where vorlagenid=" & VorlagenId & ")"
+        Dim dt As DataTable = m_ds.RunQuery(sql)
+        ' The query does not select autoid. This column receives the new row's id, so
+        ' SaveTermine works on the copy and not on the template check.
+        dt.Columns.Add("autoid", GetType(Integer))
+        For Each drv As DataRow In dt.Rows
+            Dim update As New TORTERIO.BLL.InsertUpateManager(m_ds, "T_Brandschutzbuch_Eigenkontrolle")
+            drv("rkv_id") = rkvid
+            drv("jahr") = Jahr
+            update.AddDataParameter("rkv_id", rkvid)
+            update.AddDataParameter("jahr", Jahr)
+            update.AddDataParameter("obergrpid", drv("obergrpid"))
+            update.AddDataParameter("brandbuchid", autoID)
+            update.AddDataParameter("inhalt", drv("inhalt").ToString)
+            update.AddDataParameter("zielsetzung", drv("zielsetzung").ToString)
+            update.AddDataParameter("hinweis", drv("hinweis").ToString)
+            update.AddDataParameter("kontrollejahr", drv("kontrollejahr").ToString)
+            update.AddDataParameter("zustaendig", drv("zustaendig").ToString)
+            update.AddDataParameter("sortierung", drv("sortierung").ToString)
+            update.AddDataParameter("anmerkung", drv("anmerkung").ToString)
+            update.PerformInsert()
+            ' The new id is taken as the highest autoid in the table. This holds only
+            ' if no other insert into T_Brandschutzbuch_Eigenkontrolle lands between
+            ' PerformInsert and this read.
+            Dim eigenID As Integer = TORTERIO.BLL.FMCommon.GetMaxAutoIDFromTable(m_ds, "T_Brandschutzbuch_Eigenkontrolle", "autoid")
+            drv("autoid") = eigenID
+            Dim id As Integer = SaveTermine(m_ds, drv)
+            ' kontrollejahr is overwritten with the id SaveTermine returns. The text
+            ' copied into it by the insert above lasts only until this update.
+            Dim SQL3 As String = "update T_Brandschutzbuch_Eigenkontrolle set  kontrollejahr=" & id & " where autoid = " & drv("autoid")
+            m_ds.ExcecuteNonQuery(SQL3)
+        Next
+    End Sub
 
     Public Shared Function GetBrandschutzplaeneManuell(ds As TORTERIODataSource, RKVID As String, CatID As String,
                                                  WID As String) As DataTable

@@ -113,7 +113,7 @@ Public Class FDefEdit
                 ' For example, autoid 42 gives ...\Brandschutzbuchdef\42 with document key
                 ' "Brandschutzbuchdef-42".
                 Dim ordnername As String = TORTERIO.PropertyService.Get(Of String)("RKVView.Brandschutz.AllgemeineDokumente", "D:\Temp\AllgemeineDokumente\Brandschutz\Brandschutzbuchdef")
-                Dim secpolicy As TORTERIO.DRARALIOSecure.DRARALIOSecurityPolicy = DRARALIOSecure.DRARALIOSecurityProvider.GetInheritedSecPolicy("Brandschutz")
+                Dim secpolicy As DRARALIOSecurity.DRARALIOSecurityPolicy = DRARALIOSecurity.DRARALIOSecurityProvider.GetInheritedSecPolicy("Brandschutz")
 
                 ' Write access comes from the policy inherited from "Brandschutz".
                 Dim d As BLL.DRARALIO.FDoc = New BLL.DRARALIO.FDoc(m_ds, m_PluginManager, ucBrandschutzbuch.m_DocCatID, ucBrandschutzbuch.m_DocWID, "Brandschutzbuchdef-" & autoidstr, secpolicy.AllowWrite, System.IO.Path.Combine(ordnername, autoidstr))

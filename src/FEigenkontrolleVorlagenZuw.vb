@@ -47,7 +47,7 @@ Public Class FEigenkontrolleVorlagenZuw
         Try
 
 
-            Dim dt As DataTable = GetVorlagennameEigenkontrollen(m_ds)
+            Dim dt As DataTable = Dblayer.GetVorlagennameEigenkontrollen(m_ds)
             ' ValueMember is set before DataSource so SelectedValue is already the autoid when
             ' binding raises SelectedValueChanged.
             cmbVorlagen.ValueMember = "autoid"
@@ -95,7 +95,7 @@ Public Class FEigenkontrolleVorlagenZuw
         Try
 
 
-            m_dt = GetVorlageEigenkontrolle(m_ds, cmbVorlagen.SelectedValue)
+            m_dt = Dblayer.GetVorlageEigenkontrolle(m_ds, cmbVorlagen.SelectedValue)
             dgEigenkontrollen.DataSource = m_dt
         Catch ex As Exception
             LogHandler.ShowError(GetType(FEigenkontrolleVorlagenZuw), "Fehler beim Laden der Daten " & ex.Message, ex)
@@ -161,14 +161,14 @@ Public Class FEigenkontrolleVorlagenZuw
                 ' Assignments are replaced wholesale. Every existing one for the template is
                 ' deleted, then only rows with zuw = 1 are written back, so unticked rows end up
                 ' unassigned.
-                DeleteZuwEigenkontrolleVorlage(m_ds, cmbVorlagen.SelectedValue)
+                Dblayer.DeleteZuwEigenkontrolleVorlage(m_ds, cmbVorlagen.SelectedValue)
 
                 For Each r As DataRow In m_dt.Rows
                     ' Rows whose zuw is DBNull count as unassigned. Comparing DBNull with 1
                     ' directly would throw an InvalidCastException in VB.
                     If Not IsDBNull(r("zuw")) Then
                         If r("zuw") = 1 Then
-                            InsertZuwEigenkontrolleVorlage(m_ds, cmbVorlagen.SelectedValue, r("autoid"), r)
+                            Dblayer.InsertZuwEigenkontrolleVorlage(m_ds, cmbVorlagen.SelectedValue, r("autoid"), r)
                         End If
                     End If
                 Next

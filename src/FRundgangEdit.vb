@@ -34,7 +34,7 @@ Public Class FRundgangedit
         m_RundgangID = RundgangID
         m_status = tenum
 
-        m_SecPolicyBrandschutzbuch = TORTERIO.DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+        m_SecPolicyBrandschutzbuch = DRARALIOSecurity.DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
         m_LiegID = LiegID
         m_BrandbuchID = brandbuchID
         m_jahr = jahr
@@ -45,7 +45,7 @@ Public Class FRundgangedit
 
         Loaddaten()
         cmdSave.Enabled = False
-        m_UID = TORTERIO.DRARALIOSecurityProvider.CurrentUser.ID
+        m_UID = DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID
         AddHandler tbDauerStunden.ValueChanged, AddressOf tbDauerStunden_ValueChanged
         AddHandler NUDDauer.ValueChanged, AddressOf tbDauerStunden_ValueChanged
     End Sub
@@ -86,7 +86,7 @@ Public Class FRundgangedit
             Else
                 lbVorh.Text = ""
                 lbBehoben.Text = ""
-                tbVonWem.Text = TORTERIO.DRARALIOSecurityProvider.CurrentUser.Name
+                tbVonWem.Text = DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.Name
                 If m_Kunde = SOLVALIX Then
                     cmbArtSolvalix.Text = "Eigenkontrolle"
                 End If

@@ -469,7 +469,7 @@ Public Class FVBEingabe
             Dim ReportsPath As String = PlugInLib.PlugInManager.ReportsPath
             Dim report As TORTERIO.BLL.DRARALIO.FReports = New TORTERIO.BLL.DRARALIO.FReports(ReportsPath,
                                                         "BRANDDirekt", myPNR, m_ds.Connection, "",
-                                                        DRARALIOSecure.DRARALIOSecurityProvider.CurrentUser.Name,
+                                                        DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.Name,
                                                         TORTERIO.BLL.DRARALIO.ReportWindowStyle.FormReplaceControls,
                                                         TORTERIO.BLL.DRARALIO.EnumReportAusgabe.Preview)
             ' The report has no person filter. It is restricted to this date through the

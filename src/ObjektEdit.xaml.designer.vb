@@ -1,6 +1,5 @@
 Partial Public Class ucEdit
     Inherits System.Windows.Controls.UserControl
-    Implements System.Windows.Markup.IComponentConnector
     
     Friend WithEvents BrandVerhuetungSelbstWar As Global.TORTERIO.BLL.ucDateBox
     

@@ -222,4 +222,29 @@ Public Class VB_Verwaltung
             TORTERIO.LogHandler.ShowError(GetType(VB_Verwaltung), "Fehler beim Löschen einer Vorlage  " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Writes the persons left in the grid back as the ";"-list of the chosen staff template, or of the
+    ''' physicians' or lawyers' list.
+    ''' </summary>
+    Private Sub Speichern()
+        Try
+            Dim pnrs As New List(Of String)
+            For Each row As DataRow In CType(dgDaten.DataSource, DataTable).Rows
+                If row.RowState <> DataRowState.Deleted AndAlso row("PNR").ToString <> String.Empty Then pnrs.Add(row("PNR").ToString)
+            Next
+            Dim ok As Boolean
+            If m_EnumVorlagenArt = EnumVorlagenArt.MitarbeiterPool Then
+                ok = Dblayer.UpdatePersonenZuEinerVorlage(m_ds, String.Join(";", pnrs), CInt(cmbVorlagen.SelectedValue))
+            Else
+                ok = Dblayer.UpdatePersonenZuEinerVorlage(m_ds, String.Join(";", pnrs), If(m_EnumVorlagenArt = EnumVorlagenArt.Arzt, "PNR_Arzt", "PNR_Jurist"))
+            End If
+            If ok Then
+                cmdSave.Enabled = False
+                LoadDaten()
+            End If
+        Catch ex As Exception
+            LogHandler.ShowError(GetType(VB_Verwaltung), "Fehler beim Speichern " & ex.Message, ex)
+        End Try
+    End Sub
 End Class

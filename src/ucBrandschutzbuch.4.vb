@@ -12,8 +12,6 @@ Imports Microsoft.Reporting.WinForms
 Partial Public Class ucBrandschutzbuch
     Inherits UserControl
 
-    Public Shared Property BSBAdresse As String
-
     ''' <summary>
     ''' Columns are appended at the end of dg.Columns, so the order of the calls sets the column
     ''' order in the grid. The same holds for the other column helpers below.

@@ -149,16 +149,16 @@ Partial Public Class ucEdit
             Next
 
             Dim res = TORTERIO.BLL.Localization.TORTERIOResourceManager.SR
-            lbBSBgesAuftrag.Content = res.GetResource(LocalizationEnum.lbBSBgesAuftrag)
-            lbBrandschutzbeauftragter.Content = res.GetResource(LocalizationEnum.lbBrandschutzbeauftragter)
-            lbBSBStellvertreter.Content = res.GetResource(LocalizationEnum.lbBSBStellvertreter)
-            lbBrandschutzwart.Content = res.GetResource(LocalizationEnum.lbBrandschutzwart)
-            lbBrandOrdnungVorhanden.Content = res.GetResource(LocalizationEnum.lbBrandOrdnungVorhanden)
-            lbBrandPlanaktStand.Content = res.GetResource(LocalizationEnum.lbBrandPlanaktStand)
-            lbSchulungPersSicherheit.Content = res.GetResource(LocalizationEnum.lbSchulungPersSicherheit)
-            lbRaeumungsuebungErforderlich.Content = res.GetResource(LocalizationEnum.lbRaeumungsuebungErforderlich)
-            lbPersonenErinnerungssystem.Content = res.GetResource(LocalizationEnum.lbPersonenErinnerungssystem)
-            lbWerAlarmiert.Content = res.GetResource(LocalizationEnum.lbWerAlarmiert)
+            lbBSBgesAuftrag.Content = res.GetResource(LocalizationlbBSBgesAuftrag)
+            lbBrandschutzbeauftragter.Content = res.GetResource(LocalizationlbBrandschutzbeauftragter)
+            lbBSBStellvertreter.Content = res.GetResource(LocalizationlbBSBStellvertreter)
+            lbBrandschutzwart.Content = res.GetResource(LocalizationlbBrandschutzwart)
+            lbBrandOrdnungVorhanden.Content = res.GetResource(LocalizationlbBrandOrdnungVorhanden)
+            lbBrandPlanaktStand.Content = res.GetResource(LocalizationlbBrandPlanaktStand)
+            lbSchulungPersSicherheit.Content = res.GetResource(LocalizationlbSchulungPersSicherheit)
+            lbRaeumungsuebungErforderlich.Content = res.GetResource(LocalizationlbRaeumungsuebungErforderlich)
+            lbPersonenErinnerungssystem.Content = res.GetResource(LocalizationlbPersonenErinnerungssystem)
+            lbWerAlarmiert.Content = res.GetResource(LocalizationlbWerAlarmiert)
 
             ' Binding and the handler come after all load-time edits to the row. Those edits
             ' therefore never reach DataChanged.

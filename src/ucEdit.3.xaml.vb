@@ -230,7 +230,7 @@ Partial Public Class ucEdit
 
             ' Both calls get the same provider name, category, AutoID and object key, so the event
             ' and the stored dates refer to the same appointment.
-            TORTERIO.BLL.FMTerminLayer.HandleTerminEvent(m_DataSource, param, TORTERIO.Secure.DRARALIOSecurityProvider.CurrentUser.ID)
+            TORTERIO.BLL.FMTerminLayer.HandleTerminEvent(m_DataSource, param, DRARALIOSecurity.DRARALIOSecurityProvider.CurrentUser.ID)
             TORTERIO.BLL.FMTerminLayer.SaveDates(m_DataSource, ProvidedName, objecttype, m_AutoID, m_LiegID & "-" & m_ObjID, erinnerung, letzte_termin, naechste_termin, Intervall, spanne, objecttype, Beschreibung)
 
         Catch ex As Exception

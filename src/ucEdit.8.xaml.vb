@@ -4,7 +4,6 @@ Imports TORTERIO.BLL
 
 Partial Public Class ucEdit
     Inherits System.Windows.Controls.UserControl
-    Implements System.Windows.Markup.IComponentConnector
 
 #Region "CMR"
 

@@ -1109,7 +1109,7 @@ Public Class ucEigenkontrolle
             If chkAusgabe.Checked Then
                 Dim test = ""
 
-                test = Dblayer.GetFilterStringFuerEigenkontrollen(CInt(nupVon.Value.ToString), CInt(nupBis.Value.ToString))
+                test = Dblayer.GetFilterStringFuerEigenkontrollen(CInt(nupVon.Value.ToString), CInt(nupBis.Value.ToString), 0, "Table")
                 brand.SQLParameters.Add("@filter", test)
 
                 brand.SelectedReport = "Brandschutz Eigenkontrollen Anstehende Arbeit"

@@ -1,0 +1,189 @@
+' Stand-ins for the host's custom controls: the grids (TORTERIO_DataGridView, ADGV.AdvancedDataGridView), the list view,
+' the quick text filter box over a grid's DataView, the grid service provider, the theme colours and the help provider.
+Namespace TORTERIO
+
+    ''' <summary>The host's data grid: a DataGridView with the host's defaults.</summary>
+    Public Class TORTERIO_DataGridView
+        Inherits DataGridView
+    End Class
+
+    Public Class TORTERIO_ListView
+        Inherits ListView
+    End Class
+
+    ''' <summary>
+    ''' A text box that filters the rows of a grid: every word typed must appear in one of the grid's columns
+    ''' (ExcludeColumns left out); ManualFilter is an extra row filter ANDed (or ORed) with it. FilterLabel shows the
+    ''' number of rows left.
+    ''' </summary>
+    Public Class DataGridFilterBox
+        Inherits UserControl
+
+        Private ReadOnly m_Text As New TextBox With {.Dock = DockStyle.Fill}
+        Private WithEvents m_Timer As New Timer With {.Interval = 250}
+        Private m_ManualFilter As String
+
+        Public Sub New()
+            Controls.Add(m_Text)
+            AddHandler m_Text.TextChanged, Sub(s, e)
+                                               m_Timer.Stop()
+                                               m_Timer.Start()
+                                           End Sub
+        End Sub
+
+        Public Property Datagrid As DataGridView
+        Public Property ExcludeColumns As String() = New String() {}
+        Public Property FilterLabel As Label
+        Public Property FilterPrefix As String
+        Public Property FilterPrefixOr As Boolean
+        Public Property ManualFilterOr As Boolean
+
+        Public Property FilterDelay As Integer
+            Get
+                Return m_Timer.Interval
+            End Get
+            Set(value As Integer)
+                m_Timer.Interval = Math.Max(1, value)
+            End Set
+        End Property
+
+        Public Property ManualFilter As String
+            Get
+                Return m_ManualFilter
+            End Get
+            Set(value As String)
+                m_ManualFilter = value
+                ApplyFilter()
+            End Set
+        End Property
+
+        Public Property SetFiltertext As String
+            Get
+                Return m_Text.Text
+            End Get
+            Set(value As String)
+                m_Text.Text = value
+                ApplyFilter()
+            End Set
+        End Property
+
+        Private Sub m_Timer_Tick(sender As Object, e As EventArgs) Handles m_Timer.Tick
+            m_Timer.Stop()
+            ApplyFilter()
+        End Sub
+
+        Private Function View() As DataView
+            If Datagrid Is Nothing Then Return Nothing
+            Dim source As Object = Datagrid.DataSource
+            If TypeOf source Is BindingSource Then source = CType(source, BindingSource).List
+            If TypeOf source Is DataView Then Return CType(source, DataView)
+            If TypeOf source Is DataTable Then Return CType(source, DataTable).DefaultView
+            Return Nothing
+        End Function
+
+        ''' <summary>Sets the row filter of the grid's view from the text, the prefix and the manual filter.</summary>
+        Public Sub ApplyFilter()
+            Dim dv As DataView = View()
+            If dv Is Nothing Then Return
+            Dim parts As New List(Of String)
+            For Each word As String In m_Text.Text.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+                Dim ors As New List(Of String)
+                For Each c As DataColumn In dv.Table.Columns
+                    If ExcludeColumns IsNot Nothing AndAlso ExcludeColumns.Contains(c.ColumnName, StringComparer.OrdinalIgnoreCase) Then Continue For
+                    If c.DataType Is GetType(Byte()) Then Continue For
+                    ors.Add(String.Format("Convert([{0}], 'System.String') LIKE '%{1}%'", c.ColumnName.Replace("]", "\]"), EscapeLike(word)))
+                Next
+                If ors.Count > 0 Then parts.Add("(" & String.Join(" OR ", ors) & ")")
+            Next
+            Dim filter As String = String.Join(" AND ", parts)
+            If Not String.IsNullOrEmpty(FilterPrefix) Then filter = Combine(FilterPrefix, filter, FilterPrefixOr)
+            If Not String.IsNullOrEmpty(m_ManualFilter) Then filter = Combine(m_ManualFilter, filter, ManualFilterOr)
+            dv.RowFilter = filter
+            If FilterLabel IsNot Nothing Then FilterLabel.Text = dv.Count & " / " & dv.Table.Rows.Count
+        End Sub
+
+        Private Shared Function Combine(a As String, b As String, useOr As Boolean) As String
+            If b = "" Then Return a
+            Return "(" & a & ")" & If(useOr, " OR ", " AND ") & "(" & b & ")"
+        End Function
+
+        Private Shared Function EscapeLike(text As String) As String
+            Dim sb As New Text.StringBuilder
+            For Each ch As Char In text
+                Select Case ch
+                    Case "'"c : sb.Append("''")
+                    Case "*"c, "%"c, "["c, "]"c : sb.Append("[").Append(ch).Append("]")
+                    Case Else : sb.Append(ch)
+                End Select
+            Next
+            Return sb.ToString()
+        End Function
+    End Class
+
+End Namespace
+
+Namespace TORTERIO.ADGV
+
+    Public Enum ADGVColumnHeaderCellBehavior
+        NoSort = 0
+        Sorting = 1
+        Filter_And_Sort = 2
+        Custom = 3
+    End Enum
+
+    Public Enum ADGVFilterMenuDateTimeGrouping
+        Year = 0
+        Year_Month = 1
+        Day = 2
+        DayMonthYear = 3
+    End Enum
+
+    ''' <summary>The host's grid with column filters; the stand-in keeps its settings and sorts by header click.</summary>
+    Public Class AdvancedDataGridView
+        Inherits DataGridView
+        Public Property DefaultCellBehavior As ADGVColumnHeaderCellBehavior
+        Public Property DefaultDateTimeGrouping As ADGVFilterMenuDateTimeGrouping
+        Public Property SortDescription As Dictionary(Of String, String)
+    End Class
+
+End Namespace
+
+Namespace TORTERIO.RKVView.CommonUIControls.Tools
+
+    ''' <summary>Binds data to the host's grids.</summary>
+    Public Class DataGridViewServiceProvider
+        Private Shared ReadOnly m_Registered As New List(Of DataGridView)
+
+        Public Shared Sub Register(dgv As DataGridView)
+            If Not m_Registered.Contains(dgv) Then m_Registered.Add(dgv)
+        End Sub
+
+        Public Shared Sub Fill(dgv As DataGridView, data As Object)
+            dgv.DataSource = data
+        End Sub
+    End Class
+
+End Namespace
+
+Namespace TORTERIO.TORTERIO_Theming
+
+    Public Class Theme
+        Public Property AccentColor As Color = Color.FromArgb(0, 102, 153)
+        Public Property TextColor As Color = Color.Black
+        Public Property InfoColor As Color = Color.LightYellow
+    End Class
+
+    Public Class Theming
+        Public Shared Property CurrentTheme As New Theme
+    End Class
+
+End Namespace
+
+Namespace TORTERIO.BLL
+
+    ''' <summary>The host's help provider: a WinForms HelpProvider.</summary>
+    Public Class TORTERIOHelpProvider
+        Inherits HelpProvider
+    End Class
+
+End Namespace
