@@ -334,14 +334,14 @@ Partial Public Class BRSMain
                 result = result + "left join @tabEigenkontrolleAlleJahreMangel  AlleJahreMangel on  AlleJahreMangel.RKVID = T_Brandschutz.LIEGID + '-' + T_Brandschutz.Objekt_ID and AlleJahreMangel.ismangel = 1  " + vbNewLine
                 result = result + "left join @tabEigenkontrolleAlleJahreMangelOffen  AlleJahreMangelOffen on  AlleJahreMangelOffen.RKVID = T_Brandschutz.LIEGID + '-' + T_Brandschutz.Objekt_ID and AlleJahreMangelOffen.ismangel = 1 and  (AlleJahreMangelOffen.Behoben Is null Or AlleJahreMangelOffen.Behoben = 0)" + vbNewLine
             Else
-                result = result + "left join @tabAlleAktuellesJahr AlleAktuellesJahr on AlleAktuellesJahr.jahr = YEAR(getdate()) and AlleAktuellesJahr.RKVID = T_Brandschutz.LIEGID" + vbNewLine
-                result = result + "left join @tabMangelAktuellesJahr MangelAktuellesJahr on MangelAktuellesJahr.jahr = YEAR(getdate()) and MangelAktuellesJahr.RKVID = T_Brandschutz.LIEGID and MangelAktuellesJahr.ismangel = 1" + vbNewLine
+                result = result + "left join @tabAlleAktuellesJahr AlleAktuellesJahr on AlleAktuellesJahr.jahr = YEAR(getdate()) and AlleAktuellesJahr.RKVID = concat(T_Brandschutz.LIEGID, '-000')" + vbNewLine
+                result = result + "left join @tabMangelAktuellesJahr MangelAktuellesJahr on MangelAktuellesJahr.jahr = YEAR(getdate()) and MangelAktuellesJahr.RKVID = concat(T_Brandschutz.LIEGID, '-000') and MangelAktuellesJahr.ismangel = 1" + vbNewLine
 
-                ' The open current-year count is matched against the '-000' form of the property
-                ' ID, in the same way the counts were grouped above.
+                ' The counts are matched against the '-000' form of the property ID, in the same
+                ' way they were grouped above.
                 result = result + "left join @tabMangelOffenAktuellesJahr MangelOffenAktuellesJahr on MangelOffenAktuellesJahr.jahr = YEAR(getdate()) and MangelOffenAktuellesJahr.RKVID = concat(T_Brandschutz.LIEGID, '-000')  and MangelOffenAktuellesJahr.ismangel = 1 and  (MangelOffenAktuellesJahr.Behoben Is null Or MangelOffenAktuellesJahr.Behoben = 0)" + vbNewLine
-                result = result + "left join @tabEigenkontrolleAlleJahreMangel  AlleJahreMangel on  AlleJahreMangel.RKVID = T_Brandschutz.LIEGID and AlleJahreMangel.ismangel = 1  " + vbNewLine
-                result = result + "left join @tabEigenkontrolleAlleJahreMangelOffen  AlleJahreMangelOffen on  AlleJahreMangelOffen.RKVID = T_Brandschutz.LIEGID and AlleJahreMangelOffen.ismangel = 1 and  (AlleJahreMangelOffen.Behoben Is null Or AlleJahreMangelOffen.Behoben = 0)" + vbNewLine
+                result = result + "left join @tabEigenkontrolleAlleJahreMangel  AlleJahreMangel on  AlleJahreMangel.RKVID = concat(T_Brandschutz.LIEGID, '-000') and AlleJahreMangel.ismangel = 1  " + vbNewLine
+                result = result + "left join @tabEigenkontrolleAlleJahreMangelOffen  AlleJahreMangelOffen on  AlleJahreMangelOffen.RKVID = concat(T_Brandschutz.LIEGID, '-000') and AlleJahreMangelOffen.ismangel = 1 and  (AlleJahreMangelOffen.Behoben Is null Or AlleJahreMangelOffen.Behoben = 0)" + vbNewLine
             End If
 
             Return result

@@ -73,6 +73,19 @@ End Namespace
 
 Namespace TORTERIO.BLL
 
+    ''' <summary>The document categories and their words (positions) a plug-in files documents under.</summary>
+    Public Class FMDocuments
+        Public Shared Sub CreateCategory(ds As TORTERIODataSource, categoryId As String, name As String, key As String, display As String)
+            ds.ExcecuteNonQuery("insert into t_doc_category (categoryid, name, key, display) values (@id, @name, @key, @display) on conflict do nothing",
+                                ds.GetNewParameter("@id", CInt(categoryId)), ds.GetNewParameter("@name", name), ds.GetNewParameter("@key", key), ds.GetNewParameter("@display", display))
+        End Sub
+
+        Public Shared Sub CreateWord(ds As TORTERIODataSource, categoryId As Integer, wordId As Integer, name As String)
+            ds.ExcecuteNonQuery("insert into t_doc_word (categoryid, wid, name) values (@id, @wid, @name) on conflict do nothing",
+                                ds.GetNewParameter("@id", categoryId), ds.GetNewParameter("@wid", wordId), ds.GetNewParameter("@name", name))
+        End Sub
+    End Class
+
     ''' <summary>The validity period given to documents filed through FDoc.</summary>
     Public Class Dokumentenlaufzeit
         Public Sub New(ds As TORTERIODataSource, active As Boolean, id As Integer, key As String, bereich As String, subBereich As String, jahr As Object, wholeYear As Boolean)

@@ -147,7 +147,14 @@ Namespace TORTERIO.PlugInLib
         Public Function LoadPlugIns(assemblyFile As String) As List(Of IPlugIn)
             Dim asm As Assembly = Assembly.LoadFrom(assemblyFile)
             Dim created As New List(Of IPlugIn)
-            For Each t As Type In asm.GetTypes()
+            Dim types As Type()
+            Try
+                types = asm.GetTypes()
+            Catch ex As ReflectionTypeLoadException
+                ' Types naming an assembly this runtime lacks (WPF under Mono) cannot load; the others can.
+                types = ex.Types.Where(Function(t) t IsNot Nothing).ToArray()
+            End Try
+            For Each t As Type In types
                 If t.GetCustomAttributes(GetType(PlugInInfo), False).Length > 0 AndAlso GetType(IPlugIn).IsAssignableFrom(t) Then
                     Dim p As IPlugIn = CType(Activator.CreateInstance(t), IPlugIn)
                     p.PlugInManager = Me

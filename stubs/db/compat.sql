@@ -1,0 +1,387 @@
+-- Stand-in for SQL Server's built-in functions, operators and implicit conversions (and for the host
+-- database's own routines in schema dbo), so that the plug-in's T-SQL runs on PostgreSQL with as little
+-- query rewriting as possible. This is the server-side half of the compatibility layer (PLAN.md
+-- "Data: SQL Server stand-in"); the query-text rewrite in the data-source stand-in does the rest
+-- ([x], TOP n, convert(), FOR XML PATH(''), stuff(), PIVOT, CROSS APPLY, "delete T where", the table-variable
+-- batch, xml .value(), NULLS FIRST).
+--
+-- Apply after stubs/db/host.sql and src/db/schema.sql, with psql -v ON_ERROR_STOP=1, as a superuser (the
+-- int -> boolean assignment cast updates pg_cast). Function bodies that name tables are checked only when
+-- called. Every object below names one caller in src/*.vb.
+
+set check_function_bodies = off;
+
+create schema if not exists dbo;
+create schema if not exists sys;
+
+-- ---------------------------------------------------------------------------------------------------------
+-- String concatenation with +
+-- ---------------------------------------------------------------------------------------------------------
+
+-- 'a' + 'b'; NULL + 'x' is NULL as in SQL Server (CONCAT_NULL_YIELDS_NULL). citext operands resolve here
+-- through citext's implicit cast to text. The result is citext, so a concatenation compares
+-- case-insensitively like the columns (doc.rkv_id = T_BRANDSCHUTZ.LIEGID + '-' + ..., BRSMain.7.vb:306;
+-- RKV_ID like '%' + @rkvid + '%', DBLayer.5.vb:367).
+-- Caller: DBLayer.5.vb:351  wirtschaftskoerper + ' (' + liegid + ')'
+create function tsql_concat(text, text) returns citext
+    language sql immutable parallel safe
+    as $$ select ($1 || $2)::citext $$;
+create operator + (leftarg = text, rightarg = text, function = tsql_concat);
+
+-- ---------------------------------------------------------------------------------------------------------
+-- Scalar functions
+-- ---------------------------------------------------------------------------------------------------------
+
+-- getdate(): the statement's start time, local, without time zone (datetime).
+-- Caller: Dblayer.vb:82  insert into t_brandschutzbuch(..., crdat) values (..., getdate())
+create function getdate() returns timestamp
+    language sql stable parallel safe
+    as $$ select statement_timestamp()::timestamp $$;
+
+-- isnull(a, b) = coalesce(a, b), on any two compatible types.
+-- Caller: BRSMain.4.vb:124  isnull(obj.BEZ,'Alle Objekte der Liegenschaft')
+create function isnull(anycompatible, anycompatible) returns anycompatible
+    language sql immutable parallel safe
+    as $$ select coalesce($1, $2) $$;
+
+-- isnull(bit column, 0|1): boolean and integer have no common type, so this overload turns the integer
+-- into a boolean (0 = false).
+-- Caller: Dblayer.3.vb:96  isnull(IsMangel,0) <> 0
+create function isnull(boolean, integer) returns boolean
+    language sql immutable parallel safe
+    as $$ select coalesce($1, $2 <> 0) $$;
+
+-- len(x): number of characters without trailing blanks. The text overload takes text, citext, literals and
+-- untyped parameters; the polymorphic one any other scalar (SQL Server converts a number to its text
+-- first, len(12345) = 5).
+-- Caller (text): BRSMain.4.vb:175  len(zuidtext) > 0 ; FDatenHistorie.vb:164  len(eigendatum.monat)
+-- Caller (any): none in src today (every len() argument is a citext column of schema.sql); kept so that
+--               len() of a non-text column works (notes/dblayer.md: FDatenHistorie.vb:164 passes an int
+--               when eigendatum.monat is an integer column).
+create function len(text) returns integer
+    language sql immutable parallel safe
+    as $$ select length(rtrim($1)) $$;
+create function len(anynonarray) returns integer
+    language sql immutable parallel safe
+    as $$ select length(rtrim($1::text)) $$;
+
+-- charindex(find, search, start): 1-based position of find in search from start (start < 1 counts as 1),
+-- 0 when absent; case-insensitive like the SQL Server default collation.
+-- Caller: Dblayer.8.vb:123  substring(username,charindex('@', username, 0) + 1,len(username))
+create function charindex(text, text, integer) returns integer
+    language sql immutable parallel safe
+    as $$
+    select case
+               when $3 is null or $3 <= 1 then strpos(lower($2), lower($1))
+               when strpos(lower(substr($2, $3)), lower($1)) = 0 then 0
+               else strpos(lower(substr($2, $3)), lower($1)) + $3 - 1
+           end
+    $$;
+
+-- replicate(s, n) = s repeated n times.
+-- Caller: Dblayer.8.vb:222  RIGHT(REPLICATE('0',7) + Beauftragter,7)
+create function replicate(text, integer) returns text
+    language sql immutable parallel safe
+    as $$ select repeat($1, $2) $$;
+
+-- iif(condition, then, else); a NULL condition gives the else value as in SQL Server.
+-- Caller: DBLayer.5.vb:110  iif(zuw.AuftragID is null, 'Auftrag anlegen', '') createAuftrag
+create function iif(boolean, anycompatible, anycompatible) returns anycompatible
+    language sql immutable parallel safe
+    as $$ select case when $1 then $2 else $3 end $$;
+
+-- year(d) / month(d) for timestamp (datetime columns and getdate()), date and timestamptz. The date overload
+-- also keeps a date argument from being resolved to the timestamptz overload (date casts implicitly to
+-- both), the timestamptz one serves timestamptz values (Npgsql sends a UTC DateTime parameter as
+-- timestamptz).
+-- Callers: Dblayer.3.vb:188  Jahr < year(GETDATE()) ; Dblayer.vb:165  year(LaufzeitVon) (timestamp);
+--          date columns of schema.sql (abgeschlossen, behebungsfrist, ...) and timestamptz have no direct
+--          caller in src today.
+create function year(timestamp) returns integer
+    language sql immutable parallel safe
+    as $$ select extract(year from $1)::integer $$;
+create function year(date) returns integer
+    language sql immutable parallel safe
+    as $$ select extract(year from $1)::integer $$;
+create function year(timestamptz) returns integer
+    language sql stable parallel safe
+    as $$ select extract(year from $1)::integer $$;
+
+-- Callers: BRSMain.6.vb:411  Month(rund.RundgangWann) ; Brandschutz.vb:174  MONTH(GETDATE()) > 1
+create function month(timestamp) returns integer
+    language sql immutable parallel safe
+    as $$ select extract(month from $1)::integer $$;
+create function month(date) returns integer
+    language sql immutable parallel safe
+    as $$ select extract(month from $1)::integer $$;
+create function month(timestamptz) returns integer
+    language sql stable parallel safe
+    as $$ select extract(month from $1)::integer $$;
+
+-- left(date, n): SQL Server converts a date to text as 'yyyy-mm-dd' first.
+-- Caller: DBLayer.5.vb:43  left(cast(RundgangWann As Date),7) = '2024-03'
+create function left(date, integer) returns text
+    language sql immutable parallel safe
+    as $$ select left(to_char($1, 'YYYY-MM-DD'), $2) $$;
+
+-- ---------------------------------------------------------------------------------------------------------
+-- The host database's own routines (schema dbo)
+-- ---------------------------------------------------------------------------------------------------------
+
+-- tsql_split(list, separator): the trimmed, non-empty entries of a separated list with their position.
+-- Helper of dbo.spSplitString, dbo.PnrsToNames and dbo.ResolvePNRs below (callers there).
+create function tsql_split(list text, separator text) returns table (n bigint, entry citext)
+    language sql immutable parallel safe
+    as $$
+    select t.n, btrim(t.entry)::citext
+      from unnest(string_to_array(list, separator)) with ordinality as t(entry, n)
+     where btrim(t.entry) <> ''
+    $$;
+
+-- dbo.spSplitString(list, separator): one row per entry of a separated list, column PNR, in list order;
+-- entries are trimmed and empty entries are left out ("12;;7;" gives 12 and 7). A NULL list gives no rows.
+-- Callers: Dblayer.3.vb:76  cross apply dbo.spSplitString(pnrs,';') as split ; Dblayer.2.vb:204 (GetMelder)
+create function dbo.spsplitstring(list text, separator text) returns table (pnr citext)
+    language sql immutable parallel safe
+    as $$ select s.entry from tsql_split(list, separator) s order by s.n $$;
+
+-- dbo.PnrsToNames(pnrs, separator, outSeparator, unknownText): the names ("Familienname Vorname", as
+-- rtrim(fnam) + ' ' + rtrim(vnam) elsewhere in the plug-in) of the persons in a separated PNR list, in list
+-- order, joined by outSeparator (an empty outSeparator joins with ', '). A PNR without a T_FMS_Person row
+-- shows as unknownText, or as the PNR itself when unknownText is empty. NULL list -> NULL, empty list -> ''.
+-- Callers: Dblayer.2.vb:135  dbo.PnrsToNames(Auftraggeber,';','','') as AuftraggeberText ;
+--          BRSMain.7.vb:322  dbo.PnrsToNames(dbo.ResolvePNRs(BS_BSB_gesondert, ';'), ';', ',','')
+create function dbo.pnrstonames(pnrs text, separator text, outseparator text, unknowntext text) returns text
+    language sql stable parallel safe
+    as $$
+    select case when pnrs is null then null else
+           coalesce((select string_agg(coalesce(nullif(btrim(concat_ws(' ', rtrim(p.fnam::text), rtrim(p.vnam::text))), ''),
+                                                case when coalesce(unknowntext, '') = '' then s.entry::text else unknowntext end),
+                                       case when coalesce(outseparator, '') = '' then ', ' else outseparator end
+                                       order by s.n)
+                       from tsql_split(pnrs, separator) s
+                       left join t_fms_person p on p.pnr = s.entry), '')
+           end
+    $$;
+
+-- dbo.ResolvePNRs(pnrs, separator): the PNR list made canonical: entries trimmed, empty entries and repeats
+-- dropped (first occurrence kept, case-insensitive), an entry that is no PNR but a person's IDENT replaced
+-- by that person's PNR; joined by separator. NULL list -> NULL, empty list -> ''.
+-- Caller: BRSMain.7.vb:322  dbo.ResolvePNRs(BS_BSB_gesondert, ';')
+create function dbo.resolvepnrs(pnrs text, separator text) returns text
+    language sql stable parallel safe
+    as $$
+    select case when pnrs is null then null else
+           coalesce((select string_agg(r.pnr::text, separator order by r.n)
+                       from (select distinct on (r0.pnr) r0.pnr, r0.n
+                               from (select coalesce((select p.pnr from t_fms_person p
+                                                       where p.ident = s.entry
+                                                         and not exists (select 1 from t_fms_person q where q.pnr = s.entry)
+                                                       order by p.pnr limit 1),
+                                                     s.entry) as pnr,
+                                            s.n
+                                       from tsql_split(pnrs, separator) s) r0
+                              order by r0.pnr, r0.n) r), '')
+           end
+    $$;
+
+-- spUpdateBrandschutzEigenkontrollePersonen(@FilterLiegID, @FilterObjID): refreshes the persons assigned to
+-- the self-inspections (T_Brandschutzbuch_EigenkontrollePerson) of one property/object. The logbook key is
+-- LIEGID-OBJID; for OBJID '000' (or empty) the property-wide key LIEGID is covered as well.
+--   1. every assignment takes the rkvid and jahr of its self-inspection (after a logbook was copied, moved
+--      to object-dependent keys or its year changed);
+--   2. assignments under these keys whose self-inspection no longer exists, or with an empty PNR, go;
+--   3. a PNR assigned twice to the same self-inspection keeps only its first row.
+-- Persons are never added here: an empty selection in ucEigenkontrolle deliberately leaves a
+-- self-inspection without persons. Called with CALL (a procedure, so sys.objects lists it as type 'P').
+-- Caller: Dblayer.8.vb:241  ds.ExcecuteProcedure("spUpdateBrandschutzEigenkontrollePersonen", FilterLiegID, FilterObjID)
+--         (after Dblayer.8.vb:238 found it in sys.objects); reached from Dblayer.vb:93, ucEigenkontrolle.vb:574.
+create procedure spupdatebrandschutzeigenkontrollepersonen(filterliegid text, filterobjid text)
+    language plpgsql
+    as $$
+declare
+    v_objid citext := coalesce(nullif(btrim(filterobjid), ''), '000');
+    v_keys  citext[];
+begin
+    v_keys := array[(btrim(filterliegid) || '-' || v_objid)::citext];
+    if v_objid = '000' then
+        v_keys := v_keys || btrim(filterliegid)::citext;
+    end if;
+
+    update t_brandschutzbuch_eigenkontrolleperson p
+       set rkvid = e.rkv_id,
+           jahr  = e.jahr
+      from t_brandschutzbuch_eigenkontrolle e
+     where e.autoid = p.eigenkontrolleid
+       and e.rkv_id = any (v_keys)
+       and (p.rkvid is distinct from e.rkv_id or p.jahr is distinct from e.jahr);
+
+    delete from t_brandschutzbuch_eigenkontrolleperson p
+     where p.rkvid = any (v_keys)
+       and (coalesce(btrim(p.pnr::text), '') = ''
+            or not exists (select 1 from t_brandschutzbuch_eigenkontrolle e where e.autoid = p.eigenkontrolleid));
+
+    delete from t_brandschutzbuch_eigenkontrolleperson p
+     using t_brandschutzbuch_eigenkontrolleperson q
+     where p.rkvid = any (v_keys)
+       and q.eigenkontrolleid = p.eigenkontrolleid
+       and q.pnr = p.pnr
+       and q.autoid < p.autoid;
+end
+$$;
+
+-- ---------------------------------------------------------------------------------------------------------
+-- Catalog: sys.objects and object_id()
+-- ---------------------------------------------------------------------------------------------------------
+
+-- sys.objects: the routines, tables and views of schemas public and dbo with SQL Server's type codes
+-- ('P' procedure, 'FN' scalar function, 'TF' table-valued function, 'U' table, 'V' view).
+-- Caller: Dblayer.8.vb:238  SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[spUpdate...]') AND type in (N'P', N'PC')
+create view sys.objects as
+    select p.oid::integer                  as object_id,
+           p.proname::text                 as name,
+           n.oid::integer                  as schema_id,
+           case when p.prokind = 'p' then 'P'
+                when p.prokind = 'a' then 'AF'
+                when p.proretset then 'TF'
+                else 'FN' end              as type,
+           case when p.prokind = 'p' then 'SQL_STORED_PROCEDURE'
+                when p.prokind = 'a' then 'AGGREGATE_FUNCTION'
+                when p.proretset then 'SQL_TABLE_VALUED_FUNCTION'
+                else 'SQL_SCALAR_FUNCTION' end as type_desc
+      from pg_proc p
+      join pg_namespace n on n.oid = p.pronamespace
+     where n.nspname in ('public', 'dbo')
+    union all
+    select c.oid::integer,
+           c.relname::text,
+           n.oid::integer,
+           case when c.relkind = 'v' then 'V' else 'U' end,
+           case when c.relkind = 'v' then 'VIEW' else 'USER_TABLE' end
+      from pg_class c
+      join pg_namespace n on n.oid = c.relnamespace
+     where n.nspname in ('public', 'dbo')
+       and c.relkind in ('r', 'p', 'v');
+
+-- object_id(name): the object_id of sys.objects for a name written as name, [name], dbo.name or [dbo].[name]
+-- (case-insensitive; the schema part is ignored, T-SQL's dbo covers both public and dbo here); NULL when
+-- there is no such object.
+-- Caller: Dblayer.8.vb:238  OBJECT_ID(N'[spUpdateBrandschutzEigenkontrollePersonen]')
+create function object_id(text) returns integer
+    language sql stable parallel safe
+    as $$
+    select o.object_id
+      from sys.objects o
+     where lower(o.name) = lower(regexp_replace(replace(replace(replace($1, '[', ''), ']', ''), '"', ''), '^.*\.', ''))
+     order by o.object_id
+     limit 1
+    $$;
+
+-- ---------------------------------------------------------------------------------------------------------
+-- bit columns (boolean) against integers
+-- ---------------------------------------------------------------------------------------------------------
+
+-- bit = int compares as numbers (true = 1, false = 0), as SQL Server converts the bit to int.
+create function tsql_bool_eq_int(boolean, integer) returns boolean
+    language sql immutable parallel safe as $$ select $1::integer = $2 $$;
+create function tsql_bool_ne_int(boolean, integer) returns boolean
+    language sql immutable parallel safe as $$ select $1::integer <> $2 $$;
+create function tsql_int_eq_bool(integer, boolean) returns boolean
+    language sql immutable parallel safe as $$ select $1 = $2::integer $$;
+create function tsql_int_ne_bool(integer, boolean) returns boolean
+    language sql immutable parallel safe as $$ select $1 <> $2::integer $$;
+
+-- Caller: DBLayer.5.vb:30  T_Brandschutzbuch_Rundgangmangel.behoben=1 ; Dblayer.2.vb:164  InActive = 0
+create operator = (leftarg = boolean, rightarg = integer, function = tsql_bool_eq_int,
+                   commutator = =, negator = <>, restrict = eqsel, join = eqjoinsel);
+-- Caller: Dblayer.3.vb:96  isnull(IsMangel,0) <> 0
+create operator <> (leftarg = boolean, rightarg = integer, function = tsql_bool_ne_int,
+                    commutator = <>, negator = =, restrict = neqsel, join = neqjoinsel);
+-- Caller: Brandschutz.vb:150  "case when (...) then 1 else 0 end" compared with the Boolean search
+--         parameter "offen" (searchparamoffen, Operand.Equal, Brandschutz.vb:258) - int = bool.
+create operator = (leftarg = integer, rightarg = boolean, function = tsql_int_eq_bool,
+                   commutator = =, negator = <>, restrict = eqsel, join = eqjoinsel);
+-- No direct caller: negator of =(integer, boolean) above (NOT (case ... end = @offen)).
+create operator <> (leftarg = integer, rightarg = boolean, function = tsql_int_ne_bool,
+                    commutator = <>, negator = =, restrict = neqsel, join = neqjoinsel);
+
+-- int -> boolean as an ASSIGNMENT cast (it is explicit-only in PostgreSQL): INSERT/UPDATE may write 0/1
+-- into bit columns, as literals or as integer parameters.
+-- Callers: ucUebung.vb:197  update T_Brandschutzbuch_Uebung set inaktiv = 1 ;
+--          Dblayer.2.vb:176  iu.AddDataParameter("InActive", 1)
+update pg_cast set castcontext = 'a'
+ where castsource = 'integer'::regtype and casttarget = 'boolean'::regtype;
+
+-- ---------------------------------------------------------------------------------------------------------
+-- datetime against integer: AufgelassenDatum = 0 (SQL Server reads int n as 1900-01-01 + n days)
+-- ---------------------------------------------------------------------------------------------------------
+
+create function tsql_ts_eq_int(timestamp, integer) returns boolean
+    language sql immutable parallel safe
+    as $$ select $1 = timestamp '1900-01-01' + make_interval(days => $2) $$;
+-- Caller: BRSMain.7.vb:159  (AufgelassenDatum is null or AufgelassenDatum = 0)
+create operator = (leftarg = timestamp, rightarg = integer, function = tsql_ts_eq_int,
+                   restrict = eqsel, join = eqjoinsel);
+
+-- ---------------------------------------------------------------------------------------------------------
+-- text against integer (SQL Server converts the text to int): jahr is citext in schema.sql, ids are
+-- integer, t_fm_changetracking.primarykeyvalue is text. citext operands reach these operators through
+-- citext's implicit cast to text; there is no (citext, integer) candidate besides these, so resolution is
+-- unambiguous. Text that is not a number compares as NULL (SQL Server would raise a conversion error).
+-- ---------------------------------------------------------------------------------------------------------
+
+create function tsql_num(text) returns numeric
+    language sql immutable parallel safe
+    as $$ select case when $1 ~ '^\s*[-+]?[0-9]+(\.[0-9]*)?\s*$' then btrim($1)::numeric end $$;
+
+create function tsql_text_eq_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) =  $2 $$;
+create function tsql_text_ne_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) <> $2 $$;
+create function tsql_text_lt_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) <  $2 $$;
+create function tsql_text_gt_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) >  $2 $$;
+create function tsql_text_le_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) <= $2 $$;
+create function tsql_text_ge_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) >= $2 $$;
+create function tsql_int_eq_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 =  tsql_num($2) $$;
+create function tsql_int_ne_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 <> tsql_num($2) $$;
+create function tsql_int_lt_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 <  tsql_num($2) $$;
+create function tsql_int_gt_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 >  tsql_num($2) $$;
+create function tsql_int_le_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 <= tsql_num($2) $$;
+create function tsql_int_ge_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 >= tsql_num($2) $$;
+
+-- text = int. Callers: BRSMain.7.vb:311  bsb.Jahr=year(getdate()) ;
+--                     DBLayer.5.vb:25  substring(RKV_ID,12,5) = T_Brandschutzbuch_Rundgang.AutoID
+create operator = (leftarg = text, rightarg = integer, function = tsql_text_eq_int,
+                   commutator = =, negator = <>, restrict = eqsel, join = eqjoinsel);
+-- text <> int. No direct caller: negator of text = int (NOT (Jahr = year(GETDATE())), Dblayer.3.vb:188).
+create operator <> (leftarg = text, rightarg = integer, function = tsql_text_ne_int,
+                    commutator = <>, negator = =, restrict = neqsel, join = neqjoinsel);
+-- text < int. Caller: Dblayer.3.vb:188  Jahr < year(GETDATE())
+create operator < (leftarg = text, rightarg = integer, function = tsql_text_lt_int,
+                   commutator = >, negator = >=, restrict = scalarltsel, join = scalarltjoinsel);
+-- text > int. No direct caller: commutator of int < text and negator of text <= int.
+create operator > (leftarg = text, rightarg = integer, function = tsql_text_gt_int,
+                   commutator = <, negator = <=, restrict = scalargtsel, join = scalargtjoinsel);
+-- text <= int. No direct caller: negator of text > int and commutator of int >= text.
+create operator <= (leftarg = text, rightarg = integer, function = tsql_text_le_int,
+                    commutator = >=, negator = >, restrict = scalarlesel, join = scalarlejoinsel);
+-- text >= int. Caller: BRSMain.4.vb:179  jahr >=2014
+create operator >= (leftarg = text, rightarg = integer, function = tsql_text_ge_int,
+                    commutator = <=, negator = <, restrict = scalargesel, join = scalargejoinsel);
+-- int = text. Callers: FDatenHistorie.vb:180  eigen.AutoID = track.primarykeyvalue ;
+--                     FDatenHistorie.vb:187  ixdoc.id = track.PrimaryKeyValue
+create operator = (leftarg = integer, rightarg = text, function = tsql_int_eq_text,
+                   commutator = =, negator = <>, restrict = eqsel, join = eqjoinsel);
+-- int <> text. No direct caller: negator of int = text (and commutator of text <> int).
+create operator <> (leftarg = integer, rightarg = text, function = tsql_int_ne_text,
+                    commutator = <>, negator = =, restrict = neqsel, join = neqjoinsel);
+-- int < text. No direct caller: commutator of text > int.
+create operator < (leftarg = integer, rightarg = text, function = tsql_int_lt_text,
+                   commutator = >, negator = >=, restrict = scalarltsel, join = scalarltjoinsel);
+-- int > text. No direct caller: commutator of text < int (Dblayer.3.vb:188, when the planner swaps sides).
+create operator > (leftarg = integer, rightarg = text, function = tsql_int_gt_text,
+                   commutator = <, negator = <=, restrict = scalargtsel, join = scalargtjoinsel);
+-- int <= text. No direct caller: commutator of text >= int (BRSMain.4.vb:179, when the planner swaps sides).
+create operator <= (leftarg = integer, rightarg = text, function = tsql_int_le_text,
+                    commutator = >=, negator = >, restrict = scalarlesel, join = scalarlejoinsel);
+-- int >= text. No direct caller: commutator of text <= int.
+create operator >= (leftarg = integer, rightarg = text, function = tsql_int_ge_text,
+                    commutator = <=, negator = <, restrict = scalargesel, join = scalargejoinsel);

@@ -1,0 +1,277 @@
+-- Stand-in for the HOST program's tables and views (the facility-management host is not available here).
+-- Only the host tables and views that the plug-in's SQL and code name, with the columns it reads and writes,
+-- plus what the host stand-in classes (documents, dates, processes, lookups, sign-in) need to work.
+-- The plug-in's own tables (T_Brandschutz*, T_Brandschutzbuch*) are in src/db/schema.sql.
+--
+-- Apply order on an empty database (psql -v ON_ERROR_STOP=1): this file, src/db/schema.sql, stubs/db/compat.sql.
+-- Conventions: unquoted identifiers (fold to lower case); every text column citext (SQL Server compares
+-- case-insensitively); bit -> boolean; identity keys -> serial primary key; datetime -> timestamp.
+--
+-- Column names are chosen so that the plug-in's unqualified column references stay unambiguous in its
+-- joins, e.g. T_DOC_EXT has no "id" (Dblayer.vb:154 "COUNT(id) from ixDoc left join T_DOC_EXT"), no
+-- path/label/ext (ucBrowser.vb:70) and ixDoc has no rkv_id/categoryid/wid/laufzeit* (Dblayer.vb:159,
+-- Dblayer.6.vb:354); T_OBJEKT has no objekttyp/aufgelassendatum (BRSMain.7.vb:159); T_FM_TERMINE has no
+-- jahr (BRSMain.4.vb:178).
+
+create extension if not exists citext;
+
+-- ---------------------------------------------------------------------------------------------------------
+-- Users and sign-in
+-- ---------------------------------------------------------------------------------------------------------
+
+-- Host users. Read: ixuser.name joined on cruid/chuid (Dblayer.vb:327, Dblayer.6.vb:33, Dblayer.4.vb:75),
+-- convert(nvarchar,ixuser.id) (Dblayer.7.vb:440). The sign-in stand-in reads id, name, pnr.
+create table ixuser (
+    id    serial primary key,
+    name  citext,
+    pnr   citext
+);
+
+-- Host security policies (PLAN.md "Sign-in and permissions"): one row per user and object name,
+-- optionally limited to one rkv_id (a property id or LIEGID-OBJID). No row = no rights.
+create table t_security_policy (
+    id          serial primary key,
+    userid      integer,
+    objectname  citext,
+    rkv_id      citext,
+    allowread   boolean,
+    allowwrite  boolean,
+    grouplevel  integer
+);
+
+-- ---------------------------------------------------------------------------------------------------------
+-- Persons
+-- ---------------------------------------------------------------------------------------------------------
+
+-- Employees. PNR is the person number ('0012345'); the plug-in stores ';'-separated PNR lists elsewhere.
+-- Read: pnr, ident, fnam (family name), vnam (first name) (BrsPersonAnzeige.vb:171, Dblayer.2.vb:161,
+-- Dblayer.3.vb:112, Dblayer.7.vb:518, BRSMain.6.vb:269). email/hauptnrbez/klappe feed the telephone-directory
+-- view below (FMCommon.GetMitarbeiterDaten, Dblayer.7.vb:25-38); virtuell marks placeholder persons
+-- (PersonSelector.ShowVirtuellePersonen, ucBrowser.vb:504).
+create table t_fms_person (
+    pnr         citext primary key,
+    ident       citext,
+    fnam        citext,
+    vnam        citext,
+    email       citext,
+    hauptnrbez  citext,
+    klappe      citext,
+    virtuell    boolean default false
+);
+
+-- Telephone directory view of the employees. Read: HauptNrBez by Id = PNR (Dblayer.2.vb:218);
+-- hauptnrbez, klappe, email (Dblayer.7.vb:25-38 via FMCommon.GetMitarbeiterDaten).
+create view t_telvz_vwmitarbeitererw as
+    select p.pnr                                                 as id,
+           p.ident,
+           p.fnam,
+           p.vnam,
+           (rtrim(p.fnam::text) || ' ' || rtrim(p.vnam::text))::citext as name,
+           p.email,
+           p.hauptnrbez,
+           p.klappe
+      from t_fms_person p;
+
+-- ---------------------------------------------------------------------------------------------------------
+-- Properties and objects (buildings)
+-- ---------------------------------------------------------------------------------------------------------
+
+-- Properties; liegid is six characters ('001112'). Read: BRSMain.7.vb:183-189, 289-294, 324 (address,
+-- Wirtschaftskoerper, Objekttyp, Eigentuemer), BRSMain.7.vb:159 (AufgelassenDatum: NULL or 0 = still in use),
+-- ucEdit.2.xaml.vb:83, DBLayer.5.vb:351.
+create table t_liegenschaft (
+    liegid              citext primary key,
+    wirtschaftskoerper  citext,
+    objekttyp           citext,
+    strasse             citext,
+    hausnr              citext,
+    plz                 citext,
+    ort                 citext,
+    eigentuemer         citext,
+    aufgelassendatum    timestamp
+);
+
+-- Objects (buildings) of a property; objid is three characters ('001'; '000' is never a row, it stands for
+-- the whole property). brand_beauf / brand_vertret are ';'-separated PNR lists of the fire-safety officers
+-- and deputies, written by ucBrowser.vb:254 and ucEdit.4.xaml.vb:97/110. nutz is the use of the building
+-- (search result column "NUTZ", Brandschutz.vb:370, from Dblayer.3.vb GetEigenkontrolleSearch "select *").
+create table t_objekt (
+    liegid         citext,
+    objid          citext,
+    bez            citext,
+    nutz           citext,
+    strasse        citext,
+    hausnr         citext,
+    brand_beauf    citext,
+    brand_vertret  citext,
+    primary key (liegid, objid)
+);
+
+-- ---------------------------------------------------------------------------------------------------------
+-- Documents
+-- ---------------------------------------------------------------------------------------------------------
+
+-- Document index: one row per stored file. The file is path\label.ext on a share (ucBrowser.vb:70) or,
+-- when T_DOC_BIN has a row with the same id, the bytes in the database. name is the display name (also
+-- used as file name by FWebCam.vb:161), tooltip a hint, rkvid the key the document is filed under
+-- (same value as T_DOC_EXT.rkv_id; written by FAufObjektabhaengigkeit.vb:145, ucBrandschutzbuch.4.vb:323).
+create table ixdoc (
+    id       serial primary key,
+    name     citext,
+    path     citext,
+    label    citext,
+    ext      citext,
+    tooltip  citext,
+    rkvid    citext,
+    crdat    timestamp,
+    cruid    integer,
+    chdat    timestamp,
+    chuid    integer
+);
+
+-- Document assignment: which document (docid = ixdoc.id) is filed under which category (701 Brandschutz,
+-- 1450 persons/signatures, 1460 rounds), position (wid) and key (rkv_id). Read: Dblayer.vb:307
+-- (az, bezeichnung, datum_*), Dblayer.vb:165 and BRSMain.7.vb:306 (year(laufzeitvon/laufzeitbis)),
+-- Dblayer.7.vb:289 (schlagwoerter like '%Vorschaubild%'), ucBrandschutzbuch.6.vb:162 ('Unterschrift;').
+-- Written: rkv_id, laufzeitvon, laufzeitbis (ucBrandschutzbuch.4.vb:229-241, FAufObjektabhaengigkeit.vb:140).
+-- The datum_* columns are datetimes: convert(date, datum_erinnerung, 104) in
+-- FUebersichtBrandschutzEintraege.vb:161 is a plain date cast in SQL Server (the style only applies to
+-- strings).
+create table t_doc_ext (
+    docid             integer primary key,
+    categoryid        integer,
+    wid               integer,
+    rkv_id            citext,
+    az                citext,
+    bezeichnung       citext,
+    schlagwoerter     citext,
+    datum_vertrag     timestamp,
+    datum_beginn      timestamp,
+    datum_ende        timestamp,
+    datum_erinnerung  timestamp,
+    laufzeitvon       timestamp,
+    laufzeitbis       timestamp
+);
+
+-- Document contents stored in the database (docid = ixdoc.id). Read: bin.DocId / db.Docid as dbdocid
+-- (ucBrowser.vb:70-73, ucRundgang.vb:505-507); DocumentHelper reads data.
+create table t_doc_bin (
+    docid  integer primary key,
+    data   bytea
+);
+
+-- ---------------------------------------------------------------------------------------------------------
+-- Dates / reminders, processes, lookups, change history
+-- ---------------------------------------------------------------------------------------------------------
+
+-- Dates and reminders (FMTerminLayer, PM.Parameters.Termin). One row per (bereich, tername, zuid, zuidtext,
+-- terkategorie). Read: tername, terkategorie ('Eigenkontrolle-Jänner' ...), terbeschreibung, zuid (id of the
+-- record the date belongs to), zuidtext (its rkv key), bereich, erinnerungsdt (Dblayer.2.vb:280,
+-- Dblayer.3.vb:121, BRSMain.4.vb:164, FUebersichtBrandschutzEintraege.vb:167/215). Written: zuid/zuidtext
+-- (BRSMain.8.vb:198, FAufObjektabhaengigkeit.vb:189-205, FDatenuebernahme.vb:187), deleted (Dblayer.vb:220,
+-- BRSMain.3.vb:266). datum1 (last check), erledigungsdt (next due), intervall1/einheit1 (interval and its
+-- unit id) are the Termin values the date-store stand-in keeps (ucEdit.2.xaml.vb:66-74,
+-- ucExterneBrandschutz.vb:326).
+create table t_fm_termine (
+    id               serial primary key,
+    bereich          citext,
+    tername          citext,
+    terkategorie     citext,
+    terbeschreibung  citext,
+    zuid             integer,
+    zuidtext         citext,
+    erinnerungsdt    timestamp,
+    datum1           timestamp,
+    erledigungsdt    timestamp,
+    intervall1       integer,
+    einheit1         integer,
+    crdat            timestamp,
+    cruid            integer,
+    chdat            timestamp,
+    chuid            integer
+);
+
+-- Processes (PMClient). Read: eventsenderid (text; compared with convert(nvarchar, zuid), BRSMain.4.vb:173),
+-- bereich, subbereich, params (xml: /Termin/ZUIDText, /Termin/ErinnerungsDT, ..., BRSMain.4.vb:259-287),
+-- statusnum (= 300 BRSMain.4.vb:281; <= 30 still open, FAufObjektabhaengigkeit.vb:184).
+-- Written: params (FAufObjektabhaengigkeit.vb:179-184).
+create table t_pm_evroot (
+    id             serial primary key,
+    bereich        citext,
+    subbereich     citext,
+    eventsenderid  citext,
+    eventname      citext,
+    params         xml,
+    statusnum      integer,
+    crdat          timestamp,
+    cruid          integer,
+    chdat          timestamp,
+    chuid          integer
+);
+
+-- Lookup values (FLookup, LookupBearbeiten, ComboLookupValues, FMCommon.GetLookup). Read: id, display_name,
+-- value_str by bereich/subbereich/name (Dblayer.2.vb:223-225, 235-238; FRundgangMangel.vb:126).
+create table t_fm_lookup (
+    id            serial primary key,
+    bereich       citext,
+    subbereich    citext,
+    name          citext,
+    display_name  citext,
+    value_str     citext,
+    value_int     integer,
+    sortierung    integer
+);
+
+-- Change history written by the host's change tracking. Read: username ('userid@First Last'), tablename,
+-- primarykeyvalue (text; joined to integer ids, FDatenHistorie.vb:180-187), type (I/U/D), updatedate,
+-- fieldname, oldvalue, newvalue (FDatenHistorie.vb:159-225, Dblayer.8.vb:119-128).
+create table t_fm_changetracking (
+    id               serial primary key,
+    username         citext,
+    tablename        citext,
+    primarykeyvalue  citext,
+    type             citext,
+    fieldname        citext,
+    oldvalue         citext,
+    newvalue         citext,
+    updatedate       timestamp
+);
+
+-- Work orders assigned to records (a view in the host; a table here). Read: auftragid, assign_value_int
+-- (the record's id), assign_type ('Brandschutzeigenkontrollmangel', 'Brandschutzrundgangmangel')
+-- (Dblayer.4.vb:73-77, DBLayer.5.vb:110-112).
+create table atv_auftrag_zuw_typed (
+    id                serial primary key,
+    auftragid         integer,
+    assign_type       citext,
+    assign_value_int  integer,
+    assign_value_str  citext
+);
+
+-- Document categories and their words (positions), created by the plug-in at start (FMDocuments.CreateCategory /
+-- CreateWord, Dblayer.vb:19-46).
+create table t_doc_category (
+    categoryid  integer primary key,
+    name        citext,
+    key         citext,
+    display     citext
+);
+
+create table t_doc_word (
+    categoryid  integer,
+    wid         integer,
+    name        citext,
+    primary key (categoryid, wid)
+);
+
+-- Saved list layouts per plug-in, view, user and column (FMWPFLayer.SaveListenansicht / ApplyListenansicht,
+-- BRSMain.10.vb:16-48).
+create table t_fm_listenansicht (
+    plugin       citext,
+    ansicht      citext,
+    userid       integer,
+    spalte       citext,
+    eigenschaft  citext,
+    wert         citext,
+    primary key (plugin, ansicht, userid, spalte, eigenschaft)
+);
