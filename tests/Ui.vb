@@ -1,5 +1,5 @@
-' Opens the plug-in as the start does: the plug-in manager creates the classes marked PlugInInfo, the main window
-' holds BRSMain.
+' Opens the plug-in as the start does (the plug-in manager creates the classes marked PlugInInfo, a main window holds
+' BRSMain) and answers the modal windows a job opens.
 Imports TORTERIO.PlugInLib
 
 Public NotInheritable Class Ui
@@ -22,7 +22,34 @@ Public NotInheritable Class Ui
         Return brs
     End Function
 
-    ''' <summary>The values of one column of a grid's rows, in row order.</summary>
+    ''' <summary>
+    ''' Runs action; each modal window it opens (message box or dialog) gets the next of the answers as its
+    ''' DialogResult (Cancel when the answers are used up). Returns the captions of the windows answered, in order.
+    ''' </summary>
+    Public Shared Function Answering(answers As DialogResult(), action As Action) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim known As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
+                                           known.Add(f)
+                                           seen.Add(f.Text)
+                                           f.DialogResult = If(seen.Count <= answers.Length, answers(seen.Count - 1), DialogResult.Cancel)
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    ''' <summary>The values of one column of a grid's bound rows, in row order.</summary>
     Public Shared Function Column(dgv As DataGridView, name As String) As List(Of String)
         Return dgv.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.DataBoundItem(name).ToString())).ToList()
     End Function
