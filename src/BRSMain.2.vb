@@ -405,11 +405,11 @@ dt.Columns("Objekt_ID")
 
             dt.Merge(dt_rundgang)
 
-            For Each dtr As DataRow In dt.Rows
+            For Each dtr As DataRow In dt.Select()
 
                 If IsDBNull(dtr("ObjektTYP")) Then
                     dtr.Delete()
-                    Exit For
+                    Continue For
                 End If
 
                 ' DBNull becomes the text "NULL" so the string comparison with dt_rundgang works,

@@ -45,9 +45,7 @@ Partial Public Class BRSMain
 
 
 
-            If Not cbBsb.SelectedValue = "-1" Then
-                command.CommandText = command.CommandText.Replace("@objbez", "'" & Me.cmbObjBez.Text.Replace("'", "''").Replace("*", "%") & "'")
-            End If
+            command.CommandText = command.CommandText.Replace("@objbez", "'" & Me.cmbObjBez.Text.Replace("'", "''").Replace("*", "%") & "'")
             Dim da As System.Data.Common.DbDataAdapter = m_datasource.GetDataAdapter(command)
             Dim ds As New DataSet
             da.Fill(ds)

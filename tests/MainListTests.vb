@@ -15,4 +15,59 @@ Public Class MainListTests
         Assert.Equal("2 (1)", brs.dgBrand.Rows(0).DataBoundItem("MangelCnt").ToString())
     End Sub
 
+    <Fact>
+    Public Sub FilterAndInvertedFilterNarrowTheList()
+        Db.Fresh()
+        Db.AddProperty("100001")
+        Db.AddProperty("100002")
+        Db.Exec("insert into t_brandschutz (liegid, objekt_id) values ('100001', '000'), ('100002', '000'), ('100002', '001')")
+        Dim brs = Ui.ShowMain()
+
+        brs.cmbLiegID.Text = "100002"
+        brs.cmdRefreshFilter.PerformClick()
+        Assert.Equal({"100002", "100002"}, Ui.Column(brs.dgBrand, "liegid"))
+
+        brs.chkFilLiegID.Checked = True
+        brs.cmdRefreshFilter.PerformClick()
+        Assert.Equal({"100001"}, Ui.Column(brs.dgBrand, "liegid"))
+    End Sub
+
+    <Fact>
+    Public Sub RoundDefectCountsJoinOnlyListedEntries()
+        Db.Fresh()
+        PropertyService.Set("RKVView.Brandschutz.ShowRundgaenge", "True")
+        For Each id In {"100001", "100002", "100003"}
+            Db.AddProperty(id)
+            Db.Exec("insert into t_brandschutz (liegid, objekt_id) values (@p0, '000')", id)
+            Db.Exec("insert into t_brandschutzbuch_rundgang (rkv_id, jahr, crdat) values (@p0, @p1, now())", id, Now.Year.ToString)
+        Next
+        Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, behoben) values (1, false), (1, true)")
+        Try
+            Dim brs = Ui.ShowMain()
+            brs.cmbLiegID.Text = "100001"
+            brs.cmdRefreshFilter.PerformClick()
+
+            Assert.Equal({"100001"}, Ui.Column(brs.dgBrand, "liegid"))
+            Assert.Equal("2 (1)", brs.dgBrand.Rows(0).DataBoundItem("countMangelRundgangOverView").ToString())
+        Finally
+            PropertyService.Set("RKVView.Brandschutz.ShowRundgaenge", "False")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SavedColumnLayoutIsAppliedAgain()
+        Db.Fresh()
+        Dim brs = Ui.ShowMain()
+        brs.colWirtschaftskoerper.Width = 222
+        brs.colWirtschaftskoerper.DisplayIndex = 6
+        Dim shownAt = brs.colWirtschaftskoerper.DisplayIndex
+        Ui.Answering({DialogResult.OK}, Sub() brs.cmdSaveView.PerformClick())
+
+        Dim again = Ui.ShowMain()
+
+        Assert.Equal(222, again.colWirtschaftskoerper.Width)
+        Assert.Equal(shownAt, again.colWirtschaftskoerper.DisplayIndex)
+        Assert.NotEqual(shownAt, New BRSMain().colWirtschaftskoerper.DisplayIndex)
+    End Sub
+
 End Class

@@ -2,9 +2,43 @@
 ' the quick text filter box over a grid's DataView, the grid service provider, the theme colours and the help provider.
 Namespace TORTERIO
 
+    ''' <summary>
+    ''' The columns of the host's grids. Finds a column by name ignoring case, as the .NET grid does (Mono's grid compares
+    ''' names case-sensitively).
+    ''' </summary>
+    Public Class GridColumns
+        Inherits DataGridViewColumnCollection
+
+        Public Sub New(grid As DataGridView)
+            MyBase.New(grid)
+        End Sub
+
+        Default Public Shadows ReadOnly Property Item(index As Integer) As DataGridViewColumn
+            Get
+                Return MyBase.Item(index)
+            End Get
+        End Property
+
+        Default Public Shadows ReadOnly Property Item(columnName As String) As DataGridViewColumn
+            Get
+                Return Cast(Of DataGridViewColumn).FirstOrDefault(Function(c) String.Equals(c.Name, columnName, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+    End Class
+
     ''' <summary>The host's data grid: a DataGridView with the host's defaults.</summary>
     Public Class TORTERIO_DataGridView
         Inherits DataGridView
+
+        Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
+            Return New GridColumns(Me)
+        End Function
+
+        Public Shadows ReadOnly Property Columns As GridColumns
+            Get
+                Return CType(MyBase.Columns, GridColumns)
+            End Get
+        End Property
     End Class
 
     Public Class TORTERIO_ListView
@@ -141,6 +175,16 @@ Namespace TORTERIO.ADGV
     ''' <summary>The host's grid with column filters; the stand-in keeps its settings and sorts by header click.</summary>
     Public Class AdvancedDataGridView
         Inherits DataGridView
+
+        Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
+            Return New GridColumns(Me)
+        End Function
+
+        Public Shadows ReadOnly Property Columns As GridColumns
+            Get
+                Return CType(MyBase.Columns, GridColumns)
+            End Get
+        End Property
         Public Property DefaultCellBehavior As ADGVColumnHeaderCellBehavior
         Public Property DefaultDateTimeGrouping As ADGVFilterMenuDateTimeGrouping
         Public Property SortDescription As Dictionary(Of String, String)

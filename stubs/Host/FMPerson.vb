@@ -47,8 +47,18 @@ Namespace TORTERIO.BLL
                 If col Is Nothing Then Continue For
                 Select Case r("eigenschaft").ToString().ToLowerInvariant()
                     Case "width" : col.Width = CInt(r("wert"))
-                    Case "index" : col.DisplayIndex = Math.Min(CInt(r("wert")), dgv.Columns.Count - 1)
+                    Case "index" : MoveTo(col, Math.Min(CInt(r("wert")), dgv.Columns.Count - 1))
                 End Select
+            Next
+        End Sub
+
+        ''' <summary>Sets a column's display position; Mono's grid may put it one off, so the value is corrected and set again.</summary>
+        Private Shared Sub MoveTo(col As DataGridViewColumn, target As Integer)
+            Dim value As Integer = target
+            For attempt As Integer = 1 To 3
+                If col.DisplayIndex = target Then Exit For
+                col.DisplayIndex = value
+                value = Math.Max(0, Math.Min(col.DataGridView.Columns.Count - 1, value + target - col.DisplayIndex))
             Next
         End Sub
     End Class
