@@ -70,6 +70,12 @@ Namespace TORTERIO.BLL.DRARALIO
         End Sub
     End Class
 
+    ''' <summary>
+    ''' The report window. The renderer is not rebuilt: the window shows the group, the chosen report, its SQL and report
+    ''' parameters and one grid per dataset. A report is a definition file ReportsPath\Group\Name.sql holding one SELECT
+    ''' per dataset, each after a line "-- dataset: Name"; its @ parameters come from SQLParameters (@ids: the ids joined
+    ''' by ","). Each dataset is handed to UpdateReportDataSetEvent, and what a handler sets as UpdatedData is shown.
+    ''' </summary>
     Public Class FReports
         Inherits Form
 
@@ -93,6 +99,10 @@ Namespace TORTERIO.BLL.DRARALIO
         Public Event MinimizeReportWindows As EventHandler
         Public Event RestoreReportWindows As EventHandler
 
+        Private ReadOnly m_Reports As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Width = 400}
+        Private ReadOnly m_Info As New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical, .Dock = DockStyle.Top, .Height = 120}
+        Private ReadOnly m_Tabs As New TabControl With {.Dock = DockStyle.Fill}
+
         Public Sub New(reportsPath As String, group As String, ids As Object, connection As System.Data.Common.DbConnection, securityText As String, userName As String,
                        Optional style As ReportWindowStyle = ReportWindowStyle.Normal, Optional ausgabe As EnumReportAusgabe = EnumReportAusgabe.Anzeige)
             Me.ReportsPath = reportsPath
@@ -103,6 +113,31 @@ Namespace TORTERIO.BLL.DRARALIO
             Me.Style = style
             Me.Ausgabe = ausgabe
             Text = "Berichte - " & group
+            Size = New Size(900, 600)
+            Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 32}
+            Dim run As New Button With {.Text = "Ausführen", .AutoSize = True}
+            AddHandler run.Click, Sub() RunReport()
+            bar.Controls.Add(m_Reports)
+            bar.Controls.Add(run)
+            For Each pair In {Tuple.Create("Anordnen", 0), Tuple.Create("Minimieren", 1), Tuple.Create("Wiederherstellen", 2)}
+                Dim b As New Button With {.Text = pair.Item1, .AutoSize = True}
+                Dim kind As Integer = pair.Item2
+                AddHandler b.Click, Sub()
+                                        Select Case kind
+                                            Case 0 : RaiseEvent ArrangeReportWindows(Me, EventArgs.Empty)
+                                            Case 1 : RaiseEvent MinimizeReportWindows(Me, EventArgs.Empty)
+                                            Case Else : RaiseEvent RestoreReportWindows(Me, EventArgs.Empty)
+                                        End Select
+                                    End Sub
+                bar.Controls.Add(b)
+            Next
+            Controls.Add(m_Tabs)
+            Controls.Add(m_Info)
+            Controls.Add(bar)
+            Dim folder As String = IO.Path.Combine(If(reportsPath, ""), group)
+            If IO.Directory.Exists(folder) Then
+                m_Reports.Items.AddRange(IO.Directory.GetFiles(folder, "*.sql").Select(Function(f) IO.Path.GetFileNameWithoutExtension(f)).OrderBy(Function(n) n).ToArray())
+            End If
         End Sub
 
         Public ReadOnly Property ID As Guid = Guid.NewGuid()
@@ -116,13 +151,83 @@ Namespace TORTERIO.BLL.DRARALIO
         Public Property Filter As FilterScope
         Public ReadOnly Property SQLParameters As New SQLParameterList
         Public ReadOnly Property ReportParameters As New List(Of Microsoft.Reporting.WinForms.ReportParameter)
-        Public Property SelectedReport As String
         Public Property SelectReportEnabled As Boolean = True
         Public Property ZusatzinfoForEmail As String
+        ''' <summary>The datasets of the last run, after the hooks.</summary>
+        Public ReadOnly Property Results As New Dictionary(Of String, DataTable)
 
-        ''' <summary>Runs the chosen report: raises UpdateReportDataSetEvent per dataset and keeps the results.</summary>
-        Public Sub RunReport()
+        Public Property SelectedReport As String
+            Get
+                Return m_Reports.Text
+            End Get
+            Set(value As String)
+                If Not m_Reports.Items.Contains(value) Then m_Reports.Items.Add(value)
+                m_Reports.SelectedItem = value
+            End Set
+        End Property
+
+        Protected Overrides Sub OnShown(e As EventArgs)
+            MyBase.OnShown(e)
+            m_Reports.Enabled = SelectReportEnabled
         End Sub
+
+        ''' <summary>Runs the chosen report: each dataset's SELECT, then the hooks, then the grids.</summary>
+        Public Sub RunReport()
+            Results.Clear()
+            m_Tabs.TabPages.Clear()
+            Dim file As String = IO.Path.Combine(If(ReportsPath, ""), Group, SelectedReport & ".sql")
+            Dim info As New Text.StringBuilder
+            info.AppendLine("Gruppe: " & Group & "   Bericht: " & SelectedReport & "   Filter: " & Filter.ToString())
+            info.AppendLine("SQL-Parameter: " & String.Join(", ", SQLParameters.Select(Function(p) p.Key & "=" & Convert.ToString(p.Value))))
+            info.AppendLine("Berichtsparameter: " & String.Join(", ", ReportParameters.Select(Function(p) p.Name & "=" & String.Join("|", p.Values))))
+            If IO.File.Exists(file) Then
+                For Each part As String In IO.File.ReadAllText(file).Split(New String() {"-- dataset:"}, StringSplitOptions.None).Skip(1)
+                    Dim nl As Integer = part.IndexOf(ControlChars.Lf)
+                    Dim name As String = part.Substring(0, nl).Trim()
+                    Dim data As DataTable = Query(part.Substring(nl + 1))
+                    Dim args As New UpdateReportDataSetEventArgs(SelectedReport, name, data)
+                    RaiseEvent UpdateReportDataSetEvent(Me, args)
+                    Results(name) = If(args.UpdatedData, data)
+                    Dim page As New TabPage(name)
+                    page.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .DataSource = Results(name), .ReadOnly = True})
+                    m_Tabs.TabPages.Add(page)
+                Next
+            Else
+                info.AppendLine("Keine Berichtsdefinition: " & file)
+            End If
+            m_Info.Text = info.ToString()
+        End Sub
+
+        Private Function Query(sql As String) As DataTable
+            Dim wasOpen As Boolean = Connection.State = ConnectionState.Open
+            If Not wasOpen Then Connection.Open()
+            Try
+                Using cmd As System.Data.Common.DbCommand = Connection.CreateCommand()
+                    cmd.CommandText = sql
+                    For Each p In SQLParameters
+                        If sql.IndexOf(p.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then
+                            Dim param = cmd.CreateParameter()
+                            param.ParameterName = p.Key
+                            param.Value = If(p.Value, DBNull.Value)
+                            cmd.Parameters.Add(param)
+                        End If
+                    Next
+                    If sql.IndexOf("@ids", StringComparison.OrdinalIgnoreCase) >= 0 AndAlso Not SQLParameters.Any(Function(p) p.Key.Equals("@ids", StringComparison.OrdinalIgnoreCase)) Then
+                        Dim param = cmd.CreateParameter()
+                        param.ParameterName = "@ids"
+                        param.Value = If(TypeOf Ids Is IEnumerable AndAlso Not TypeOf Ids Is String, String.Join(",", CType(Ids, IEnumerable).Cast(Of Object)), Convert.ToString(Ids))
+                        cmd.Parameters.Add(param)
+                    End If
+                    Dim dt As New DataTable
+                    Using reader = cmd.ExecuteReader()
+                        dt.Load(reader)
+                    End Using
+                    Return dt
+                End Using
+            Finally
+                If Not wasOpen Then Connection.Close()
+            End Try
+        End Function
     End Class
 
 End Namespace
