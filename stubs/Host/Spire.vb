@@ -77,8 +77,14 @@ Namespace Spire.DataExport.XLS
         Public Property SQLCommand As IDbCommand
         Public Property FileName As String
 
+        ''' <summary>Runs SQLCommand, writes its rows under a header row to FileName (.xls) and, with OpenView, opens the file.</summary>
         Public Sub SaveToFile()
-            Throw New NotImplementedException()
+            Dim data As New DataTable()
+            Using reader As IDataReader = SQLCommand.ExecuteReader()
+                data.Load(reader)
+            End Using
+            TORTERIO.BLL.DatenExport.XlsWriter.Write(data, FileName, True, 1, 1, AutoFitColWidth)
+            If ActionAfterExport = Common.ActionType.OpenView Then TORTERIO.BLL.Documents.DocumentHelper.OpenFile(FileName, False)
         End Sub
     End Class
 
