@@ -20,12 +20,18 @@ Namespace TORTERIO.BLL
             Return String.Join(separator, names)
         End Function
 
+        ''' <summary>The phone extension (klappe) of a person from the telephone directory; withPrefix puts the main number (hauptnrbez) before it.</summary>
         Public Shared Function SelectKlappeFromPNR(ds As TORTERIODataSource, pnr As Object, withPrefix As Boolean) As String
-            Throw New NotImplementedException()
+            If pnr Is Nothing OrElse pnr Is DBNull.Value OrElse pnr.ToString().Trim() = "" Then Return ""
+            Dim row As DataRow = ds.GetFirstRow("select hauptnrbez, klappe from t_telvz_vwmitarbeitererw where id = @pnr", ds.GetNewParameter("@pnr", pnr.ToString().Trim().TrimEnd(";"c)))
+            If row Is Nothing Then Return ""
+            If Not withPrefix Then Return row("klappe").ToString()
+            Return FMLiegenschaftsLayer.JoinParts("-", row("hauptnrbez"), row("klappe"))
         End Function
 
+        ''' <summary>A person's row (pnr, ident, fnam, vnam, email, hauptnrbez, klappe, handy); Nothing when there is none.</summary>
         Public Shared Function GetPersonErweitertByPNR(ds As TORTERIODataSource, pnr As String) As DataRow
-            Throw New NotImplementedException()
+            Return ds.GetFirstRow("select * from t_fms_person where pnr = @pnr", ds.GetNewParameter("@pnr", If(pnr, "").Trim()))
         End Function
     End Class
 

@@ -47,7 +47,8 @@ create table t_security_policy (
 -- Read: pnr, ident, fnam (family name), vnam (first name) (BrsPersonAnzeige.vb:171, Dblayer.2.vb:161,
 -- Dblayer.3.vb:112, Dblayer.7.vb:518, BRSMain.6.vb:269). email/hauptnrbez/klappe feed the telephone-directory
 -- view below (FMCommon.GetMitarbeiterDaten, Dblayer.7.vb:25-38); virtuell marks placeholder persons
--- (PersonSelector.ShowVirtuellePersonen, ucBrowser.vb:504).
+-- (PersonSelector.ShowVirtuellePersonen, ucBrowser.vb:504); handy is the mobile number
+-- (FMPerson.GetPersonErweitertByPNR, ucBrandschutzbuch.6.vb:176).
 create table t_fms_person (
     pnr         citext primary key,
     ident       citext,
@@ -56,6 +57,7 @@ create table t_fms_person (
     email       citext,
     hauptnrbez  citext,
     klappe      citext,
+    handy       citext,
     virtuell    boolean default false
 );
 
@@ -105,6 +107,17 @@ create table t_objekt (
     brand_beauf    citext,
     brand_vertret  citext,
     primary key (liegid, objid)
+);
+
+-- Persons responsible for an object in a category ('BSBVorgesetzterVerantwortlicher',
+-- 'BSBVorgesetzterVerantwortlicherStv.', 'Firmenemail'; FMObjektLayer.GetObjektVerantwortlicheByKategorie,
+-- Dblayer.vb:114, ucBrandschutzbuch.6.vb:186); objid '000' = the whole property. E-mails through t_fms_person.
+create table t_objekt_verantwortliche (
+    id         serial primary key,
+    liegid     citext,
+    objid      citext,
+    kategorie  citext,
+    pnr        citext
 );
 
 -- ---------------------------------------------------------------------------------------------------------
@@ -164,8 +177,9 @@ create table t_doc_bin (
 -- Dates / reminders, processes, lookups, change history
 -- ---------------------------------------------------------------------------------------------------------
 
--- Dates and reminders (FMTerminLayer, PM.Parameters.Termin). One row per (bereich, tername, zuid, zuidtext,
--- terkategorie). Read: tername, terkategorie ('Eigenkontrolle-Jänner' ...), terbeschreibung, zuid (id of the
+-- Dates and reminders (FMTerminLayer, PM.Parameters.Termin). One row per (bereich, terkategorie, zuid, zuidtext);
+-- tername is the caller's tag ('Brandschutzbuch' for self-inspection months, the date kind for an entry's
+-- dates, FMTerminLayer.SaveDates). Read: tername, terkategorie ('Eigenkontrolle-Jänner' ...), terbeschreibung, zuid (id of the
 -- record the date belongs to), zuidtext (its rkv key), bereich, erinnerungsdt (Dblayer.2.vb:280,
 -- Dblayer.3.vb:121, BRSMain.4.vb:164, FUebersichtBrandschutzEintraege.vb:167/215). Written: zuid/zuidtext
 -- (BRSMain.8.vb:198, FAufObjektabhaengigkeit.vb:189-205, FDatenuebernahme.vb:187), deleted (Dblayer.vb:220,
@@ -193,7 +207,9 @@ create table t_fm_termine (
 
 -- Processes (PMClient). Read: eventsenderid (text; compared with convert(nvarchar, zuid), BRSMain.4.vb:173),
 -- bereich, subbereich, params (xml: /Termin/ZUIDText, /Termin/ErinnerungsDT, ..., BRSMain.4.vb:259-287),
--- statusnum (= 300 BRSMain.4.vb:281; <= 30 still open, FAufObjektabhaengigkeit.vb:184).
+-- statusnum (= 300 BRSMain.4.vb:281; <= 30 still open, FAufObjektabhaengigkeit.vb:184). The process engine is
+-- a host server and not rebuilt: the row is the process. PMClient writes statusnum 10 (open), 300 (aborted);
+-- a closed work order (FMBrandschutz.CloseMangelAuftrag) gets 200 (done).
 -- Written: params (FAufObjektabhaengigkeit.vb:179-184).
 create table t_pm_evroot (
     id             serial primary key,
@@ -239,7 +255,8 @@ create table t_fm_changetracking (
 
 -- Work orders assigned to records (a view in the host; a table here). Read: auftragid, assign_value_int
 -- (the record's id), assign_type ('Brandschutzeigenkontrollmangel', 'Brandschutzrundgangmangel')
--- (Dblayer.4.vb:73-77, DBLayer.5.vb:110-112).
+-- (Dblayer.4.vb:73-77, DBLayer.5.vb:110-112). auftragid is the t_pm_evroot id of the work order's process
+-- (FMBrandschutz.CreateMangelCreatedPMEvent).
 create table atv_auftrag_zuw_typed (
     id                serial primary key,
     auftragid         integer,
