@@ -19,6 +19,7 @@
 '  11. order by a, b desc  -> order by a nulls first, b desc nulls last (SQL Server sorts NULL lowest)
 '  12. [name] -> name, or "name" when it is not a plain identifier (a "name" stays as written); @Param -> @param
 '      (parameter names bind case-insensitively)
+'  13. a UNION's NULL or '' in a column another branch fills  -> a NULL of that column's type
 Imports System.Text
 
 Namespace TORTERIO.XMLStructure
@@ -83,6 +84,7 @@ Namespace TORTERIO.XMLStructure
             Walk(nodes, AddressOf RewriteTop)
             Walk(nodes, AddressOf RewriteConvert)
             Walk(nodes, AddressOf RewriteXmlValue)
+            Walk(nodes, AddressOf RewriteUnionNulls)
             Walk(nodes, AddressOf RewriteSmallKeywords)
             Walk(nodes, AddressOf RewriteOrderBy)
             Return Render(nodes)
@@ -809,6 +811,46 @@ Namespace TORTERIO.XMLStructure
                 Next
                 iOrder = FindWords(nodes, "order", "by", e + added)
             End While
+        End Sub
+
+        ' Rule 13. FUebersichtBrandschutzEintraege.vb LoadDaten: a UNION of seven branches with NULL or '' in columns
+        ' that other branches fill (doc.DocID int, MeldeDatum datetime, t_fm_termine.ZuID int, ...). SQL Server types
+        ' each column from all branches; PostgreSQL pairs the branches from the left, so NULL and NULL become text
+        ' and a later int or date fails ('' is read as an int at once). Such a NULL or '' gets the column's type:
+        ' (select <the first branch's expression> <that branch's from clause> limit 0), a NULL of that type.
+        Private Sub RewriteUnionNulls(nodes As List(Of Node))
+            If FindWord(nodes, "union") < 0 Then Return
+            Dim lists As New List(Of List(Of List(Of Node)))
+            Dim froms As New List(Of List(Of Node))
+            Dim iSelect = FindWord(nodes, "select")
+            While iSelect >= 0
+                Dim iFrom = FindWord(nodes, "from", iSelect + 1)
+                If iFrom < 0 Then Return
+                Dim iEnd = iFrom + 1
+                While iEnd < nodes.Count AndAlso Not (nodes(iEnd).IsWord("where") OrElse nodes(iEnd).IsWord("group") OrElse nodes(iEnd).IsWord("order") OrElse nodes(iEnd).IsWord("union"))
+                    iEnd += 1
+                End While
+                lists.Add(SplitCommas(Slice(nodes, iSelect + 1, iFrom)))
+                froms.Add(Slice(nodes, iFrom, iEnd))
+                Dim iUnion = FindWord(nodes, "union", iFrom)
+                iSelect = If(iUnion < 0, -1, FindWord(nodes, "select", iUnion))
+            End While
+            If lists.Count < 3 OrElse lists.Any(Function(l) l.Count <> lists(0).Count) Then Return
+            For p = 0 To lists(0).Count - 1
+                Dim items = lists.Select(Function(l) Trimmed(l(p))).ToList()
+                Dim k = items.FindIndex(Function(t) t.Count > 0 AndAlso Not (t(0).Kind = TokKind.Str OrElse t(0).Kind = TokKind.Num OrElse t(0).IsWord("null")))
+                If k < 0 Then Continue For
+                Dim iAs = FindWord(items(k), "as")
+                Dim source = If(iAs < 0, items(k), Slice(items(k), 0, iAs))
+                For Each t In items
+                    If t.Count = 0 OrElse Not (t(0).IsWord("null") OrElse (t(0).Kind = TokKind.Str AndAlso t(0).Text = "''")) Then Continue For
+                    If t.Count > 1 AndAlso Not t(NextSig(t, 1)).IsWord("as") Then Continue For
+                    Dim typed = G("select ", Clone(source), " ", Clone(froms(k)), " limit 0")
+                    t(0).Kind = TokKind.Group
+                    t(0).Text = Nothing
+                    t(0).Children = typed.Children
+                Next
+            Next
         End Sub
 
 #End Region
