@@ -81,10 +81,10 @@ Partial Public Class BRSMain
                 comD.CommandText = Query
                 comD.Transaction = trans
                 comD.ExecuteNonQuery()
-                trans.Commit()
                 FMTerminLayer.DeleteDateValues(m_datasource, ProvidedName, Row.Cells(colAutoID.Name).Value)
                 Dim sdel As String = "delete from t_brandschutz_schulung where brs_autoid = " & Row.Cells(colAutoID.Name).Value
                 m_datasource.ExcecuteNonQuery(sdel)
+                trans.Commit()
                 dgBrand.Rows.Remove(Row)
                 comD.Dispose()
                 comD = Nothing
@@ -175,7 +175,13 @@ Partial Public Class BRSMain
                 End If
                 ElementHost1.Dock = DockStyle.Fill
                 ElementHost1.Visible = True
-                ShowBrsEdit(autoID, status, liegid, objektId)
+                Try
+                    ShowBrsEdit(autoID, status, liegid, objektId)
+                Catch ex As TypeLoadException
+                    ' No WPF here (Mono): the edit view can't open; back to the list, as when it is closed.
+                    ShowError(GetType(BRSMain), "Die Bearbeitungsansicht (WPF) kann hier nicht geöffnet werden.", ex)
+                    BrsEditFinalized(Me, EventArgs.Empty)
+                End Try
             ElseIf status = "neu" Then
                 m_BrsAuswahl = New BrsAuswahl(autoID, m_datasource, status, liegid)
                 m_BrsAuswahl.Dock = DockStyle.Fill

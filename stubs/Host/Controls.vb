@@ -56,6 +56,7 @@ Namespace TORTERIO
         Private ReadOnly m_Text As New TextBox With {.Dock = DockStyle.Fill}
         Private WithEvents m_Timer As New Timer With {.Interval = 250}
         Private m_ManualFilter As String
+        Private Const Placeholder As String = "Suchtext hier eingeben..."
 
         Public Sub New()
             Controls.Add(m_Text)
@@ -65,7 +66,23 @@ Namespace TORTERIO
                                            End Sub
         End Sub
 
+        ''' <summary>The grid filtered; when its data source changes, the filter applies to the new rows.</summary>
         Public Property Datagrid As DataGridView
+            Get
+                Return m_Grid
+            End Get
+            Set(value As DataGridView)
+                If m_Grid IsNot Nothing Then RemoveHandler m_Grid.DataSourceChanged, AddressOf Grid_DataSourceChanged
+                m_Grid = value
+                If m_Grid IsNot Nothing Then AddHandler m_Grid.DataSourceChanged, AddressOf Grid_DataSourceChanged
+            End Set
+        End Property
+        Private m_Grid As DataGridView
+
+        Private Sub Grid_DataSourceChanged(sender As Object, e As EventArgs)
+            If m_Text.Text <> Placeholder AndAlso m_Text.Text.Trim() <> "" OrElse Not String.IsNullOrEmpty(m_ManualFilter) OrElse Not String.IsNullOrEmpty(FilterPrefix) Then ApplyFilter()
+        End Sub
+
         Public Property ExcludeColumns As String() = New String() {}
         Public Property FilterLabel As Label
         Public Property FilterPrefix As String
@@ -120,7 +137,9 @@ Namespace TORTERIO
             Dim dv As DataView = View()
             If dv Is Nothing Then Return
             Dim parts As New List(Of String)
-            For Each word As String In m_Text.Text.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+            ' The hint the box shows when empty does not filter.
+            Dim text As String = If(m_Text.Text = Placeholder, "", m_Text.Text)
+            For Each word As String In text.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                 Dim ors As New List(Of String)
                 For Each c As DataColumn In dv.Table.Columns
                     If ExcludeColumns IsNot Nothing AndAlso ExcludeColumns.Contains(c.ColumnName, StringComparer.OrdinalIgnoreCase) Then Continue For

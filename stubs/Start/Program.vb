@@ -17,6 +17,9 @@ Namespace Start
         <STAThread>
         Public Sub Main()
             Application.EnableVisualStyles()
+            ' The host runs in its users' German locale (de-AT where the machine names none): the plug-in writes dates
+            ' into its SQL in that culture and reads them back with styles 103/104 (FUebersichtBrandschutzEintraege).
+            If Globalization.CultureInfo.CurrentCulture.Name = "" Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-AT")
             Dim settings = ConfigurationManager.AppSettings
             Dim baseDir As String = AppDomain.CurrentDomain.BaseDirectory
             Dim connectionString As String = settings("Database")

@@ -1,0 +1,77 @@
+' M4, M6, M7, M10, M11, M14: adding and deleting entries, the overview of coming dates, the change history and the
+' admin items of the main list.
+Imports System.Globalization
+Imports System.Reflection
+
+Public Class MainAdminTests
+    Implements IDisposable
+
+    Private ReadOnly m_Culture As CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+
+    ' The start runs in the users' German locale; the overview and the history write dates into their SQL in it.
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("de-AT")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Threading.Thread.CurrentThread.CurrentCulture = m_Culture
+    End Sub
+
+    ''' <summary>A click on the content of a grid cell, as the grid raises it.</summary>
+    Private Shared Sub ClickCell(grid As DataGridView, column As String, row As Integer)
+        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
+    End Sub
+
+    ''' <summary>A click on an item of a context menu, as the menu reports it.</summary>
+    Private Shared Sub ClickItem(menu As ToolStrip, item As ToolStripItem)
+        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(item)})
+    End Sub
+
+    Private Shared Function RowOf(grid As DataGridView, liegId As String, objId As String) As Integer
+        Return grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.DataBoundItem("liegid").ToString() = liegId AndAlso r.DataBoundItem("objekt_id").ToString() = objId).Index
+    End Function
+
+    ''' <summary>Runs open, which shows a dialog of type T modally; once it shows, runs inside on it and closes it.</summary>
+    Private Shared Sub InDialog(Of T As Form)(open As Action, inside As Action(Of T))
+        Dim failure As Exception = Nothing
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                   If f Is Nothing Then Return
+                                   timer.Stop()
+                                   Try
+                                       inside(f)
+                                   Catch ex As Exception
+                                       failure = ex
+                                   End Try
+                                   f.Close()
+                               End Sub
+        timer.Start()
+        open()
+        timer.Dispose()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    <Fact>
+    Public Sub AddPicksAnObjectWithoutEntryAndTheListShowsTheNewEntry()
+        Db.Fresh()
+        Db.AddProperty("100001")
+        Db.AddProperty("100002", "Lager Nord")
+        Db.Exec("insert into t_brandschutz (liegid, objekt_id) values ('100001', '001')")
+        Dim brs = Ui.ShowMain()
+
+        ClickItem(brs.cmnuBrs, brs.add_brandschutz)
+        Dim pick = brs.panMain.Controls.OfType(Of BrsAuswahl)().Single()
+        Assert.Equal({"100001-000", "100002-000", "100002-001"}, pick.dgLiegenschaft.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colLiegID").Value & "-" & r.Cells("colOBJID").Value))
+        pick.txtFilter.Text = "Lager"
+        Assert.Equal(2, pick.dgLiegenschaft.Rows.Count)
+        ' The edit view (WPF) is asked for and can't open here: one message, then the list again.
+        Dim shown = Ui.Answering({DialogResult.OK}, Sub() ClickCell(pick.dgLiegenschaft, "colAuswahl", 1))
+
+        Assert.Equal({"Fehler"}, shown)
+        Assert.Equal(1L, Db.Value("select count(*) from t_brandschutz where liegid = '100002' and objekt_id = '001'"))
+        Assert.True(brs.panBrand.Visible)
+        Assert.Equal({"100001", "100002"}, Ui.Column(brs.dgBrand, "liegid"))
+    End Sub
+
+End Class
