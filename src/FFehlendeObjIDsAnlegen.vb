@@ -56,13 +56,13 @@ Public Class FFehlendeObjIDsAnlegen
 #Region "Events"
     Private Sub cmnuAlle_Click(sender As System.Object, e As System.EventArgs) Handles cmnuAlle.Click
         For Each r As DataGridViewRow In dgFehlende.Rows
-            r.Cells("colchk").Value = 1
+            r.Cells("colchk").Value = True
         Next
     End Sub
 
     Private Sub cmnuKeine_Click(sender As System.Object, e As System.EventArgs) Handles cmnuKeine.Click
         For Each r As DataGridViewRow In dgFehlende.Rows
-            r.Cells("colchk").Value = 0
+            r.Cells("colchk").Value = False
         Next
     End Sub
 

@@ -74,4 +74,26 @@ Public Class MainAdminTests
         Assert.Equal({"100001", "100002"}, Ui.Column(brs.dgBrand, "liegid"))
     End Sub
 
+    <Fact>
+    Public Sub MissingPropertyEntriesAreListedTickedAndCreated()
+        Db.Fresh()
+        Db.AddProperty("100001")
+        Db.AddProperty("100002", "Lager Nord")
+        Db.Exec("insert into t_brandschutz (liegid, objekt_id) values ('100001', '001'), ('100002', '000'), ('100002', '001')")
+        Dim brs = Ui.ShowMain()
+        Dim listed As List(Of String) = Nothing, left As Integer = -1
+
+        InDialog(Of FFehlendeObjIDsAnlegen)(Sub() brs.cmnuFehlendeLiegenschaften.PerformClick(),
+                                            Sub(f)
+                                                listed = Ui.Column(f.dgFehlende, "liegid")
+                                                f.cmnuAlle.PerformClick()
+                                                Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
+                                                left = f.dgFehlende.Rows.Count
+                                            End Sub)
+
+        Assert.Equal({"100001"}, listed)
+        Assert.Equal(0, left)
+        Assert.Equal(False, Db.Value("select bs_schulung from t_brandschutz where liegid = '100001' and objekt_id = '000'"))
+    End Sub
+
 End Class

@@ -80,7 +80,12 @@ Namespace TORTERIO
         Private m_Grid As DataGridView
 
         Private Sub Grid_DataSourceChanged(sender As Object, e As EventArgs)
-            If m_Text.Text <> Placeholder AndAlso m_Text.Text.Trim() <> "" OrElse Not String.IsNullOrEmpty(m_ManualFilter) OrElse Not String.IsNullOrEmpty(FilterPrefix) Then ApplyFilter()
+            Dim dv As DataView = View()
+            If m_Text.Text <> Placeholder AndAlso m_Text.Text.Trim() <> "" OrElse Not String.IsNullOrEmpty(m_ManualFilter) OrElse Not String.IsNullOrEmpty(FilterPrefix) Then
+                ApplyFilter()
+            ElseIf dv IsNot Nothing AndAlso FilterLabel IsNot Nothing Then
+                FilterLabel.Text = dv.Count & " / " & dv.Table.Rows.Count
+            End If
         End Sub
 
         Public Property ExcludeColumns As String() = New String() {}
