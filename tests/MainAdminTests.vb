@@ -31,24 +31,39 @@ Public Class MainAdminTests
         Return grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.DataBoundItem("liegid").ToString() = liegId AndAlso r.DataBoundItem("objekt_id").ToString() = objId).Index
     End Function
 
-    ''' <summary>Runs open, which shows a dialog of type T modally; once it shows, runs inside on it and closes it.</summary>
+    ''' <summary>
+    ''' Runs open, which shows a dialog of type T modally; once it shows, runs inside on it and closes it. Another window
+    ''' left open for a second (an error message, not answered by Ui.Answering) is answered and fails the test.
+    ''' </summary>
     Private Shared Sub InDialog(Of T As Form)(open As Action, inside As Action(Of T))
         Dim failure As Exception = Nothing
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                   If f Is Nothing Then Return
-                                   timer.Stop()
-                                   Try
-                                       inside(f)
-                                   Catch ex As Exception
-                                       failure = ex
-                                   End Try
-                                   f.Close()
+        Dim seen As New Dictionary(Of Form, Date)
+        Dim watch As New Timer With {.Interval = 100}
+        AddHandler watch.Tick, Sub()
+                                   For Each other In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not TypeOf x Is T).ToList()
+                                       If Not seen.ContainsKey(other) Then seen(other) = Now
+                                       If (Now - seen(other)).TotalSeconds < 1 Then Continue For
+                                       failure = New Exception("Unexpected window: " & other.Text)
+                                       other.DialogResult = DialogResult.OK
+                                   Next
                                End Sub
-        timer.Start()
+        Dim run As New Timer With {.Interval = 50}
+        AddHandler run.Tick, Sub()
+                                 Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                 If f Is Nothing Then Return
+                                 run.Stop()
+                                 Try
+                                     inside(f)
+                                 Catch ex As Exception
+                                     If failure Is Nothing Then failure = ex
+                                 End Try
+                                 f.Close()
+                             End Sub
+        watch.Start()
+        run.Start()
         open()
-        timer.Dispose()
+        watch.Dispose()
+        run.Dispose()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
@@ -94,6 +109,40 @@ Public Class MainAdminTests
         Assert.Equal({"100001"}, listed)
         Assert.Equal(0, left)
         Assert.Equal(False, Db.Value("select bs_schulung from t_brandschutz where liegid = '100001' and objekt_id = '000'"))
+    End Sub
+
+    <Fact>
+    Public Sub HistoryIsFilteredByUserAndPeriodAndExportedToExcel()
+        Db.Fresh()
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (autoid, inhalt) values (7, 'Löscher prüfen')")
+        Db.Exec("insert into t_brandschutzbuch_uebung (autoid, beschreibung) values (3, 'Räumung')")
+        Db.Exec("insert into t_fm_changetracking (username, tablename, primarykeyvalue, type, fieldname, newvalue, updatedate) values " &
+                "('mmuster@Max Muster', 'T_Brandschutzbuch_Eigenkontrolle', '7', 'U', 'Inhalt', 'Löscher prüfen', now() - interval '2 days'), " &
+                "('mmuster@Max Muster', 'T_Brandschutzbuch_Uebung', '3', 'I', 'Beschreibung', 'Räumung', now() - interval '40 days'), " &
+                "('eberg@Eva Berger', 'T_Brandschutzbuch_Uebung', '3', 'U', 'Beschreibung', 'Räumung', now() - interval '1 days')")
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "brandschutz_i8_historie.xls")
+        IO.File.Delete(file)
+        Dim brs = Ui.ShowMain()
+        Dim users, entries As List(Of String), shown As List(Of String) = Nothing
+
+        InDialog(Of FDatenHistorie)(Sub() brs.cmnuHistorie.PerformClick(),
+                                    Sub(f)
+                                        users = f.cmbBenutzer.Items.Cast(Of DataRowView).Select(Function(r) r("benutzername").ToString()).ToList()
+                                        f.cmbBenutzer.SelectedValue = "mmuster"
+                                        f.dtpVon.Value = Today.AddDays(-7)
+                                        f.dtpVon.Checked = True
+                                        f.cmdReload.PerformClick()
+                                        entries = Ui.Column(f.dgDaten, "eintrag")
+                                        f.tbFolderAusgabe.Text = file
+                                        shown = Ui.Answering({DialogResult.OK}, Sub() f.cmdExcelExport.PerformClick())
+                                    End Sub)
+
+        Assert.Equal({"keine Auswahl", "Berger Eva", "Muster Max"}, users)
+        Assert.Equal({"Löscher prüfen"}, entries)
+        Assert.Single(shown)
+        Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(IO.File.OpenRead(file)).GetSheetAt(0)
+        Assert.Equal(1, sheet.LastRowNum)
+        Assert.Contains("Löscher prüfen", sheet.GetRow(1).Cells.Select(Function(c) c.ToString()))
     End Sub
 
 End Class
