@@ -26,12 +26,36 @@ Namespace TORTERIO
         End Property
     End Class
 
+    ''' <summary>
+    ''' The rows of the host's grid. Removing a bound row removes its item from the bound view, as the .NET grid does
+    ''' (Mono's grid drops its last row from the screen instead and leaves the data as it is).
+    ''' </summary>
+    Public Class GridRows
+        Inherits DataGridViewRowCollection
+
+        Public Sub New(grid As DataGridView)
+            MyBase.New(grid)
+        End Sub
+
+        Public Overrides Sub Remove(row As DataGridViewRow)
+            If row IsNot Nothing AndAlso TypeOf row.DataBoundItem Is DataRowView Then
+                CType(row.DataBoundItem, DataRowView).Delete()
+            Else
+                MyBase.Remove(row)
+            End If
+        End Sub
+    End Class
+
     ''' <summary>The host's data grid: a DataGridView with the host's defaults.</summary>
     Public Class TORTERIO_DataGridView
         Inherits DataGridView
 
         Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
             Return New GridColumns(Me)
+        End Function
+
+        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+            Return New GridRows(Me)
         End Function
 
         Public Shadows ReadOnly Property Columns As GridColumns
@@ -202,6 +226,10 @@ Namespace TORTERIO.ADGV
 
         Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
             Return New GridColumns(Me)
+        End Function
+
+        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+            Return New GridRows(Me)
         End Function
 
         Public Shadows ReadOnly Property Columns As GridColumns
