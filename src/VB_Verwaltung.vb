@@ -24,6 +24,8 @@ Public Class VB_Verwaltung
             LoadStruktur()
             LoadCombo()
             LoadBerechtigung()
+            ' The physicians' and lawyers' lists do not hang on the template combo, whose change loads the staff lists.
+            If m_EnumVorlagenArt <> EnumVorlagenArt.MitarbeiterPool Then LoadDaten()
 
         Catch ex As Exception
             LogHandler.ShowError(GetType(VB_Verwaltung), "Fehler beim Laden " + ex.Message, ex)
@@ -237,7 +239,10 @@ Public Class VB_Verwaltung
             If m_EnumVorlagenArt = EnumVorlagenArt.MitarbeiterPool Then
                 ok = Dblayer.UpdatePersonenZuEinerVorlage(m_ds, String.Join(";", pnrs), CInt(cmbVorlagen.SelectedValue))
             Else
-                ok = Dblayer.UpdatePersonenZuEinerVorlage(m_ds, String.Join(";", pnrs), If(m_EnumVorlagenArt = EnumVorlagenArt.Arzt, "PNR_Arzt", "PNR_Jurist"))
+                ' The physicians' and lawyers' lists are rows of their own, made when first saved.
+                Dim liste As String = If(m_EnumVorlagenArt = EnumVorlagenArt.Arzt, "PNR_Arzt", "PNR_Jurist")
+                If CInt(m_ds.GetValue("select count(*) from T_Brandschutzbuch_VB_Vorlagen where Vorlagenname = @name", m_ds.GetNewParameter("@name", liste))) = 0 Then Dblayer.InsertVorlagennamen(m_ds, liste)
+                ok = Dblayer.UpdatePersonenZuEinerVorlage(m_ds, String.Join(";", pnrs), liste)
             End If
             If ok Then
                 cmdSave.Enabled = False

@@ -39,6 +39,28 @@ Namespace TORTERIO
                 Return CType(MyBase.Columns, GridColumns)
             End Get
         End Property
+
+        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
+            Return New GridRows(Me)
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' The rows of the host's grids. Removing a row bound to a DataRowView deletes that row of the data, as the .NET grid
+    ''' does (Mono's grid only drops the grid row and leaves the data as it was).
+    ''' </summary>
+    Public Class GridRows
+        Inherits DataGridViewRowCollection
+
+        Public Sub New(grid As DataGridView)
+            MyBase.New(grid)
+        End Sub
+
+        ''' <summary>Mono's RemoveAt hands on to this.</summary>
+        Public Overrides Sub Remove(dataGridViewRow As DataGridViewRow)
+            Dim bound = TryCast(dataGridViewRow.DataBoundItem, DataRowView)
+            If bound Is Nothing Then MyBase.Remove(dataGridViewRow) Else bound.Delete()
+        End Sub
     End Class
 
     Public Class TORTERIO_ListView

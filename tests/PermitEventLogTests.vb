@@ -1,0 +1,233 @@
+' V7 hot-work permits (ucFreigabescheinUebersicht, ucFreigabeschein) and V8 the event log (ucVeranstaltungsbuch,
+' VB_Verwaltung, FVBEingabe, ucVeranstaltungsbuchDetail), created as the logbook creates them.
+Imports System.Reflection
+Imports GarlaRen
+
+Public Class PermitEventLogTests
+
+#Region "helpers"
+    ''' <summary>Shows a control in a window of its own, as the logbook's panel holds it.</summary>
+    Private Shared Function Shown(Of T As Control)(c As T) As T
+        Dim f As New Form With {.Size = New Size(1300, 900)}
+        c.Dock = DockStyle.Fill
+        f.Controls.Add(c)
+        f.Show()
+        Application.DoEvents()
+        Return c
+    End Function
+
+    ''' <summary>A click on a grid cell as the grid reports it (CellClick, then CellContentClick).</summary>
+    Private Shared Sub Click(dgv As DataGridView, column As String, row As Integer)
+        Dim args As New DataGridViewCellEventArgs(dgv.Columns(column).Index, row)
+        For Each raise In {"OnCellClick", "OnCellContentClick"}
+            GetType(DataGridView).GetMethod(raise, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {args})
+        Next
+    End Sub
+
+    Private Shared Function All(Of T As Control)(root As Control) As IEnumerable(Of T)
+        Return root.Controls.Cast(Of Control).SelectMany(Function(c) If(TypeOf c Is T, {CType(c, T)}, {}).Concat(All(Of T)(c)))
+    End Function
+
+    ''' <summary>
+    ''' Runs action; each modal window it opens gets the next answer: a DialogResult, or a Sub that works the window
+    ''' (and closes it). Returns the captions of the windows, in order.
+    ''' </summary>
+    Private Shared Function Answer(action As Action, ParamArray answers() As Object) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim known As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If known.Contains(f) OrElse Not f.Modal OrElse Not f.Visible Then Continue For
+                                       known.Add(f)
+                                       seen.Add(f.Text)
+                                       Dim a As Object = If(seen.Count <= answers.Length, answers(seen.Count - 1), DialogResult.Cancel)
+                                       If TypeOf a Is DialogResult Then f.DialogResult = CType(a, DialogResult) Else CType(a, Action(Of Form))(f)
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    ''' <summary>Works the person picker: ticks the persons, then OK.</summary>
+    Private Shared Function Pick(ParamArray pnrs() As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim grid = All(Of DataGridView)(f).First()
+                   For Each r As DataGridViewRow In grid.Rows
+                       If pnrs.Contains(r.DataBoundItem("pnr").ToString()) Then Click(grid, "colAuswahl", r.Index)
+                   Next
+                   All(Of Button)(f).First(Function(b) b.Text = "OK").PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Works a lookup editor window: enters a value, adds it, closes the window.</summary>
+    Private Shared Function AddLookupValue(value As String) As Action(Of Form)
+        Return Sub(f)
+                   All(Of TextBox)(f).First().Text = value
+                   All(Of Button)(f).First(Function(b) b.Text = "Hinzufügen").PerformClick()
+                   f.Close()
+               End Sub
+    End Function
+
+    ''' <summary>The host's plug-in manager with its security provider, as the start makes it.</summary>
+    Private Shared Function Manager() As TORTERIO.PlugInLib.PlugInManager
+        Return New TORTERIO.PlugInLib.PlugInManager With {.SecurityProvider = DRARALIOSecurity.DRARALIOSecurityProvider.Instance}
+    End Function
+
+    Private Shared Sub Persons()
+        Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam, hauptnrbez, klappe) values ('0000002', 'Berger Anna', 'Berger', 'Anna', '+43 1 555', '4711'), ('0000003', 'Huber Karl', 'Huber', 'Karl', '+43 1 555', '4712'), ('0000004', 'Dr. Maier', 'Maier', 'Eva', '', '')")
+    End Sub
+
+    ''' <summary>The rows of a query as PostgreSQL writes records, "(a,b)|(c,d)", sorted.</summary>
+    Private Shared Function Rows(sql As String) As String
+        Return CStr(Db.Value("select string_agg(r::text, '|' order by r::text) from (" & sql & ") r"))
+    End Function
+
+    ''' <summary>Leaving a grid: the edit of its current row is committed to the data.</summary>
+    Private Shared Sub Leave(dgv As DataGridView)
+        dgv.BindingContext(dgv.DataSource, dgv.DataMember).EndCurrentEdit()
+    End Sub
+
+    ''' <summary>A click on a control that has no PerformClick (a picture box).</summary>
+    Private Shared Sub Fire(c As Control, onEvent As String, Optional args As EventArgs = Nothing)
+        c.GetType().GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {If(args, EventArgs.Empty)})
+    End Sub
+#End Region
+
+
+#Region "V8 event log"
+    Private Shared Function Policy() As DRARALIOSecurity.DRARALIOSecurityPolicy
+        Return DRARALIOSecurity.DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
+    End Function
+
+    Private Shared Function Opened(Of T As Form)(f As T) As T
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub EventLogDatesAreAddedOpenedAndDeleted()
+        Dim ds = Db.Fresh()
+        Dim vb = Shown(New ucVeranstaltungsbuch(ds, "100001", "2026", Manager(), Policy()))
+        vb.dtp1.Value = #12/15/2026#
+        Answer(Sub() vb.cmdAddDatum.PerformClick(), DialogResult.Yes)
+        Assert.Equal("(2026-12-15,2026,100001)", Rows("select datum, jahr, rkvid from t_brandschutzbuch_vb_datum"))
+        Assert.Equal({"1"}, Ui.Column(vb.dgDaten, "autoid"))
+
+        Assert.Equal({"Veranstaltungsbuch Eingabe"}, Answer(Sub() Click(vb.dgDaten, "colDatum", 0), DialogResult.Cancel))
+        Db.Exec("insert into t_brandschutzbuch_vb_personen (datumrefid, pnr) values (1, '0000002')")
+        Answer(Sub() Click(vb.dgDaten, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Assert.Equal(0, vb.dgDaten.Rows.Count)
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_vb_personen"))
+    End Sub
+
+    <Fact>
+    Public Sub PersonPoolsOfTemplatesPhysiciansAndLawyersAreSaved()
+        Dim ds = Db.Fresh()
+        Manager()
+        Persons()
+        Dim pool = Opened(New VB_Verwaltung(ds, EnumVorlagenArt.MitarbeiterPool))
+        pool.tbVorlageAdd.Text = "Frühdienst"
+        Answer(Sub() pool.cmdAddVorlage.PerformClick(), DialogResult.Yes)
+        Assert.Equal("Frühdienst", pool.cmbVorlagen.Text)
+        Answer(Sub() pool.AddPNR.PerformClick(), Pick("0000002", "0000003"))
+        pool.cmdSave.PerformClick()
+        Assert.Equal("0000002;0000003", Db.Value("select pnr from t_brandschutzbuch_vb_vorlagen"))
+        Assert.Equal({"Berger Anna", "Huber Karl"}, Ui.Column(pool.dgDaten, "IDENT"))
+        Answer(Sub() Click(pool.dgDaten, "colDelete", 0), DialogResult.Yes)
+        pool.cmdSave.PerformClick()
+        Assert.Equal("0000003", Db.Value("select pnr from t_brandschutzbuch_vb_vorlagen"))
+        Answer(Sub() pool.cmdDelete.PerformClick(), DialogResult.Yes, DialogResult.OK)
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_vb_vorlagen"))
+
+        Dim doctors = Opened(New VB_Verwaltung(ds, EnumVorlagenArt.Arzt))
+        Answer(Sub() doctors.AddPNR.PerformClick(), Pick("0000004"))
+        doctors.cmdSave.PerformClick()
+        Assert.Equal("(PNR_Arzt,0000004)", Rows("select vorlagenname, pnr from t_brandschutzbuch_vb_vorlagen"))
+    End Sub
+
+    <Fact>
+    Public Sub PersonsOnDutyAreAddedSavedAndTakenOverFromATemplate()
+        Dim ds = Db.Fresh()
+        Persons()
+        Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid) values ('2026-12-15', '2026', '100001')")
+        Db.Exec("insert into t_brandschutzbuch_vb_vorlagen (vorlagenname, pnr) values ('Spätdienst', '0000003;0000004'), ('PNR_Arzt', '0000004')")
+        Dim f = Opened(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        Assert.Equal("Datum: 15.12.2026", f.lbUeberschrift.Text)
+        Assert.Equal({"Spätdienst"}, f.cmbVorlage.Items.Cast(Of DataRowView).Select(Function(r) r("vorlagenname").ToString()))
+
+        Answer(Sub() f.AddPNR.PerformClick(), Pick("0000002"))
+        Dim row = CType(f.dgPersonen.Rows(0).DataBoundItem, DataRowView)
+        row("von") = "18:00" : row("bis") = "23:00" : row("krank") = True : row("kranktext") = "Grippe"
+        Leave(f.dgPersonen)
+        Answer(Sub() f.cmdSave.PerformClick(), DialogResult.OK)
+        Assert.Equal("(0000002,18:00,23:00,t,Grippe,f)", Rows("select pnr, von, bis, krank, kranktext, urlaub from t_brandschutzbuch_vb_personen"))
+
+        Answer(Sub() f.cmdUebernahme.PerformClick(), DialogResult.Yes, DialogResult.OK)
+        Assert.Equal({"Dr. Maier", "Huber Karl"}, Ui.Column(f.dgPersonen, "ident"))
+    End Sub
+
+    <Fact>
+    Public Sub SignOffLocksTheDateForCountersignAndShowsWhoSignedOff()
+        Dim ds = Db.Fresh()
+        Db.Exec("insert into ixuser (id, name, pnr) values (2, 'Kollegin', '0000003')")
+        Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid, quittiert, quittiertvon) values ('2026-12-15', '2026', '100001', null, null), ('2026-12-16', '2026', '100001', true, 2)")
+        Dim f = Opened(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        Assert.True(f.AddPNR.Enabled AndAlso f.cmdUebernahme.Enabled AndAlso Not f.chkAbgezeichnet.Enabled)
+
+        Answer(Sub() f.chkQuittierung.Checked = True, DialogResult.OK)
+        Assert.Equal("(t,1)", Rows("select quittiert, quittiertvon from t_brandschutzbuch_vb_datum where autoid = 1"))
+        Assert.Equal("Administrator", f.lbQuittiert.Text)
+        Assert.False(f.AddPNR.Enabled OrElse f.cmdSave.Enabled OrElse f.cmdAddVeranstaltung.Enabled)
+        Answer(Sub() f.chkAbgezeichnet.Checked = True, DialogResult.OK)
+        Assert.Equal("(t,1)", Rows("select abgezeichnet, abgezeichnetvon from t_brandschutzbuch_vb_datum where autoid = 1"))
+
+        Dim other = Opened(New FVBEingabe(ds, "2026", "100001", 2, Manager(), Policy()))
+        Assert.Equal("Kollegin", other.lbQuittiert.Text)
+        Assert.True(other.chkQuittierung.Checked)
+        Assert.False(other.AddPNR.Enabled OrElse other.cmdSave.Enabled OrElse other.cmdUebernahme.Enabled)
+    End Sub
+
+    <Fact>
+    Public Sub EventTabsSaveReloadAndDeleteTheirDetails()
+        Dim ds = Db.Fresh()
+        Persons()
+        Db.Exec("insert into t_fm_lookup (bereich, subbereich, name, display_name, value_str) values ('Brandschutz', 'Veranstaltungsbuch', 'Art', 'Theater', 'Theater')")
+        Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid) values ('2026-12-15', '2026', '100001')")
+        Db.Exec("insert into t_brandschutzbuch_vb_personen (datumrefid, pnr) values (1, '0000002'), (1, '0000003')")
+        Db.Exec("insert into t_brandschutzbuch_vb_vorlagen (vorlagenname, pnr) values ('PNR_Arzt', '0000004')")
+        Dim f = Opened(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        f.tbVeranstaltung.Text = "Abendvorstellung"
+        f.cmdAddVeranstaltung.PerformClick()
+        Application.DoEvents()
+        Dim d = CType(f.TabControl1.TabPages(0).Controls(0), ucVeranstaltungsbuchDetail)
+        d.ComboLookupValueArt.SelValue = "Theater"
+        d.tbBeginn.Text = "19:30"
+        d.tbEnde.Text = "22:00"
+        d.cmbP1.SelectedValue = "0000003"
+        d.cmbArzt.SelectedValue = "0000004"
+        d.tbBesucher.Text = "350"
+        Answer(Sub() d.cmdSave.PerformClick(), DialogResult.OK)
+        Assert.Equal("(Abendvorstellung,Theater,19:30,22:00,0000003,0000004,350)", Rows("select beschreibung, art, beginn, ende, pers1, meddienst, besucher from t_brandschutzbuch_vb_abnahmen"))
+
+        Application.DoEvents()
+        d = CType(f.TabControl1.TabPages(0).Controls(0), ucVeranstaltungsbuchDetail)
+        Assert.Equal({"Abendvorstellung", "Theater", "Huber Karl", "Dr. Maier"}, {f.TabControl1.TabPages(0).Text, d.ComboLookupValueArt.SelValue, d.cmbP1.Text, d.cmbArzt.Text})
+        Assert.Equal({"Dokumente - 100001-1"}, Answer(Sub() Fire(d.lbDokumente, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(d.lbDokumente.Links(0))), DialogResult.Cancel))
+        Answer(Sub() Fire(d.pbVergleich, "OnClick"), AddLookupValue("Lesung"))
+        Assert.Contains("Lesung", All(Of ComboBox)(d.ComboLookupValueArt).First().Items.Cast(Of Object).Select(Function(o) o.ToString()))
+
+        Answer(Sub() d.cmnuVeranstaltungDel.PerformClick(), DialogResult.Yes, DialogResult.OK)
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_vb_abnahmen"))
+        Assert.Equal(0, f.TabControl1.TabPages.Count)
+    End Sub
+#End Region
+
+End Class
