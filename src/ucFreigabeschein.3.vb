@@ -76,11 +76,11 @@ Partial Public Class ucFreigabeschein
                 ' BrandsicherheitswacheZeit
                 Dim iBrandsicherheitswacheZeit As Integer = 0
                 If rbStaendigAnwesend.Checked Then
-                    iBrandsicherheitswacheGruppe = 1
+                    iBrandsicherheitswacheZeit = 1
                 ElseIf rbZeitweiseAnwesend.Checked Then
-                    iBrandsicherheitswacheGruppe = 2
+                    iBrandsicherheitswacheZeit = 2
                 ElseIf rbNichtZeitweise.Checked Then
-                    iBrandsicherheitswacheGruppe = 0
+                    iBrandsicherheitswacheZeit = 0
                 End If
 
                 'Meldergruppe
@@ -196,10 +196,10 @@ Partial Public Class ucFreigabeschein
 
                 If Not m_dtMassnahmen Is Nothing Then
                     For Each dr As DataRow In m_dtMassnahmen.Rows
-                        ' This uses the same rule as the follow-up checks: all rows for a copy,
-                        ' only Modified rows otherwise.
+                        ' This uses the same rule as the follow-up checks: all rows for a copy (as
+                        ' new rows, so the original keeps its own), only Modified rows otherwise.
                         If m_copyFreigabeschein Then
-                            Dblayer.InsertUpdateBrandschutzFreigabescheinMassnahmen(m_ds, m_FreigabescheinId.Value, m_UID, dr("ID"), dr("LookUpID"))
+                            Dblayer.InsertUpdateBrandschutzFreigabescheinMassnahmen(m_ds, m_FreigabescheinId.Value, m_UID, Nothing, dr("LookUpID"))
                         Else
                             If dr.RowState = DataRowState.Modified Then
                                 Dblayer.InsertUpdateBrandschutzFreigabescheinMassnahmen(m_ds, m_FreigabescheinId.Value, m_UID, dr("ID"), dr("LookUpID"))
@@ -210,6 +210,7 @@ Partial Public Class ucFreigabeschein
 
                 ' The button is disabled once the save has finished, as at the end of LoadDaten.
                 bSpeichern.Enabled = False
+                m_copyFreigabeschein = False
             End If
 
         Else
@@ -310,7 +311,7 @@ Partial Public Class ucFreigabeschein
                         rbFeuerwehr.Checked = True
                     End If
 
-                    Dim iBrandsicherheitswacheZeit As Boolean = CBool(dr("BrandsicherheitswacheZeit"))
+                    Dim iBrandsicherheitswacheZeit As Integer = If(IsDBNull(dr("BrandsicherheitswacheZeit")), 0, CInt(dr("BrandsicherheitswacheZeit")))
                     If CInt(iBrandsicherheitswacheZeit) = 1 Then
                         rbStaendigAnwesend.Checked = True
                     ElseIf CInt(iBrandsicherheitswacheZeit) = 2 Then

@@ -81,7 +81,7 @@ Public Class PermitEventLogTests
     End Function
 
     Private Shared Sub Persons()
-        Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam, hauptnrbez, klappe) values ('0000002', 'Berger Anna', 'Berger', 'Anna', '+43 1 555', '4711'), ('0000003', 'Huber Karl', 'Huber', 'Karl', '+43 1 555', '4712'), ('0000004', 'Dr. Maier', 'Maier', 'Eva', '', '')")
+        Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam, hauptnrbez, klappe) values ('0000002', 'ABerger', 'Berger', 'Anna', '+43 1 555', '4711'), ('0000003', 'KHuber', 'Huber', 'Karl', '+43 1 555', '4712'), ('0000004', 'EMaier', 'Maier', 'Eva', '', '')")
     End Sub
 
     ''' <summary>The rows of a query as PostgreSQL writes records, "(a,b)|(c,d)", sorted.</summary>
@@ -100,6 +100,151 @@ Public Class PermitEventLogTests
     End Sub
 #End Region
 
+#Region "V7 hot-work permits"
+    Private Shared Function Editor(list As ucFreigabescheinUebersicht) As ucFreigabeschein
+        Return CType(list.SplitContainer1.Panel2.Controls(0), ucFreigabeschein)
+    End Function
+
+    <Fact>
+    Public Sub PermitListShowsActivePermitsOpensDocumentsAndDeletes()
+        Dim ds = Db.Fresh()
+        Manager()
+        Persons()
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, inactive, crdat) values (7, '0000002;', 'Halle 1', 'Dach', false, now()), (7, '0000003', 'Halle 2', 'Keller', true, now()), (8, '', 'Andere', 'x', false, now())")
+        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+
+        Assert.Equal({"Halle 1"}, Ui.Column(list.dgFreigabescheine, "Arbeitsort"))
+        Assert.Equal({"ABerger"}, Ui.Column(list.dgFreigabescheine, "AuftraggeberName"))
+        list.cbInactive.Checked = True
+        Assert.Equal({"Halle 1", "Halle 2"}, Ui.Column(list.dgFreigabescheine, "Arbeitsort"))
+
+        Assert.Equal({"Dokumente - Freigabeschein-7-1"}, Answer(Sub() Click(list.dgFreigabescheine, "colDokumenteHinzufuegen", 0), DialogResult.Cancel))
+        Answer(Sub() Click(list.dgFreigabescheine, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Assert.Equal("(t,1)", Rows("select inactive, chuid from t_brandschutzbuch_freigabeschein where autoid = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub NewPermitIsSavedAndReadBackWithTheFireWatchTime()
+        Dim ds = Db.Fresh()
+        Manager()
+        Persons()
+        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        list.cmdAddFreigabeschein.PerformClick()
+        Dim ed = Editor(list)
+        Answer(Sub() ed.bAuftraggeber.PerformClick(), Pick("0000002"))
+        Answer(Sub() ed.bFreigabeName.PerformClick(), Pick("0000003"))
+        ed.tbArbeitsbereich.Text = "Dach"
+        ed.tbArbeitsort.Text = "Halle 1"
+        ed.rbTaetigkeit.Checked = True
+        ed.tbArtTaetigkeit.Text = "Bohren"
+        ed.rbHohesRisiko.Checked = True
+        ed.rbFeuerwehr.Checked = True
+        ed.rbZeitweiseAnwesend.Checked = True
+        ed.dtpBeginnDatum.Checked = True
+        ed.dtpBeginnDatum.Value = #12/15/2026#
+        ed.dtpBeginnVon.Checked = True
+        ed.dtpBeginnVon.Value = #12/15/2026 08:30:00#
+        ed.nudNachkontrolleStunden.Value = 3
+        Assert.Contains("4712", ed.tbTelefonnummer.Text)
+
+        Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
+        Assert.Equal("(1,7,0000002,""Halle 1"",Dach,6,Bohren,""2026-12-15 00:00:00"",""2026-12-15 08:30:00"",3,3,2,0000003,3)",
+                     Rows("select autoid, freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, art, taetigkeit, startdatum, startdatumvon, brandrisiko, brandsicherheitswachegruppe, brandsicherheitswachezeit, freigabename, nachkontrolledauer from t_brandschutzbuch_freigabeschein"))
+        ed.bSchliessen.PerformClick()
+        Assert.Equal({"ABerger"}, Ui.Column(list.dgFreigabescheine, "AuftraggeberName"))
+
+        Click(list.dgFreigabescheine, "colEdit", 0)
+        ed = Editor(list)
+        Assert.Equal({"Berger Anna", "Huber Karl", "Bohren"}, {ed.tbAuftraggeber.Text, ed.tbFreigabeName.Text, ed.tbArtTaetigkeit.Text})
+        Assert.True(ed.rbFeuerwehr.Checked AndAlso ed.rbZeitweiseAnwesend.Checked AndAlso ed.rbHohesRisiko.Checked AndAlso ed.rbTaetigkeit.Checked)
+        Assert.Contains("4712", ed.tbTelefonnummer.Text)
+    End Sub
+
+    <Fact>
+    Public Sub IncompletePermitIsRefusedAndClosingAsksToSave()
+        Dim ds = Db.Fresh()
+        Manager()
+        Persons()
+        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        list.cmdAddFreigabeschein.PerformClick()
+        Dim ed = Editor(list)
+        ed.tbArbeitsbereich.Text = "Dach"
+
+        Assert.Equal(1, Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.OK).Count)
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_freigabeschein"))
+
+        ed.tbArbeitsort.Text = "Halle 1"
+        Answer(Sub() ed.bAuftraggeber.PerformClick(), Pick("0000002"))
+        Answer(Sub() ed.bSchliessen.PerformClick(), DialogResult.Yes, DialogResult.Yes)
+        Assert.Equal(1L, Db.Value("select count(*) from t_brandschutzbuch_freigabeschein"))
+        Assert.False(list.SplitContainer1.Panel1Collapsed)
+    End Sub
+
+    <Fact>
+    Public Sub CopyKeepsMeasuresAndGroupsButNotFollowUpChecks()
+        Dim ds = Db.Fresh()
+        Manager()
+        Db.Exec("insert into t_fm_lookup (id, bereich, subbereich, name, display_name, value_str) values (5, 'Brandschutzbuch', 'Freigabeschein', 'Massnahmen', 'Feuerlöscher', 'Feuerlöscher')")
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, art, brandrisiko, brandsicherheitswachegruppe, brandsicherheitswachezeit, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, '0000002', 'Halle 1', 'Dach', 2, 1, 3, 2, '12;', false, 4, false)")
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein_massnahmen (freigabescheinid, lookupid, inactive) values (1, 5, false)")
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein_nachkontrolle (freigabescheinid, datum, pnr, kommentar, inactive) values (1, now(), '0000002', 'ok', false)")
+        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+
+        Click(list.dgFreigabescheine, "colCopy", 0)
+        Dim ed = Editor(list)
+        Assert.Equal(0, ed.dgNachkontrolle.Rows.Count)
+        Assert.Equal(1, ed.dgMassnahmen.Rows.Count)
+        ed.tbArbeitsort.Text = "Halle 3"
+        Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
+
+        Assert.Equal("(2,""Halle 3"",2,3,2,12;)", Rows("select autoid, arbeitsort, art, brandsicherheitswachegruppe, brandsicherheitswachezeit, melderbedienungsgruppen from t_brandschutzbuch_freigabeschein where autoid = 2"))
+        Assert.Equal("(1,5)|(2,5)", Rows("select freigabescheinid, lookupid from t_brandschutzbuch_freigabeschein_massnahmen"))
+        Assert.Equal("(1)", Rows("select freigabescheinid from t_brandschutzbuch_freigabeschein_nachkontrolle"))
+    End Sub
+
+    <Fact>
+    Public Sub FollowUpChecksMeasuresAndDetectorGroupsAreAddedAndDeleted()
+        Dim ds = Db.Fresh()
+        Manager()
+        Persons()
+        Db.Exec("insert into t_fm_lookup (id, bereich, subbereich, name, display_name, value_str) values (5, 'Brandschutzbuch', 'Freigabeschein', 'Massnahmen', 'Feuerlöscher', 'Feuerlöscher')")
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, arbeitsbereich, auftraggeber, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, 'Halle 1', 'Dach', '0000002', '12;7;', false, 2, false), (9, 'x', 'y', 'z', '30;', false, 2, false)")
+        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        Click(list.dgFreigabescheine, "colEdit", 0)
+        Dim ed = Editor(list)
+
+        ' Follow-up checks: added at once, a person picked, saved; deleted.
+        ed.cmsNachkontrolleAdd.PerformClick()
+        Answer(Sub() Click(ed.dgNachkontrolle, "colPerson", 0), Pick("0000003"))
+        ed.dgNachkontrolle.Rows(0).DataBoundItem("Kommentar") = "keine Glutnester"
+        Leave(ed.dgNachkontrolle)
+        Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
+        Assert.Equal("(0000003,""keine Glutnester"",f)", Rows("select pnr, kommentar, inactive from t_brandschutzbuch_freigabeschein_nachkontrolle"))
+        Answer(Sub() Click(ed.dgNachkontrolle, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Assert.Equal("(t)", Rows("select inactive from t_brandschutzbuch_freigabeschein_nachkontrolle"))
+
+        ' Measures: the lookup edited in its window, one added from it, deleted.
+        Answer(Sub() Fire(ed.pbMassnahmen, "OnClick"), AddLookupValue("Brandwache"))
+        Dim offered = ed.cmsMassnahmenComboBox.Items.Cast(Of DataRowView).Select(Function(r) r("DISPLAY_NAME").ToString()).ToList()
+        Assert.Equal({"Brandwache", "Feuerlöscher"}, offered.OrderBy(Function(x) x))
+        ed.cmsMassnahmenComboBox.SelectedIndex = offered.IndexOf("Brandwache")
+        ed.cmsMassnahmeAdd.PerformClick()
+        Assert.Equal({"Brandwache"}, Ui.Column(ed.dgMassnahmen, "DISPLAY_NAME"))
+        Answer(Sub() Click(ed.dgMassnahmen, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Assert.Equal("(t)", Rows("select inactive from t_brandschutzbuch_freigabeschein_massnahmen"))
+
+        ' Detector groups: the combo offers the groups of all permits; one chosen, one typed, one deleted, saved.
+        Assert.Equal({"12", "30", "7"}, ed.cmsMelderComboBox.Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        ed.cmsMelderComboBox.SelectedIndex = 1
+        ed.cmsMelderAdd.PerformClick()
+        ed.cmsMelderComboBox.SelectedIndex = -1
+        ed.cmsMelderComboBox.Text = "44"
+        ed.cmsMelderAdd.PerformClick()
+        Answer(Sub() Click(ed.dgMeldergruppe, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
+        Assert.Equal("7;30;44;", Db.Value("select melderbedienungsgruppen from t_brandschutzbuch_freigabeschein where autoid = 1"))
+    End Sub
+#End Region
 
 #Region "V8 event log"
     Private Shared Function Policy() As DRARALIOSecurity.DRARALIOSecurityPolicy
@@ -140,7 +285,7 @@ Public Class PermitEventLogTests
         Answer(Sub() pool.AddPNR.PerformClick(), Pick("0000002", "0000003"))
         pool.cmdSave.PerformClick()
         Assert.Equal("0000002;0000003", Db.Value("select pnr from t_brandschutzbuch_vb_vorlagen"))
-        Assert.Equal({"Berger Anna", "Huber Karl"}, Ui.Column(pool.dgDaten, "IDENT"))
+        Assert.Equal({"ABerger", "KHuber"}, Ui.Column(pool.dgDaten, "IDENT"))
         Answer(Sub() Click(pool.dgDaten, "colDelete", 0), DialogResult.Yes)
         pool.cmdSave.PerformClick()
         Assert.Equal("0000003", Db.Value("select pnr from t_brandschutzbuch_vb_vorlagen"))
@@ -171,7 +316,7 @@ Public Class PermitEventLogTests
         Assert.Equal("(0000002,18:00,23:00,t,Grippe,f)", Rows("select pnr, von, bis, krank, kranktext, urlaub from t_brandschutzbuch_vb_personen"))
 
         Answer(Sub() f.cmdUebernahme.PerformClick(), DialogResult.Yes, DialogResult.OK)
-        Assert.Equal({"Dr. Maier", "Huber Karl"}, Ui.Column(f.dgPersonen, "ident"))
+        Assert.Equal({"EMaier", "KHuber"}, Ui.Column(f.dgPersonen, "ident"))
     End Sub
 
     <Fact>
@@ -219,7 +364,7 @@ Public Class PermitEventLogTests
 
         Application.DoEvents()
         d = CType(f.TabControl1.TabPages(0).Controls(0), ucVeranstaltungsbuchDetail)
-        Assert.Equal({"Abendvorstellung", "Theater", "Huber Karl", "Dr. Maier"}, {f.TabControl1.TabPages(0).Text, d.ComboLookupValueArt.SelValue, d.cmbP1.Text, d.cmbArzt.Text})
+        Assert.Equal({"Abendvorstellung", "Theater", "KHuber", "EMaier"}, {f.TabControl1.TabPages(0).Text, d.ComboLookupValueArt.SelValue, d.cmbP1.Text, d.cmbArzt.Text})
         Assert.Equal({"Dokumente - 100001-1"}, Answer(Sub() Fire(d.lbDokumente, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(d.lbDokumente.Links(0))), DialogResult.Cancel))
         Answer(Sub() Fire(d.pbVergleich, "OnClick"), AddLookupValue("Lesung"))
         Assert.Contains("Lesung", All(Of ComboBox)(d.ComboLookupValueArt).First().Items.Cast(Of Object).Select(Function(o) o.ToString()))
