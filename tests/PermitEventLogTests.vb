@@ -91,7 +91,7 @@ Public Class PermitEventLogTests
 
     ''' <summary>Leaving a grid: the edit of its current row is committed to the data.</summary>
     Private Shared Sub Leave(dgv As DataGridView)
-        dgv.BindingContext(dgv.DataSource, dgv.DataMember).EndCurrentEdit()
+        Fire(dgv, "OnLeave")
     End Sub
 
     ''' <summary>A click on a control that has no PerformClick (a picture box).</summary>

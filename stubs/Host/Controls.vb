@@ -43,6 +43,14 @@ Namespace TORTERIO
         Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
             Return New GridRows(Me)
         End Function
+
+        ''' <summary>Leaving the grid commits the current row's edit to the data, as the .NET grid does (Mono's grid leaves it pending).</summary>
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            MyBase.OnLeave(e)
+            If DataSource Is Nothing OrElse BindingContext Is Nothing Then Return
+            EndEdit()
+            BindingContext(DataSource, DataMember).EndCurrentEdit()
+        End Sub
     End Class
 
     ''' <summary>
