@@ -6,12 +6,12 @@ Imports GarlaRen
 Public Class PermitEventLogTests
 
 #Region "helpers"
-    ''' <summary>Shows a control in a window of its own, as the logbook's panel holds it.</summary>
+    ''' <summary>Shows a control in a window of its own, as the logbook's panel holds it; no error message may show.</summary>
     Private Shared Function Shown(Of T As Control)(c As T) As T
         Dim f As New Form With {.Size = New Size(1300, 900)}
         c.Dock = DockStyle.Fill
         f.Controls.Add(c)
-        f.Show()
+        Assert.Empty(Answer(Sub() f.Show()))
         Application.DoEvents()
         Return c
     End Function
@@ -94,7 +94,7 @@ Public Class PermitEventLogTests
         Fire(dgv, "OnLeave")
     End Sub
 
-    ''' <summary>A click on a control that has no PerformClick (a picture box).</summary>
+    ''' <summary>Raises an event of a control as the control does (OnClick of a picture box, OnLeave, OnLinkClicked).</summary>
     Private Shared Sub Fire(c As Control, onEvent As String, Optional args As EventArgs = Nothing)
         c.GetType().GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {If(args, EventArgs.Empty)})
     End Sub
@@ -129,7 +129,7 @@ Public Class PermitEventLogTests
         Manager()
         Persons()
         Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
-        list.cmdAddFreigabeschein.PerformClick()
+        Assert.Empty(Answer(Sub() list.cmdAddFreigabeschein.PerformClick()))
         Dim ed = Editor(list)
         Answer(Sub() ed.bAuftraggeber.PerformClick(), Pick("0000002"))
         Answer(Sub() ed.bFreigabeName.PerformClick(), Pick("0000003"))
@@ -153,7 +153,7 @@ Public Class PermitEventLogTests
         ed.bSchliessen.PerformClick()
         Assert.Equal({"ABerger"}, Ui.Column(list.dgFreigabescheine, "AuftraggeberName"))
 
-        Click(list.dgFreigabescheine, "colEdit", 0)
+        Assert.Empty(Answer(Sub() Click(list.dgFreigabescheine, "colEdit", 0)))
         ed = Editor(list)
         Assert.Equal({"Berger Anna", "Huber Karl", "Bohren"}, {ed.tbAuftraggeber.Text, ed.tbFreigabeName.Text, ed.tbArtTaetigkeit.Text})
         Assert.True(ed.rbFeuerwehr.Checked AndAlso ed.rbZeitweiseAnwesend.Checked AndAlso ed.rbHohesRisiko.Checked AndAlso ed.rbTaetigkeit.Checked)
@@ -166,7 +166,7 @@ Public Class PermitEventLogTests
         Manager()
         Persons()
         Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
-        list.cmdAddFreigabeschein.PerformClick()
+        Assert.Empty(Answer(Sub() list.cmdAddFreigabeschein.PerformClick()))
         Dim ed = Editor(list)
         ed.tbArbeitsbereich.Text = "Dach"
 
@@ -190,7 +190,7 @@ Public Class PermitEventLogTests
         Db.Exec("insert into t_brandschutzbuch_freigabeschein_nachkontrolle (freigabescheinid, datum, pnr, kommentar, inactive) values (1, now(), '0000002', 'ok', false)")
         Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
 
-        Click(list.dgFreigabescheine, "colCopy", 0)
+        Assert.Empty(Answer(Sub() Click(list.dgFreigabescheine, "colCopy", 0)))
         Dim ed = Editor(list)
         Assert.Equal(0, ed.dgNachkontrolle.Rows.Count)
         Assert.Equal(1, ed.dgMassnahmen.Rows.Count)
@@ -210,7 +210,7 @@ Public Class PermitEventLogTests
         Db.Exec("insert into t_fm_lookup (id, bereich, subbereich, name, display_name, value_str) values (5, 'Brandschutzbuch', 'Freigabeschein', 'Massnahmen', 'Feuerlöscher', 'Feuerlöscher')")
         Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, arbeitsbereich, auftraggeber, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, 'Halle 1', 'Dach', '0000002', '12;7;', false, 2, false), (9, 'x', 'y', 'z', '30;', false, 2, false)")
         Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
-        Click(list.dgFreigabescheine, "colEdit", 0)
+        Assert.Empty(Answer(Sub() Click(list.dgFreigabescheine, "colEdit", 0)))
         Dim ed = Editor(list)
 
         ' Follow-up checks: added at once, a person picked, saved; deleted.
@@ -252,7 +252,7 @@ Public Class PermitEventLogTests
     End Function
 
     Private Shared Function Opened(Of T As Form)(f As T) As T
-        f.Show()
+        Assert.Empty(Answer(Sub() f.Show()))
         Application.DoEvents()
         Return f
     End Function
