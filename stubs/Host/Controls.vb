@@ -64,34 +64,12 @@ Namespace TORTERIO
             End Get
         End Property
 
-        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
-            Return New GridRows(Me)
-        End Function
-
         ''' <summary>Leaving the grid commits the current row's edit to the data, as the .NET grid does (Mono's grid leaves it pending).</summary>
         Protected Overrides Sub OnLeave(e As EventArgs)
             MyBase.OnLeave(e)
             If DataSource Is Nothing OrElse BindingContext Is Nothing Then Return
             EndEdit()
             BindingContext(DataSource, DataMember).EndCurrentEdit()
-        End Sub
-    End Class
-
-    ''' <summary>
-    ''' The rows of the host's grids. Removing a row bound to a DataRowView deletes that row of the data, as the .NET grid
-    ''' does (Mono's grid only drops the grid row and leaves the data as it was).
-    ''' </summary>
-    Public Class GridRows
-        Inherits DataGridViewRowCollection
-
-        Public Sub New(grid As DataGridView)
-            MyBase.New(grid)
-        End Sub
-
-        ''' <summary>Mono's RemoveAt hands on to this.</summary>
-        Public Overrides Sub Remove(dataGridViewRow As DataGridViewRow)
-            Dim bound = TryCast(dataGridViewRow.DataBoundItem, DataRowView)
-            If bound Is Nothing Then MyBase.Remove(dataGridViewRow) Else bound.Delete()
         End Sub
     End Class
 
