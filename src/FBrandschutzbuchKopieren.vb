@@ -174,13 +174,14 @@ Public Class FBrandschutzbuchKopieren
                         brandBuch = 0
 
                         ' The maximum is read once, before any insert, so every template row
-                        ' copied here gets the same number. For example, a maximum of 41 gives 41
+                        ' copied here gets the same number, one above it as in
+                        ' Dblayer.InsertBrandschutzbuch. For example, a maximum of 41 gives 42
                         ' on all of them, and an empty table gives 1. If there are no template
                         ' rows, brandBuch stays 0 for the self-inspections below.
                         If IsDBNull(dtMaxBrandbuch.Rows(0)("maxBrandbuch")) Then
                             brandBuch = 1
                         Else
-                            brandBuch = CInt(dtMaxBrandbuch.Rows(0)("maxBrandbuch"))
+                            brandBuch = CInt(dtMaxBrandbuch.Rows(0)("maxBrandbuch")) + 1
                         End If
 
                         Dim strInsert = "insert into t_brandschutzbuch(rkv_id,jahr,brandbuch,brandnr,brandtyp,docanzahl,brandeintrag,link,sortierung ,cruid,crdat,defid) values"
