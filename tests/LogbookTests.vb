@@ -7,15 +7,23 @@ Public Class LogbookTests
     ''' <summary>Runs action; each modal window it opens gets the next step (run after the window shows).</summary>
     Private Shared Sub Modal(steps As Action(Of Form)(), action As Action)
         Dim known As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim n As Integer = 0
+        Dim seen As New List(Of String)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                        If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
                                            known.Add(f)
-                                           Dim [step] = If(n < steps.Length, steps(n), Answer(DialogResult.Cancel))
-                                           n += 1
-                                           f.BeginInvoke(Sub() [step](f))
+                                           Dim [step] = If(seen.Count < steps.Length, steps(seen.Count), Answer(DialogResult.Cancel))
+                                           Dim msg = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                           seen.Add(f.Text & ": " & If(msg Is Nothing, "", msg.GetValue(f)))
+                                           f.BeginInvoke(Sub()
+                                                             Try
+                                                                 [step](f)
+                                                             Catch ex As Exception
+                                                                 seen.Add(ex.ToString())
+                                                                 f.DialogResult = DialogResult.Cancel
+                                                             End Try
+                                                         End Sub)
                                        End If
                                    Next
                                End Sub
@@ -26,7 +34,7 @@ Public Class LogbookTests
             timer.Stop()
             timer.Dispose()
         End Try
-        Assert.Equal(steps.Length, n)
+        Assert.True(steps.Length = seen.Count, String.Join(" / ", seen))
     End Sub
 
     Private Shared Function Answer(result As DialogResult) As Action(Of Form)
@@ -67,6 +75,60 @@ Public Class LogbookTests
     Private Shared Sub AddTemplate()
         Db.Exec("insert into t_brandschutzbuch (rkv_id, brandnr, brandtyp, docanzahl, brandeintrag, link, sortierung) values " &
                 "('DRARALIO_DEF', '1', 'doc', 3, 'Pläne', '', 100), ('DRARALIO_DEF', '2', 'eigen', 0, 'Eigenkontrollen', '', 200)")
+    End Sub
+
+    ''' <summary>The main list with the property's entry; its "Brandschutzbuch" cell clicked; the modal windows get the steps.</summary>
+    Private Shared Function OpenLogbook(ParamArray steps As Action(Of Form)()) As ucBrandschutzbuch
+        Dim brs = Ui.ShowMain()
+        Modal(steps, Sub() ClickCell(brs.dgBrand, brs.colBrandschutzbuch.Name, 0))
+        Return brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
+    End Function
+
+    ''' <summary>FBSBAnlegen answered with one of its choices.</summary>
+    Private Shared Function Choose(choice As Func(Of FBSBAnlegen, RadioButton)) As Action(Of Form)
+        Return Sub(f)
+                   choice(CType(f, FBSBAnlegen)).Checked = True
+                   CType(f, FBSBAnlegen).cmdWeiter.PerformClick()
+               End Sub
+    End Function
+
+    ''' <summary>Property 100001 with its entry, the template (document, self-inspection and link lines).</summary>
+    Private Shared Function Setup() As TORTERIODataSource
+        Dim ds = Db.Fresh()
+        Db.AddProperty("100001")
+        Db.Exec("insert into t_brandschutz (liegid, objekt_id) values ('100001', '000')")
+        AddTemplate()
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, brandnr, brandtyp, docanzahl, brandeintrag, link, sortierung) values ('DRARALIO_DEF', '3', 'link', 0, 'Begehung', 'http://intra/begehung?a=1', 300)")
+        Return ds
+    End Function
+
+    Private Shared ReadOnly ThisYear As String = Now.Year.ToString()
+    Private Shared ReadOnly LastYear As String = (Now.Year - 1).ToString()
+
+    ' ---------------------------------------------------------------------------------------------------------
+    ' B1: opening the logbook, years, new / copy / delete
+    ' ---------------------------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub YearComparedWithAnEmptyOrQuotedYearReadsItAsANumber()
+        Dim ds = Db.Fresh()
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandnr, sortierung) values ('100001', '2026', '1', 1)")
+
+        Dim none As DataTable = Nothing
+        Assert.Empty(Ui.Answering({DialogResult.OK}, Sub() none = Dblayer.GetBrandschutzbuecher(ds, "100001", "")))
+        Assert.Equal(0, none.Rows.Count)
+        Assert.Equal(1, Dblayer.GetBrandschutzbuecher(ds, "100001", "2026").Rows.Count)
+    End Sub
+
+    ''' <summary>Last year's logbook 7 of 100001: self-inspection 1 (March, June, one person) with an open and a fixed defect.</summary>
+    Private Shared Sub AddLastYearsLogbook()
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, brandeintrag, sortierung, defid) values ('100001', @p0, 7, '2', 'eigen', 'Eigenkontrollen', 200, 2)", LastYear)
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrollenormen (autoid, norm) values (1, 'TRVB')")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolleobergruppen (autoid, obergruppenname, normrefid, sortierung) values (1, 'Fluchtwege', 1, 1)")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, brandbuchid, jahr, obergrpid, inhalt, zielsetzung, hinweis, sortierung, kontrollejahr) values ('100001', 7, @p0, 1, 'Türen frei', '', '', 1, 2)", LastYear)
+        Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('BrandschutzBuch', 'Brandschutzbuch', 'Eigenkontrolle-März', 1, '100001'), ('BrandschutzBuch', 'Brandschutzbuch', 'Eigenkontrolle-Juni', 1, '100001')")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (rkvid, jahr, eigenkontrolleid, pnr) values ('100001', @p0, 1, '0000001')", LastYear)
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrollemangel (eigenkontrolleid, jahr, bemerkung, ismangel, behoben) values (1, @p0, 'Keil', true, false), (1, @p0, 'Schild', true, true)", LastYear)
     End Sub
 
     ' ---------------------------------------------------------------------------------------------------------
@@ -179,5 +241,13 @@ Public Class LogbookTests
         groups.Close()
         norms.Close()
     End Sub
+
+    ' ---------------------------------------------------------------------------------------------------------
+    ' B4: the supervisor's quarterly sign-off
+    ' ---------------------------------------------------------------------------------------------------------
+
+    ' ---------------------------------------------------------------------------------------------------------
+    ' B6: responsible persons, documents of a line
+    ' ---------------------------------------------------------------------------------------------------------
 
 End Class

@@ -15,7 +15,8 @@
 '   7. col.value('(/a/b)[1]', 'nvarchar(max)')  -> (select v from xmltable('(/a/b)[1]' passing col columns v text path '.'))
 '   8. cross apply  -> cross join lateral
 '   9. delete T where  -> delete from T where
-'  10. x + ''  -> x || ''  (int + '' is int in T-SQL; PostgreSQL would read '' as an int)
+'  10. x + ''  -> x || ''  (int + '' is int in T-SQL; PostgreSQL would read '' as an int); year(x) <= '2026' or ''
+'      -> year(x) <= 2026 or 0 (SQL Server converts the literal, '' to 0)
 '  11. order by a, b desc  -> order by a nulls first, b desc nulls last (SQL Server sorts NULL lowest)
 '  12. [name] -> name, or "name" when it is not a plain identifier (a "name" stays as written); @Param -> @param
 '      (parameter names bind case-insensitively)
@@ -759,6 +760,15 @@ Namespace TORTERIO.XMLStructure
                     Dim j = NextSig(nodes, i + 1)
                     If j >= 0 AndAlso nodes(j).Kind = TokKind.Str AndAlso nodes(j).Text = "''" Then
                         nodes(i) = New Node(TokKind.Punct, "||")
+                    End If
+                ElseIf (nd.IsWord("year") OrElse nd.IsWord("month")) AndAlso i + 1 < nodes.Count AndAlso nodes(i + 1).Kind = TokKind.Group Then
+                    ' 10b. year(x) <= '2026' / '': SQL Server converts the literal to int, '' to 0.
+                    Dim op = NextSig(nodes, i + 2)
+                    Dim j = If(op >= 0, NextSig(nodes, op + 1), -1)
+                    If j >= 0 AndAlso {"=", "<>", "<", "<=", ">", ">="}.Any(Function(o) nodes(op).IsPunct(o)) AndAlso nodes(j).Kind = TokKind.Str Then
+                        Dim v = StringValue(nodes(j).Text).Trim()
+                        Dim number As Integer
+                        If v = "" OrElse Integer.TryParse(v, number) Then nodes(j) = New Node(TokKind.Num, number.ToString())
                     End If
                 End If
             End While
