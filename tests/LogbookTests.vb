@@ -54,6 +54,10 @@ Public Class LogbookTests
         dg.FindForm().BindingContext(dg.DataSource).EndCurrentEdit()
     End Sub
 
+    Private Shared Function All(Of T As Control)(parent As Control) As List(Of T)
+        Return parent.Controls.OfType(Of T).Concat(parent.Controls.Cast(Of Control).SelectMany(Function(c) All(Of T)(c))).ToList()
+    End Function
+
     Private Shared Function Rows(sql As String, ParamArray values() As Object) As List(Of String)
         Dim result As New List(Of String)
         Using conn As New Npgsql.NpgsqlConnection(Db.ConnectionString)
@@ -102,6 +106,11 @@ Public Class LogbookTests
         Return ds
     End Function
 
+    ''' <summary>The quarters of this year's logbook of 100001 whose supervisor's sign-off process is open.</summary>
+    Private Shared Function OpenQuarters() As List(Of String)
+        Return Rows("select right(eventsenderid, 1) from t_pm_evroot where bereich = 'Brandschutzbuch' and subbereich = 'VorgesetzterQuartal' and eventsenderid like @p0 and statusnum <= 30 order by 1", "100001;" & Now.Year & ";%")
+    End Function
+
     Private Shared ReadOnly ThisYear As String = Now.Year.ToString()
     Private Shared ReadOnly LastYear As String = (Now.Year - 1).ToString()
 
@@ -120,6 +129,26 @@ Public Class LogbookTests
         Assert.Equal(1, Dblayer.GetBrandschutzbuecher(ds, "100001", "2026").Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub YearWithoutLogbookOffersANewOneMadeFromTheTemplate()
+        Setup()
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, brandeintrag, sortierung) values ('100001', @p0, 41, '1', 'doc', 'Pläne', 100)", LastYear)
+
+        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
+
+        Assert.Equal({"Pläne", "Eigenkontrollen", "Begehung"}, Ui.Column(uc.dgBrandbuch, "brandeintrag"))
+        Assert.Equal({"42"}, Rows("select distinct brandbuch from t_brandschutzbuch where rkv_id = '100001' and jahr = @p0", ThisYear))
+        Assert.Equal({"1", "2", "3", "4"}, OpenQuarters)
+        Assert.True(uc.cmdDelete.Visible)
+
+        uc.cbjahr.SelectedValue = LastYear
+        Assert.Equal({"Pläne"}, Ui.Column(uc.dgBrandbuch, "brandeintrag"))
+        uc.cbjahr.SelectedValue = (Now.Year + 1).ToString()
+        Assert.Empty(Ui.Column(uc.dgBrandbuch, "brandeintrag"))
+        Assert.True(uc.cmdAddBrandbuch.Visible)
+        Assert.False(uc.cmdDelete.Visible)
+    End Sub
+
     ''' <summary>Last year's logbook 7 of 100001: self-inspection 1 (March, June, one person) with an open and a fixed defect.</summary>
     Private Shared Sub AddLastYearsLogbook()
         Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, brandeintrag, sortierung, defid) values ('100001', @p0, 7, '2', 'eigen', 'Eigenkontrollen', 200, 2)", LastYear)
@@ -129,6 +158,86 @@ Public Class LogbookTests
         Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('BrandschutzBuch', 'Brandschutzbuch', 'Eigenkontrolle-März', 1, '100001'), ('BrandschutzBuch', 'Brandschutzbuch', 'Eigenkontrolle-Juni', 1, '100001')")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (rkvid, jahr, eigenkontrolleid, pnr) values ('100001', @p0, 1, '0000001')", LastYear)
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollemangel (eigenkontrolleid, jahr, bemerkung, ismangel, behoben) values (1, @p0, 'Keil', true, false), (1, @p0, 'Schild', true, true)", LastYear)
+    End Sub
+
+    <Fact>
+    Public Sub CopyOfLastYearTakesInspectionsMonthsPersonAndOpenDefectsUnderANewNumber()
+        Setup()
+        AddLastYearsLogbook()
+        Dim years As String = ""
+        Dim copy As Action(Of Form) = Sub(f)
+                                          Dim k = CType(f, FBrandschutzbuchKopieren)
+                                          years = k.cbVon.Text & "-" & k.cbBis.Text
+                                          k.chkOffeneMaengel.Checked = True
+                                          k.cmdCopy.PerformClick()
+                                      End Sub
+
+        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBCopy), copy, Answer(DialogResult.OK))
+
+        Assert.Equal(LastYear & "-" & ThisYear, years)
+        Assert.Equal({"Pläne", "Eigenkontrollen", "Begehung"}, Ui.Column(uc.dgBrandbuch, "brandeintrag"))
+        Assert.Equal({"8"}, Rows("select distinct brandbuch from t_brandschutzbuch where jahr = @p0", ThisYear))
+        Assert.Equal({"8|Türen frei|2"}, Rows("select brandbuchid, inhalt, kontrollejahr from t_brandschutzbuch_eigenkontrolle where jahr = @p0", ThisYear))
+        Dim newId As Integer = CInt(Db.Value("select autoid from t_brandschutzbuch_eigenkontrolle where jahr = @p0", ThisYear))
+        Assert.Equal({"Eigenkontrolle-Juni", "Eigenkontrolle-März"}, Rows("select terkategorie from t_fm_termine where tername = 'Brandschutzbuch' and zuid = @p0 order by 1", newId))
+        Assert.Equal({"0000001"}, Rows("select pnr from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = @p0", newId))
+        Assert.Equal({"Keil|" & ThisYear}, Rows("select bemerkung, jahr from t_brandschutzbuch_eigenkontrollemangel where eigenkontrolleid = @p0", newId))
+    End Sub
+
+    <Fact>
+    Public Sub CopyToAnotherPropertyPickedInTheListLeavesDefectsBehind()
+        Setup()
+        AddLastYearsLogbook()
+        Db.AddProperty("100002", "Lager")
+        Dim uc = OpenLogbook(Choose(Function(f) f.radWeiter))
+        Assert.True(uc.cmdAddBrandbuch.Visible)
+        uc.cbjahr.SelectedValue = LastYear
+        Dim pick As Action(Of Form) = Sub(f)
+                                          Dim grid = All(Of DataGridView)(f).Single()
+                                          ClickCell(grid, "colAuswahl", Ui.Column(grid, "rkvid").FindIndex(Function(r) r.StartsWith("100002")))
+                                          All(Of Button)(f).Single(Function(b) b.Text = "OK").PerformClick()
+                                      End Sub
+        Dim copy As Action(Of Form) = Sub(f)
+                                          Dim k = CType(f, FBrandschutzbuchKopieren)
+                                          k.chkLiegenschaft.Checked = True
+                                          k.cmdLiegAuswahl.PerformClick()
+                                          k.cmdCopy.PerformClick()
+                                      End Sub
+
+        Modal({copy, pick, Answer(DialogResult.OK)}, Sub() uc.cmdCopy.PerformClick())
+
+        Assert.Equal({"100002|8|3"}, Rows("select rkv_id, brandbuch, count(*) from t_brandschutzbuch where jahr = @p0 group by rkv_id, brandbuch", ThisYear))
+        Assert.Equal({"100002|Türen frei|0000001"}, Rows("select e.rkv_id, e.inhalt, p.pnr from t_brandschutzbuch_eigenkontrolle e join t_brandschutzbuch_eigenkontrolleperson p on p.eigenkontrolleid = e.autoid where e.jahr = @p0", ThisYear))
+        Assert.Empty(Rows("select * from t_brandschutzbuch_eigenkontrollemangel where jahr = @p0", ThisYear))
+    End Sub
+
+    <Fact>
+    Public Sub DeleteRemovesTheYearsLogbookWithWhatItHolds()
+        Setup()
+        AddLastYearsLogbook()
+        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (autoid, rkv_id, jahr, obergrpid, inhalt) values (20, '100001', @p0, 1, 'Löscher')", ThisYear)
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolledatum (eigenkontrolleid, monat) values (20, 'Jänner'), (1, 'Jänner')")
+        Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('BrandschutzBuch', 'Brandschutzbuch', 'Eigenkontrolle-Mai', 20, '100001')")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (rkvid, jahr, eigenkontrolleid, pnr) values ('100001', @p0, 20, '0000001')", ThisYear)
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrollemangel (eigenkontrolleid, jahr, ismangel) values (20, @p0, true)", ThisYear)
+        Db.Exec("insert into t_brandschutzbuch_rundgang (autoid, rkv_id, jahr) values (30, '100001', @p0), (31, '100001', @p1)", ThisYear, LastYear)
+        Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang) values (30), (31)")
+        Db.Exec("insert into t_brandschutzbuch_rundgangmangeluebernahme (vonrundgangid, nachrundgangid, mangelid) values (31, 30, 2)")
+
+        Modal({Answer(DialogResult.Yes), Answer(DialogResult.OK)}, Sub() uc.cmdDelete.PerformClick())
+
+        Assert.Empty(Ui.Column(uc.dgBrandbuch, "brandeintrag"))
+        For Each t In {"t_brandschutzbuch", "t_brandschutzbuch_eigenkontrolle", "t_brandschutzbuch_rundgang"}
+            Assert.Equal({"100001|" & LastYear}, Rows("select distinct rkv_id, jahr from " & t & " where jahr is not null"))
+        Next
+        Assert.Equal({"1"}, Rows("select eigenkontrolleid from t_brandschutzbuch_eigenkontrolledatum"))
+        Assert.Equal({"1", "1"}, Rows("select zuid from t_fm_termine"))
+        Assert.Equal({"1", "1"}, Rows("select eigenkontrolleid from t_brandschutzbuch_eigenkontrollemangel"))
+        Assert.Equal({LastYear}, Rows("select jahr from t_brandschutzbuch_eigenkontrolleperson"))
+        Assert.Equal({"31"}, Rows("select refidrundgang from t_brandschutzbuch_rundgangmangel"))
+        Assert.Empty(Rows("select * from t_brandschutzbuch_rundgangmangeluebernahme"))
+        Assert.Empty(OpenQuarters)
     End Sub
 
     ' ---------------------------------------------------------------------------------------------------------
@@ -246,8 +355,68 @@ Public Class LogbookTests
     ' B4: the supervisor's quarterly sign-off
     ' ---------------------------------------------------------------------------------------------------------
 
+    <Fact>
+    Public Sub SupervisorSignsAQuarterNotesARemarkAndDeletesASignOff()
+        Setup()
+        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
+        Dim offered As New List(Of String)
+        Dim sign As Action(Of Form) = Sub(f)
+                                          Dim v = CType(f, FVorgesetzter)
+                                          For Each q In {"2", "3"}
+                                              v.cmbQuartal.SelectedValue = q
+                                              v.cmdQuittieren.PerformClick()
+                                          Next
+                                          offered.AddRange(CType(v.cmbQuartal.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("Quartal").ToString()))
+                                          Type(v.dgStammdaten, 0, "colAnmerkung", "geprüft")
+                                          v.cmdSave.PerformClick()
+                                          ClickCell(v.dgStammdaten, "colDelete", 1)
+                                          v.Close()
+                                      End Sub
+
+        Modal({sign, Answer(DialogResult.OK), Answer(DialogResult.OK), Answer(DialogResult.OK), Answer(DialogResult.Yes), Answer(DialogResult.OK)}, Sub() uc.cmdVorgesetzter.PerformClick())
+
+        Assert.Equal({"Quartal 1", "Quartal 4"}, offered)
+        Assert.Equal({"Quartal 2|geprüft|1|Administrator"}, Rows("select v.quartal, v.anmerkung, v.unterscheidung, u.name from t_brandschutzbuch_eigenkontrollevorgesetzter v join ixuser u on u.id = v.cruid"))
+        Assert.Equal("Quittierte Quartale (Vorgesetzter): Quartal 2", uc.lbVorgesetzter.Text)
+        Assert.Equal({"1", "3", "4"}, OpenQuarters)
+    End Sub
+
     ' ---------------------------------------------------------------------------------------------------------
     ' B6: responsible persons, documents of a line
     ' ---------------------------------------------------------------------------------------------------------
+
+    <Fact>
+    Public Sub DocumentLineListsTheDocumentsOfItsKeyAndYear()
+        Setup()
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, docanzahl, brandeintrag, link, sortierung) select '100001', @p0, 1, brandnr, brandtyp, docanzahl, brandeintrag, link, sortierung from t_brandschutzbuch", ThisYear)
+        Db.Exec("insert into ixdoc (id, name, ext, rkvid) values (5, 'Fluchtplan', 'pdf', '100001-Buch-1'), (6, 'Alt', 'pdf', '100001-Buch-1')")
+        Db.Exec("insert into t_doc_ext (docid, categoryid, wid, rkv_id, laufzeitbis) values (5, 701, 120, '100001-Buch-1', null), (6, 701, 120, '100001-Buch-1', '2001-12-31')")
+        Dim uc = OpenLogbook()
+        Assert.Equal("1", uc.dgBrandbuch.Rows(0).DataBoundItem("cntDokumente").ToString())
+        Dim shown As String = ""
+        Dim look As Action(Of Form) = Sub(f)
+                                          shown = f.Text & ": " & String.Join(",", Ui.Column(f.Controls.OfType(Of DataGridView).Single(), "name"))
+                                          f.Close()
+                                      End Sub
+
+        Modal({look}, Sub() ClickCell(uc.dgBrandbuch, "colDokument", 0))
+        Assert.Equal("Dokumente - 100001-Buch-1: Fluchtplan", shown)
+    End Sub
+
+    <Fact>
+    Public Sub ResponsiblePersonsAreKeptInTheirLookup()
+        Setup()
+        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
+        Dim add As Action(Of Form) = Sub(f)
+                                         Dim editor = All(Of LookupBearbeiten)(f).Single()
+                                         All(Of TextBox)(editor).Single().Text = "Haustechnik"
+                                         All(Of Button)(editor).Single().PerformClick()
+                                         f.Close()
+                                     End Sub
+
+        Modal({add}, Sub() uc.cmnuVerantwortlicher.PerformClick())
+
+        Assert.Equal({"Brandschutz|Rundgangmangel|Behebungsverantwortlicher|Haustechnik"}, Rows("select bereich, subbereich, name, value_str from t_fm_lookup"))
+    End Sub
 
 End Class
