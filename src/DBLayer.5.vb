@@ -288,14 +288,15 @@ Partial Public Class Dblayer
         Try
 
             ' The maximum is taken over the whole table, not only definition rows. The new entry
-            ' goes 100 above it, e.g. 700 gives 800. On an empty table max returns NULL.
+            ' goes 100 above it, e.g. 700 gives 800. On an empty table max returns NULL, and the
+            ' first entry gets 100.
             Dim sql As String = "select max(sortierung) as sortierung from t_brandschutzbuch "
             Dim dr As DataRow = ds.GetFirstRow(sql)
 
             Dim iu As New InsertUpateManager(ds, "T_brandschutzbuch")
             iu.AddDataParameter("rkv_id", "DRARALIO_DEF")
             iu.AddDataParameter("Brandeintrag", Brandeintrag)
-            iu.AddDataParameter("sortierung", dr("sortierung") + 100)
+            iu.AddDataParameter("sortierung", If(IsDBNull(dr("sortierung")), 0, dr("sortierung")) + 100)
             iu.PerformInsert()
         Catch ex As Exception
             MsgBox("Fehler beim Einfügen einer Definition" & ex.Message, MsgBoxStyle.Critical)

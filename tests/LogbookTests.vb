@@ -247,19 +247,20 @@ Public Class LogbookTests
     <Fact>
     Public Sub TemplateEditorAddsChangesAndDeletesEntries()
         Dim ds = Db.Fresh()
-        AddTemplate()
         Dim f As New FDefEdit(ds, Nothing)
         f.Show()
 
-        f.tbBrandeintrag.Text = "Löschanlagen"
-        Modal({Answer(DialogResult.OK)}, Sub() f.cmdAdd.PerformClick())
-        Type(f.dgDefinitionen, 2, "colBrandNr", "3")
-        Type(f.dgDefinitionen, 2, "colTypen", "doc")
+        For Each entry In {"Pläne", "Löschanlagen"}
+            f.tbBrandeintrag.Text = entry
+            Modal({Answer(DialogResult.OK)}, Sub() f.cmdAdd.PerformClick())
+        Next
+        Type(f.dgDefinitionen, 1, "colBrandNr", "3")
+        Type(f.dgDefinitionen, 1, "colDokAnzahl", 2)
         Assert.True(f.cmdSave.Enabled)
         Modal({Answer(DialogResult.OK)}, Sub() f.cmdSave.PerformClick())
         Modal({Answer(DialogResult.Yes)}, Sub() ClickCell(f.dgDefinitionen, "colDelete", 0))
 
-        Assert.Equal({"2|eigen|200", "3|doc|300"}, Rows("select brandnr, brandtyp, sortierung from t_brandschutzbuch order by sortierung"))
+        Assert.Equal({"DRARALIO_DEF|3|Löschanlagen|2|200"}, Rows("select rkv_id, brandnr, brandeintrag, docanzahl, sortierung from t_brandschutzbuch"))
         f.Close()
     End Sub
 
