@@ -97,14 +97,13 @@ Public Class LogbookTests
     End Function
 
     ''' <summary>Property 100001 with its entry, the template (document, self-inspection and link lines).</summary>
-    Private Shared Function Setup() As TORTERIODataSource
-        Dim ds = Db.Fresh()
+    Private Shared Sub Setup()
+        Db.Fresh()
         Db.AddProperty("100001")
         Db.Exec("insert into t_brandschutz (liegid, objekt_id) values ('100001', '000')")
         AddTemplate()
         Db.Exec("insert into t_brandschutzbuch (rkv_id, brandnr, brandtyp, docanzahl, brandeintrag, link, sortierung) values ('DRARALIO_DEF', '3', 'link', 0, 'Begehung', 'http://intra/begehung?a=1', 300)")
-        Return ds
-    End Function
+    End Sub
 
     ''' <summary>The quarters of this year's logbook of 100001 whose supervisor's sign-off process is open.</summary>
     Private Shared Function OpenQuarters() As List(Of String)
@@ -270,9 +269,8 @@ Public Class LogbookTests
         Db.AddProperty("100001")
         Db.AddProperty("100002", "Lager")
         AddTemplate()
-        Dim year As String = Now.Year.ToString()
         Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, brandeintrag, sortierung, defid) values " &
-                "('100001', @p0, 1, '1', 'doc', 'Alt', 100, 1), ('100002', @p0, 2, '1', 'doc', 'Alt', 100, 1), ('100002', '2020', 3, '1', 'doc', 'Alt', 100, 1)", year)
+                "('100001', @p0, 1, '1', 'doc', 'Alt', 100, 1), ('100002', @p0, 2, '1', 'doc', 'Alt', 100, 1), ('100002', '2020', 3, '1', 'doc', 'Alt', 100, 1)", ThisYear)
         Db.Exec("update t_brandschutzbuch set brandeintrag = 'Pläne neu', docanzahl = 5 where autoid = 1")
         Dim f As New FDefEdit(ds, Nothing)
         f.Show()
