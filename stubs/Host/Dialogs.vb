@@ -293,7 +293,7 @@ Namespace TORTERIO.BLL
             m_Bereich = bereich
             m_SubBereich = subBereich
             m_Name = name
-            Size = New Size(460, 340)
+            Size = New Size(620, 340)
             MinimumSize = New Size(360, 200)
             m_Grid.ReadOnly = False
             m_Grid.Columns.Add(New DataGridViewTextBoxColumn With {.Name = "colDisplay", .HeaderText = "Anzeige", .DataPropertyName = "display_name", .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill})
