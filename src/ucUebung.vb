@@ -128,7 +128,7 @@ Public Class ucUebung
                 If CType(row("unterweisung"), Boolean) Then
                     art = art & "Unterweisung" & vbNewLine
                 End If
-                If CType(row("raeumungsuebungSOLVALIX"), Boolean) Then
+                If CType(row("raeumungsuebungOEBB"), Boolean) Then
                     art = art & "Räumungsübung" & vbNewLine
                 End If
 
