@@ -38,6 +38,68 @@ Public Class ViewsTests
         Return dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)(name).ToString()).ToList()
     End Function
 
+    ''' <summary>Persons, the officers of object 001, the logbook's "ie" line (with the page it shows) and a fire section.</summary>
+    Private Shared Function OfficersSheet(ds As TORTERIODataSource) As ucBrowser
+        Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam) values ('0000101', 'HUB', 'Huber', 'Anna'), ('0000102', '', 'Maier', 'Karl'), ('0000103', '', 'Berger', 'Eva'), ('0000104', 'WOL', 'Wolf', 'Peter')")
+        Db.Exec("update t_objekt set brand_beauf = '0000101;', brand_vertret = '0000102;'")
+        Db.Exec("update t_brandschutz set bs_bswart = '0000103;', perserinnerung = '0000104;0000102;', bs_ordnung = true")
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, brandeintrag, link, sortierung) values ('100001', @p0, 1, '1', 'ie', 'Brandschutzbeauftragter', 'https://intranet/brandschutz/bsb.html', 1)", Jahr)
+        Db.Exec("insert into t_brandschutzbuch_brandabschnitt (rkvid, brandabschnitt, pnrs) values ('100001', 'BA 2 Lager', '0000104;'), ('100001', 'BA 1 Büro', '0000101;0000104;')")
+        Return Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "0"))
+    End Function
+
+    <Fact>
+    Public Sub OfficersSheetShowsAndSavesPersonsAndFlags()
+        Dim uc = OfficersSheet(Ds())
+
+        Assert.Equal("HUB", uc.tbBSB.Text)
+        Assert.Equal("Maier Karl", uc.tbBSBStv.Text)
+        Assert.Equal("Berger Eva", uc.tbBSBWart.Text)
+        Assert.Equal("WOL;Maier Karl", uc.tbPersErinnerung.Text)
+        Assert.True(uc.chkOrdnung.Checked)
+        Assert.Equal({"BA 1 Büro", "BA 2 Lager"}, Column(uc.dgAbschnitte, "brandabschnitt"))
+        Assert.Equal("HUB;WOL", Column(uc.dgAbschnitte, "Idents")(0))
+        Assert.Equal("https://intranet/brandschutz/bsb.html", uc.SplitContainer1.Panel2.Controls.OfType(Of CefSharpBrowserControls.CefSharpBrowserWinForms).Single().Address)
+
+        uc.tbBSBStv.Tag = "0000103;"
+        uc.chkOrdnung.Checked = False
+        uc.chkPlan.Checked = True
+        Ui.Answering({DialogResult.OK}, Sub() uc.cmdSave.PerformClick())
+
+        Assert.Equal("0000103;", Db.Value("select brand_vertret from t_objekt where objid = '001'"))
+        Assert.Equal({False, True}, {Db.Value("select bs_ordnung from t_brandschutz"), Db.Value("select bs_plan_aktuell from t_brandschutz")})
+
+        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(uc.dgAbschnitte, "colDelete", 1))
+        Assert.Equal({"BA 1 Büro"}, Column(uc.dgAbschnitte, "brandabschnitt"))
+    End Sub
+
+    <Fact>
+    Public Sub TrainingRecordsOfARoleAreAddedMarkedCurrentSavedAndDeleted()
+        Dim ds = ViewsTests.Ds()
+        OfficersSheet(ds)
+        Db.Exec("insert into t_brandschutz_schulung (brs_autoid, pnr, schulungsname, objecttype, schulungsdt) values (1, '0000101', 'Grundkurs', '1', '2021-05-05'), (1, '0000102', 'Stellvertreterkurs', '2', '2020-01-01')")
+        Dim f As New BrsPersonAnzeige(ds, PlugInManager.Instance, 1, ModeEnum.Bsb, "0000101;0000104;", "100001", "000", EnumVonModul.ucBrowser)
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal({"Grundkurs"}, Column(f.dgBrandSchulung, "schulungsname"))
+
+        f.cbPerName.SelectedValue = "0000104"
+        f.tbSchulungsname.Text = "Aufbaukurs"
+        f.cmdAdd.PerformClick()
+        Assert.Equal({"Huber Anna", "Wolf Peter"}, Column(f.dgBrandSchulung, "pername"))
+
+        f.dgBrandSchulung.Focus()
+        ClickCell(f.dgBrandSchulung, "colAktuellSetzen", 0)
+        Assert.True(f.cmdSave.Enabled)
+        f.cmdSave.Focus()
+        Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
+        Assert.Equal(Now.Date, CDate(Db.Value("select schulungsdt from t_brandschutz_schulung where schulungsname = 'Grundkurs'")).Date)
+
+        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(f.dgBrandSchulung, "colDelete", 1))
+        Assert.Equal({"Grundkurs"}, Column(f.dgBrandSchulung, "schulungsname"))
+        Assert.Equal(2L, Db.Value("select count(*) from t_brandschutz_schulung"))
+    End Sub
+
     Private Shared Function NewDrill(ds As TORTERIODataSource, text As String, performed As Date) As ucUebung
         Dim uc = Shown(New ucUebung(ds, 1, Jahr, PlugInManager.Instance, "100001"))
         uc.tbBeschreibung.Text = text

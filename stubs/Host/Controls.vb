@@ -39,6 +39,12 @@ Namespace TORTERIO
                 Return CType(MyBase.Columns, GridColumns)
             End Get
         End Property
+
+        ''' <summary>Commits the current row to the bound list when the focus leaves the grid, as the .NET grid does (Mono's keeps it in edit).</summary>
+        Protected Overrides Sub OnValidating(e As System.ComponentModel.CancelEventArgs)
+            MyBase.OnValidating(e)
+            If Not e.Cancel AndAlso DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing Then BindingContext(DataSource, DataMember).EndCurrentEdit()
+        End Sub
     End Class
 
     Public Class TORTERIO_ListView
@@ -185,6 +191,12 @@ Namespace TORTERIO.ADGV
                 Return CType(MyBase.Columns, GridColumns)
             End Get
         End Property
+
+        ''' <summary>Commits the current row to the bound list when the focus leaves the grid, as the .NET grid does (Mono's keeps it in edit).</summary>
+        Protected Overrides Sub OnValidating(e As System.ComponentModel.CancelEventArgs)
+            MyBase.OnValidating(e)
+            If Not e.Cancel AndAlso DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing Then BindingContext(DataSource, DataMember).EndCurrentEdit()
+        End Sub
         Public Property DefaultCellBehavior As ADGVColumnHeaderCellBehavior
         Public Property DefaultDateTimeGrouping As ADGVFilterMenuDateTimeGrouping
         Public Property SortDescription As Dictionary(Of String, String)
