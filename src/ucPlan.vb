@@ -95,7 +95,6 @@ Public Class ucPlan
                 ' In the Exception case no folder is found, so only filed documents are listed.
                 If ThemeReportFilesPath Is Nothing Then
                     m_idx = 0
-                    LoadBrandschutzplaeneManuell()
                 ElseIf TypeOf (ThemeReportFilesPath) Is Exception Then
                     MsgBox(DirectCast(ThemeReportFilesPath, Exception).Message, MsgBoxStyle.Critical, "Themenbericht")
                 Else

@@ -100,6 +100,34 @@ Public Class ViewsTests
         Assert.Equal(2L, Db.Value("select count(*) from t_brandschutz_schulung"))
     End Sub
 
+    <Fact>
+    Public Sub PlansComeFromThePlanFolderAndFiledDocuments()
+        Dim ds = ViewsTests.Ds()
+        Dim tree = IO.Path.Combine(IO.Path.GetTempPath(), "themenberichte_" & Guid.NewGuid().ToString("N"))
+        For Each plan In {"100001 Hauptwerk/BRANDSCHUTZPLAENE/100001 EG.pdf", "100001 Hauptwerk/BRANDSCHUTZPLAENE/100001 Lage.dwf", "100002 Lager/BRANDSCHUTZPLAENE/100002 EG.pdf"}
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(IO.Path.Combine(tree, plan)))
+            IO.File.WriteAllText(IO.Path.Combine(tree, plan), "Plan")
+        Next
+        Db.Exec("insert into ixdoc (id, name, path, label, ext) values (7, 'Fluchtwegplan', '/tmp', 'fluchtweg', 'pdf')")
+        Db.Exec("insert into t_doc_ext (docid, categoryid, wid, rkv_id, bezeichnung) values (7, 701, 440, '100001', 'Fluchtwegplan')")
+        Try
+            PlugInManager.ThemeReportFilesPath = tree
+            Dim uc = Shown(New ucPlan(PlugInManager.Instance, "100001", Jahr, ds))
+            Assert.Equal({"100001 EG", "100001 Lage", "Fluchtwegplan"}, uc.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+
+            uc.ListView1.Items(1).Selected = True
+            GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(uc.ListView1, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
+            Assert.Equal(IO.Path.Combine(tree, "100001 Hauptwerk/BRANDSCHUTZPLAENE/100001 Lage.dwf"), PlugInManager.Instance.OpenedDrawing)
+
+            PlugInManager.ThemeReportFilesPath = ""
+            uc = Shown(New ucPlan(PlugInManager.Instance, "100001", Jahr, ds))
+            Assert.Equal({"Fluchtwegplan"}, uc.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Finally
+            PlugInManager.ThemeReportFilesPath = ""
+            IO.Directory.Delete(tree, True)
+        End Try
+    End Sub
+
     Private Shared Function NewDrill(ds As TORTERIODataSource, text As String, performed As Date) As ucUebung
         Dim uc = Shown(New ucUebung(ds, 1, Jahr, PlugInManager.Instance, "100001"))
         uc.tbBeschreibung.Text = text

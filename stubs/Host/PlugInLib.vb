@@ -165,14 +165,45 @@ Namespace TORTERIO.PlugInLib
             Return created
         End Function
 
+        ''' <summary>
+        ''' The folder the host's FMS tree shows under ThemeReportFiles (the theme reports: a folder per property, plans in
+        ''' its BRANDSCHUTZPLAENE folder); set by the start from its settings. Empty: the host has no such tree.
+        ''' </summary>
+        Public Shared Property ThemeReportFilesPath As String = ""
+
+        ''' <summary>
+        ''' What a plug-in asks of the host. The FMS tree ("FMS Baum") answers for ThemeReportFiles: key "nodes" gives the
+        ''' tree's nodes (Text the name, Tag the full path of a folder or file), a property id its folder (the first
+        ''' folder whose name begins with it). Other answers come from Information by (key, queried).
+        ''' </summary>
         Public Function QueryInformation(key As String, queried As String, sender As String) As Object
+            If queried = "FMS Baum" AndAlso sender = "ThemeReportFiles" AndAlso ThemeReportFilesPath <> "" AndAlso IO.Directory.Exists(ThemeReportFilesPath) Then
+                Dim root As New IO.DirectoryInfo(ThemeReportFilesPath)
+                If key = "nodes" Then Return New List(Of TreeNode) From {TreeOf(root)}
+                Return root.GetDirectories().Where(Function(d) d.Name.StartsWith(key, StringComparison.OrdinalIgnoreCase)).Select(Function(d) d.FullName).FirstOrDefault()
+            End If
             Dim value As Object = Nothing
             Information.TryGetValue(key & "|" & queried, value)
             Return value
         End Function
 
+        Private Shared Function TreeOf(folder As IO.DirectoryInfo) As TreeNode
+            Dim node As New TreeNode(folder.Name) With {.Tag = folder.FullName}
+            For Each d In folder.GetDirectories().OrderBy(Function(x) x.Name)
+                node.Nodes.Add(TreeOf(d))
+            Next
+            For Each f In folder.GetFiles().OrderBy(Function(x) x.Name)
+                node.Nodes.Add(New TreeNode(f.Name) With {.Tag = f.FullName})
+            Next
+            Return node
+        End Function
+
+        ''' <summary>The host's drawing viewer (a renderer): shows which drawing it opened.</summary>
         Public Sub OpenDrawing(fileName As String)
             OpenedDrawing = fileName
+            Dim viewer As New Form With {.Text = "Zeichnung - " & IO.Path.GetFileName(fileName), .Size = New Size(600, 150)}
+            viewer.Controls.Add(New Label With {.Dock = DockStyle.Fill, .Text = fileName, .TextAlign = ContentAlignment.MiddleCenter})
+            viewer.Show()
         End Sub
 
         Public Shared Sub ShowHelp(owner As Control, topic As String)

@@ -28,6 +28,8 @@ Namespace Start
             PlugInManager.ReportsPath = Path.Combine(baseDir, settings("ReportsPath"))
             PlugInManager.AppDataPath = Path.Combine(baseDir, settings("AppDataPath"))
             Directory.CreateDirectory(PlugInManager.AppDataPath)
+            PlugInManager.ThemeReportFilesPath = Path.Combine(baseDir, settings("ThemeReportFiles"))
+            Directory.CreateDirectory(PlugInManager.ThemeReportFilesPath)
 
             Dim main As New Form With {.Text = "Brandschutz", .Size = New Size(1400, 900), .StartPosition = FormStartPosition.CenterScreen}
             Dim menu As New MenuStrip
