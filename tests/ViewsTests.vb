@@ -1,6 +1,8 @@
 ' V1, V2, V3, V6: the views of a logbook line (officers sheet, plans, drills, external inspections) as the logbook
 ' creates them for the line's type, and the training records dialog the officers sheet opens.
 Imports TORTERIO.PlugInLib
+Imports TORTERIO.BLL.DRARALIO
+Imports TORTERIO.BLL.Documents
 
 Public Class ViewsTests
 
@@ -31,6 +33,10 @@ Public Class ViewsTests
         For Each raise In {"OnCellClick", "OnCellContentClick"}
             GetType(DataGridView).GetMethod(raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {args})
         Next
+    End Sub
+
+    Private Shared Sub DoubleClick(c As Control)
+        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
     End Sub
 
     ''' <summary>The values of one column of a grid's bound rows (the new-row line left out).</summary>
@@ -74,6 +80,83 @@ Public Class ViewsTests
     End Sub
 
     <Fact>
+    Public Sub OfficersSheetBrowserShowsTheLinesDocumentWhenSoSet()
+        Dim ds = ViewsTests.Ds()
+        Db.Exec("insert into ixdoc (id, name, path, label, ext) values (9, 'Brandschutzordnung', 'L:\Dokumente', 'bso', 'pdf')")
+        Db.Exec("insert into t_doc_ext (docid, categoryid, wid, rkv_id) values (9, 701, 100, '100001')")
+        PropertyService.Set("RKVView.Brandschutzmanagement.BSB.ShowDocumentsBrowser", True)
+        Try
+            Dim browser = Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "9")).SplitContainer1.Panel2.Controls.OfType(Of CefSharpBrowserControls.CefSharpBrowserWinForms).Single()
+            Assert.Equal("L:\Dokumente\bso.pdf", browser.Address)
+
+            Db.Exec("insert into t_doc_bin (docid, data) values (9, @p0)", New Byte() {37, 80, 68, 70})
+            browser = Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "9")).SplitContainer1.Panel2.Controls.OfType(Of CefSharpBrowserControls.CefSharpBrowserWinForms).Single()
+            Assert.Equal(IO.Path.Combine(PlugInManager.AppDataPath, "Dokumente", "9", "Brandschutzordnung.pdf"), browser.Address)
+        Finally
+            PropertyService.Set("RKVView.Brandschutzmanagement.BSB.ShowDocumentsBrowser", False)
+        End Try
+    End Sub
+
+    ''' <summary>Runs action; the first modal window of type T it opens is handed to handle, then closed if still open.</summary>
+    Private Shared Function Inside(Of T As Form)(action As Action, Optional handle As Action(Of T) = Nothing) As T
+        Dim found As T = Nothing
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                   If found IsNot Nothing OrElse f Is Nothing Then Return
+                                   found = f
+                                   timer.Stop()
+                                   If handle IsNot Nothing Then handle(f)
+                                   If f.Visible AndAlso f.DialogResult = DialogResult.None Then f.DialogResult = DialogResult.Cancel
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Return found
+    End Function
+
+    ''' <summary>The controls of type T inside c, at any depth.</summary>
+    Private Shared Function All(Of T As Control)(c As Control) As List(Of T)
+        Dim found = c.Controls.OfType(Of T).ToList()
+        For Each child As Control In c.Controls
+            found.AddRange(All(Of T)(child))
+        Next
+        Return found
+    End Function
+
+    ''' <summary>In the host's person picker: ticks the persons and confirms.</summary>
+    Private Shared Sub Pick(f As FPersauswahl, ParamArray pnrs() As String)
+        Dim grid = All(Of DataGridView)(f).Single()
+        For Each r As DataGridViewRow In grid.Rows
+            If pnrs.Contains(CType(r.DataBoundItem, DataRowView)("pnr").ToString()) Then ClickCell(grid, "colAuswahl", r.Index)
+        Next
+        All(Of Button)(f).Single(Function(b) b.Text = "OK").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub OfficersSheetPicksPersonsAndAddsFireSections()
+        Dim uc = OfficersSheet(Ds())
+
+        Inside(Of FPersauswahl)(Sub() uc.cmdIpaSelectBSBWart.PerformClick(), Sub(f) Pick(f, "0000101", "0000104"))
+        Assert.Equal("Berger Eva;HUB;WOL", uc.tbBSBWart.Text)
+        Ui.Answering({DialogResult.OK}, Sub() uc.cmdSave.PerformClick())
+        Assert.Equal(New String() {"0000101", "0000103", "0000104"}, Db.Value("select bs_bswart from t_brandschutz").ToString().Split({";"c}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(p) p))
+
+        Inside(Of FEintragAdd)(Sub() uc.cmdAddAbschnitt.PerformClick(), Sub(f)
+                                                                               All(Of TextBox)(f).Single().Text = "BA 3 Keller"
+                                                                               All(Of Button)(f).Single(Function(b) b.Text = "Hinzufügen").PerformClick()
+                                                                           End Sub)
+        Assert.Equal({"BA 1 Büro", "BA 2 Lager", "BA 3 Keller"}, Column(uc.dgAbschnitte, "brandabschnitt"))
+        Assert.Equal("100001", Db.Value("select rkvid from t_brandschutzbuch_brandabschnitt where brandabschnitt = 'BA 3 Keller'"))
+
+        Inside(Of FPersauswahl)(Sub() ClickCell(uc.dgAbschnitte, "colPNR", 2), Sub(f) Pick(f, "0000102"))
+        Assert.StartsWith("0000102", Db.Value("select pnrs from t_brandschutzbuch_brandabschnitt where brandabschnitt = 'BA 3 Keller'").ToString())
+    End Sub
+
+    <Fact>
     Public Sub TrainingRecordsOfARoleAreAddedMarkedCurrentSavedAndDeleted()
         Dim ds = ViewsTests.Ds()
         OfficersSheet(ds)
@@ -98,6 +181,10 @@ Public Class ViewsTests
         Ui.Answering({DialogResult.Yes}, Sub() ClickCell(f.dgBrandSchulung, "colDelete", 1))
         Assert.Equal({"Grundkurs"}, Column(f.dgBrandSchulung, "schulungsname"))
         Assert.Equal(2L, Db.Value("select count(*) from t_brandschutz_schulung"))
+
+        Dim docs = Inside(Of FDoc)(Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.lbDoc, {New LinkLabelLinkClickedEventArgs(f.lbDoc.Links(0))}))
+        Assert.Equal("Dokumente - 100001-000", docs.Text)
+        Assert.Equal(DocumentAssignType.BrandschutzPerson, docs.DocAssignType)
     End Sub
 
     <Fact>
@@ -110,14 +197,23 @@ Public Class ViewsTests
         Next
         Db.Exec("insert into ixdoc (id, name, path, label, ext) values (7, 'Fluchtwegplan', '/tmp', 'fluchtweg', 'pdf')")
         Db.Exec("insert into t_doc_ext (docid, categoryid, wid, rkv_id, bezeichnung) values (7, 701, 440, '100001', 'Fluchtwegplan')")
+        Db.Exec("insert into t_doc_bin (docid, data) values (7, @p0)", New Byte() {37, 80, 68, 70})
         Try
             PlugInManager.ThemeReportFilesPath = tree
             Dim uc = Shown(New ucPlan(PlugInManager.Instance, "100001", Jahr, ds))
             Assert.Equal({"100001 EG", "100001 Lage", "Fluchtwegplan"}, uc.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
 
             uc.ListView1.Items(1).Selected = True
-            GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(uc.ListView1, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
+            DoubleClick(uc.ListView1)
             Assert.Equal(IO.Path.Combine(tree, "100001 Hauptwerk/BRANDSCHUTZPLAENE/100001 Lage.dwf"), PlugInManager.Instance.OpenedDrawing)
+            uc.ListView1.Items(1).Selected = False
+            uc.ListView1.Items(2).Selected = True
+            Ui.Answering({DialogResult.OK}, Sub() DoubleClick(uc.ListView1))
+            Assert.True(IO.File.Exists(IO.Path.Combine(PlugInManager.AppDataPath, "Dokumente", "7", "Fluchtwegplan.pdf")))
+
+            Dim add = Inside(Of FDoc)(Sub() uc.cmdAddPlan.PerformClick())
+            Assert.Equal({"pdf", "dwf"}, add.UseExtensions)
+            Assert.Equal(3, uc.ListView1.Items.Count)
 
             PlugInManager.ThemeReportFilesPath = ""
             uc = Shown(New ucPlan(PlugInManager.Instance, "100001", Jahr, ds))
@@ -149,6 +245,11 @@ Public Class ViewsTests
         Assert.Equal("Alarmübung" & vbNewLine, Column(uc.dguebung, "art")(0))
         Assert.Equal("Anzahl: 1", uc.lbAnzahl.Text)
         Assert.Equal("1h 30min", Column(uc.dguebung, "dauer")(0))
+
+        Dim id = Db.Value("select autoid from t_brandschutzbuch_uebung")
+        Dim docs = Inside(Of FDoc)(Sub() ClickCell(uc.dguebung, "colDokumente", 0))
+        Assert.Equal("Dokumente - 100001-" & id, docs.Text)
+        Assert.Equal({New Date(Now.Year, 1, 1), New Date(Now.Year, 12, 31)}, {docs.DokLaufzeit.DatumFrom, docs.DokLaufzeit.DatumTo})
 
         Ui.Answering({DialogResult.Yes}, Sub() ClickCell(uc.dguebung, "colInaktiv", 0))
         Assert.Empty(Column(uc.dguebung, "beschreibung"))
