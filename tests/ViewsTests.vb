@@ -224,6 +224,51 @@ Public Class ViewsTests
         End Try
     End Sub
 
+    ''' <summary>The lightning-protection check of entry 1 as the edit view stores it: last 1 March 2024, next 1 March 2025, every year.</summary>
+    Private Shared Function ExternalInspections(ds As TORTERIODataSource) As ucExterneBrandschutz
+        Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, terbeschreibung, zuid, zuidtext, datum1, erledigungsdt, intervall1, einheit1) " &
+                "values ('Brandschutz', 'BlitzschutzPruef', 'BlitzschutzPruef', 'Prüfung der Blitzschutzanlage', 1, '100001-000', '2024-03-01', '2025-03-01', 1, 7)")
+        Return Shown(New ucExterneBrandschutz(ds, 1, 1, "100001", PlugInManager.Instance, "Externe Überprüfungen"))
+    End Function
+
+    <Fact>
+    Public Sub ExternalInspectionDatesAreShownSavedAndGetDocuments()
+        Dim uc = ExternalInspections(Ds())
+        Assert.Equal({"Blitzschutzanlage"}, Column(uc.dgExtern, "obergruppe"))
+
+        uc.dgExtern.Focus()
+        uc.dgExtern.Rows(0).Cells("colNaechstePruefung").Value = New Date(2026, 6, 30)
+        uc.dgExtern.Rows(0).Cells("colErinnerung").Value = New Date(2026, 6, 1)
+        uc.cmdSave.Focus()
+        Ui.Answering({DialogResult.OK}, Sub() uc.cmdSave.PerformClick())
+
+        Assert.Equal({New Date(2024, 3, 1), New Date(2026, 6, 30), New Date(2026, 6, 1)}, {Db.Value("select datum1 from t_fm_termine"), Db.Value("select erledigungsdt from t_fm_termine"), Db.Value("select erinnerungsdt from t_fm_termine")})
+        Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'BlitzschutzPruef' and statusnum <= 30"))
+
+        Dim docs = Inside(Of FDoc)(Sub() ClickCell(uc.dgExtern, "colDokumente", 0))
+        Assert.Equal("Dokumente - 100001-000", docs.Text)
+    End Sub
+
+    <Fact>
+    Public Sub NextInspectionIsComputedOnlyWhenSoSet()
+        Dim uc = ExternalInspections(Ds())
+        uc.dgExtern.Rows(0).Cells("colLetztePruefung").Value = New Date(2026, 1, 31)
+        Assert.Equal(New Date(2025, 3, 1), CDate(Column(uc.dgExtern, "naechste").Single()))
+
+        PropertyService.Set("RKVView.Brandschutz.AutomatischeDatumsberechnung", True)
+        Try
+            uc.dgExtern.Rows(0).Cells("colLetztePruefung").Value = New Date(2026, 1, 31)
+            Assert.Equal(New Date(2027, 1, 31), CDate(Column(uc.dgExtern, "naechste").Single()))
+            uc.dgExtern.Rows(0).Cells("colCmb").Value = 4
+            Assert.Equal(New Date(2026, 2, 28), CDate(Column(uc.dgExtern, "naechste").Single()))
+            uc.dgExtern.Rows(0).Cells("colCmb").Value = -1
+            uc.dgExtern.Rows(0).Cells("colLetztePruefung").Value = New Date(2026, 5, 5)
+            Assert.Equal(New Date(2026, 2, 28), CDate(Column(uc.dgExtern, "naechste").Single()))
+        Finally
+            PropertyService.Set("RKVView.Brandschutz.AutomatischeDatumsberechnung", False)
+        End Try
+    End Sub
+
     Private Shared Function NewDrill(ds As TORTERIODataSource, text As String, performed As Date) As ucUebung
         Dim uc = Shown(New ucUebung(ds, 1, Jahr, PlugInManager.Instance, "100001"))
         uc.tbBeschreibung.Text = text
