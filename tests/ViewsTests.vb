@@ -235,6 +235,7 @@ Public Class ViewsTests
     Public Sub ExternalInspectionDatesAreShownSavedAndGetDocuments()
         Dim uc = ExternalInspections(Ds())
         Assert.Equal({"Blitzschutzanlage"}, Column(uc.dgExtern, "obergruppe"))
+        Assert.Equal("Jahr(e)", uc.dgExtern.Rows(0).Cells("colCmb").FormattedValue)
 
         uc.dgExtern.Focus()
         uc.dgExtern.Rows(0).Cells("colNaechstePruefung").Value = New Date(2026, 6, 30)
@@ -259,7 +260,8 @@ Public Class ViewsTests
         Try
             uc.dgExtern.Rows(0).Cells("colLetztePruefung").Value = New Date(2026, 1, 31)
             Assert.Equal(New Date(2027, 1, 31), CDate(Column(uc.dgExtern, "naechste").Single()))
-            uc.dgExtern.Rows(0).Cells("colCmb").Value = 4
+            Dim unit = uc.dgExtern.Rows(0).Cells("colCmb")
+            unit.Value = unit.ParseFormattedValue("Monat(e)", unit.InheritedStyle, Nothing, Nothing)
             Assert.Equal(New Date(2026, 2, 28), CDate(Column(uc.dgExtern, "naechste").Single()))
             uc.dgExtern.Rows(0).Cells("colCmb").Value = -1
             uc.dgExtern.Rows(0).Cells("colLetztePruefung").Value = New Date(2026, 5, 5)

@@ -47,6 +47,43 @@ Namespace TORTERIO
         End Sub
     End Class
 
+    ''' <summary>
+    ''' A combo column whose cells show the DisplayMember of the DataSource row with the cell's value in ValueMember, and
+    ''' store the ValueMember of the row picked, as the .NET combo cell does (Mono's shows and parses the value itself).
+    ''' </summary>
+    Public Class GridComboBoxColumn
+        Inherits DataGridViewComboBoxColumn
+
+        Public Sub New()
+            CellTemplate = New GridComboBoxCell()
+        End Sub
+    End Class
+
+    Public Class GridComboBoxCell
+        Inherits DataGridViewComboBoxCell
+
+        ''' <summary>The member (fromMember) of the DataSource row whose toMember equals the value; Nothing when there is none.</summary>
+        Private Function Lookup(value As Object, fromMember As String, toMember As String) As Object
+            Dim list As IList = If(TypeOf DataSource Is System.ComponentModel.IListSource, CType(DataSource, System.ComponentModel.IListSource).GetList(), TryCast(DataSource, IList))
+            If list Is Nothing OrElse value Is Nothing OrElse value Is DBNull.Value OrElse fromMember = "" OrElse toMember = "" Then Return Nothing
+            For Each item As Object In list
+                Dim props = System.ComponentModel.TypeDescriptor.GetProperties(item)
+                If String.Equals(CStr(props(toMember).GetValue(item)), CStr(value)) Then Return props(fromMember).GetValue(item)
+            Next
+            Return Nothing
+        End Function
+
+        Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, valueTypeConverter As System.ComponentModel.TypeConverter,
+                                                       formattedValueTypeConverter As System.ComponentModel.TypeConverter, context As DataGridViewDataErrorContexts) As Object
+            Return If(Lookup(value, DisplayMember, ValueMember), MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context))
+        End Function
+
+        Public Overrides Function ParseFormattedValue(formattedValue As Object, cellStyle As DataGridViewCellStyle, formattedValueTypeConverter As System.ComponentModel.TypeConverter,
+                                                      valueTypeConverter As System.ComponentModel.TypeConverter) As Object
+            Return If(Lookup(formattedValue, ValueMember, DisplayMember), MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter))
+        End Function
+    End Class
+
     Public Class TORTERIO_ListView
         Inherits ListView
     End Class

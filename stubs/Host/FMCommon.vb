@@ -47,7 +47,7 @@ Namespace TORTERIO.BLL
         Public Shared Sub AddCmbBoxColumnToDG(dg As DataGridView, name As String, header As String, dataProperty As String, width As Integer, dataSource As Object, displayMember As String, valueMember As String,
                                               Optional autoSize As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None, Optional onlyRead As Boolean = False,
                                               Optional visible As Boolean = True, Optional format As String = "", Optional alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet)
-            Dim col As New DataGridViewComboBoxColumn With {.DataSource = dataSource, .DisplayMember = displayMember, .ValueMember = valueMember}
+            Dim col As New TORTERIO.GridComboBoxColumn With {.DataSource = dataSource, .DisplayMember = displayMember, .ValueMember = valueMember}
             If format <> "" Then col.DefaultCellStyle.Format = format
             col.DefaultCellStyle.Alignment = alignment
             AddColumn(dg, col, name, header, dataProperty, width, autoSize, onlyRead, visible)

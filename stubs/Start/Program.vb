@@ -30,6 +30,10 @@ Namespace Start
             Directory.CreateDirectory(PlugInManager.AppDataPath)
             PlugInManager.ThemeReportFilesPath = Path.Combine(baseDir, settings("ThemeReportFiles"))
             Directory.CreateDirectory(PlugInManager.ThemeReportFilesPath)
+            ' The host's settings (PropertyService): the keys that begin with "RKVView.".
+            For Each key As String In settings.AllKeys.Where(Function(k) k.StartsWith("RKVView."))
+                TORTERIO.PropertyService.Set(key, settings(key))
+            Next
 
             Dim main As New Form With {.Text = "Brandschutz", .Size = New Size(1400, 900), .StartPosition = FormStartPosition.CenterScreen}
             Dim menu As New MenuStrip
