@@ -157,7 +157,7 @@ Public Class ViewsTests
     End Sub
 
     <Fact>
-    Public Sub TrainingRecordsOfARoleAreAddedMarkedCurrentSavedAndDeleted()
+    Public Sub TrainingRecordsOfARoleAreAddedChangedSavedAndDeleted()
         Dim ds = ViewsTests.Ds()
         OfficersSheet(ds)
         Db.Exec("insert into t_brandschutz_schulung (brs_autoid, pnr, schulungsname, objecttype, schulungsdt) values (1, '0000101', 'Grundkurs', '1', '2021-05-05'), (1, '0000102', 'Stellvertreterkurs', '2', '2020-01-01')")
@@ -172,7 +172,7 @@ Public Class ViewsTests
         Assert.Equal({"Huber Anna", "Wolf Peter"}, Column(f.dgBrandSchulung, "pername"))
 
         f.dgBrandSchulung.Focus()
-        ClickCell(f.dgBrandSchulung, "colAktuellSetzen", 0)
+        f.dgBrandSchulung.Rows(0).Cells("colSchulungsDT").Value = Now.Date
         Assert.True(f.cmdSave.Enabled)
         f.cmdSave.Focus()
         Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
