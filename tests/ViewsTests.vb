@@ -44,7 +44,7 @@ Public Class ViewsTests
         Return dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)(name).ToString()).ToList()
     End Function
 
-    ''' <summary>Persons, the officers of object 001, the logbook's "ie" line (with the page it shows) and a fire section.</summary>
+    ''' <summary>Persons, the officers of object 001, the logbook's "ie" line (with the page it shows) and two fire sections.</summary>
     Private Shared Function OfficersSheet(ds As TORTERIODataSource) As ucBrowser
         Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam) values ('0000101', 'HUB', 'Huber', 'Anna'), ('0000102', '', 'Maier', 'Karl'), ('0000103', '', 'Berger', 'Eva'), ('0000104', 'WOL', 'Wolf', 'Peter')")
         Db.Exec("update t_objekt set brand_beauf = '0000101;', brand_vertret = '0000102;'")
