@@ -148,7 +148,7 @@ Public Class PermitEventLogTests
         Assert.Contains("4712", ed.tbTelefonnummer.Text)
 
         Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
-        Assert.Equal("(1,7,0000002,""Halle 1"",Dach,6,Bohren,""2026-12-15 00:00:00"",""2026-12-15 08:30:00"",3,3,2,0000003,3)",
+        Assert.Equal("(1,7,0000002;,""Halle 1"",Dach,6,Bohren,""2026-12-15 00:00:00"",""2026-12-15 08:30:00"",3,3,2,0000003;,3)",
                      Rows("select autoid, freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, art, taetigkeit, startdatum, startdatumvon, brandrisiko, brandsicherheitswachegruppe, brandsicherheitswachezeit, freigabename, nachkontrolledauer from t_brandschutzbuch_freigabeschein"))
         ed.bSchliessen.PerformClick()
         Assert.Equal({"ABerger"}, Ui.Column(list.dgFreigabescheine, "AuftraggeberName"))

@@ -403,7 +403,7 @@ Namespace TORTERIO.BLL
             Dim ok As New Button With {.Text = "OK"}
             Dim cancel As New Button With {.Text = "Abbrechen", .DialogResult = DialogResult.Cancel}
             AddHandler ok.Click, Sub(s, e)
-                                     Me.PNRs = String.Join(";", m_Selected)
+                                     Me.PNRs = String.Concat(m_Selected.Select(Function(p) p & ";"))
                                      Names = FMPerson.PNRs2Names(m_ds, Me.PNRs, ";")
                                      DialogResult = DialogResult.OK
                                  End Sub
