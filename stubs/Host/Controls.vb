@@ -267,29 +267,7 @@ Namespace TORTERIO.ADGV
 
     ''' <summary>The host's grid with column filters; the stand-in keeps its settings and sorts by header click.</summary>
     Public Class AdvancedDataGridView
-        Inherits DataGridView
-
-        Protected Overrides Function CreateColumnsInstance() As DataGridViewColumnCollection
-            Return New GridColumns(Me)
-        End Function
-
-        Protected Overrides Function CreateRowsInstance() As DataGridViewRowCollection
-            Return New GridRows(Me)
-        End Function
-
-        Public Shadows ReadOnly Property Columns As GridColumns
-            Get
-                Return CType(MyBase.Columns, GridColumns)
-            End Get
-        End Property
-
-        ''' <summary>Leaving the grid commits the current row's edit to the data, as the .NET grid does (Mono's grid leaves it pending).</summary>
-        Protected Overrides Sub OnLeave(e As EventArgs)
-            MyBase.OnLeave(e)
-            If DataSource Is Nothing OrElse BindingContext Is Nothing Then Return
-            EndEdit()
-            BindingContext(DataSource, DataMember).EndCurrentEdit()
-        End Sub
+        Inherits TORTERIO.TORTERIO_DataGridView
 
         Public Property DefaultCellBehavior As ADGVColumnHeaderCellBehavior
         Public Property DefaultDateTimeGrouping As ADGVFilterMenuDateTimeGrouping
