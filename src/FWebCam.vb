@@ -109,7 +109,7 @@ Public Class FWebCam
             End If
             Dim bi As Image
             bi = PictureBox1.Image
-            Dim fullFilename As String = FilePath + "\" + tbDateiname.Text.ToString + ".png"
+            Dim fullFilename As String = Path.Combine(FilePath, tbDateiname.Text.ToString + ".png")
 
             ' Right(0 & n, 2) pads to two digits, so month 3 gives "03" and 12 stays "12", forming
             ' yyyyMMdd_HHmmss.
@@ -120,7 +120,7 @@ Public Class FWebCam
             If System.IO.File.Exists(fullFilename) Then
                 ' The file name gets the timestamp only when the plain name already exists, while
                 ' the name passed at 315 always carries it.
-                fullFilename = FilePath + "\" + tbDateiname.Text.ToString + "_" + tempDateistring + ".png"
+                fullFilename = Path.Combine(FilePath, tbDateiname.Text.ToString + "_" + tempDateistring + ".png")
             End If
 
             If Not bi Is Nothing Then
