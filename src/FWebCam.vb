@@ -158,7 +158,9 @@ Public Class FWebCam
             For Each dr As DataRow In dt.Rows
                 Dim liste As New List(Of PictureBox)
                 Dim pb As New PictureBox
-                Dim file As String = dr.Item("path") & "\" & dr.Item("name") & "." & dr.Item("ext")
+                Dim file As String = IO.Path.Combine(dr.Item("path").ToString(), dr.Item("name") & "." & dr.Item("ext"))
+                ' A picture kept in the database (no file) is read from a copy written by the document store.
+                If Not IO.File.Exists(file) Then file = TORTERIO.BLL.Documents.DocumentHelper.GetImageFromDatabaseDocument(m_ds, CInt(dr.Item("id")), "Pfad")
                 pb.Image = PicResizeByWidth(file, 70)
                 pb.Tag = file
                 AddHandler pb.MouseClick, AddressOf LoadBild

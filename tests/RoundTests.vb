@@ -24,22 +24,36 @@ Public Class RoundTests
         owner.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(owner, {grid, New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
     End Sub
 
-    ''' <summary>Runs trigger; the first modal dialog of type T it opens is handed to handle (which closes it).</summary>
-    Private Shared Sub OnDialog(Of T As Form)(handle As Action(Of T), trigger As Action)
+    ''' <summary>
+    ''' Runs trigger; the first modal dialog of type T it opens is handed to handle (which closes it), then disposed.
+    ''' Other windows opened before it (message boxes) are cancelled; returns their captions.
+    ''' </summary>
+    Private Shared Function OnDialog(Of T As Form)(handle As Action(Of T), trigger As Action) As List(Of String)
+        Dim others As New List(Of String)
+        Dim known As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim timer As New Timer With {.Interval = 50}
+        Dim shown As T = Nothing
         AddHandler timer.Tick, Sub()
-                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                   If f Is Nothing Then Return
-                                   timer.Stop()
-                                   handle(f)
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not known.Contains(x)).ToList()
+                                       known.Add(f)
+                                       If TypeOf f Is T AndAlso shown Is Nothing Then
+                                           shown = CType(f, T)
+                                           handle(shown)
+                                       Else
+                                           others.Add(f.Text)
+                                           f.DialogResult = DialogResult.Cancel
+                                       End If
+                                   Next
                                End Sub
         timer.Start()
         Try
             trigger()
         Finally
             timer.Dispose()
+            If shown IsNot Nothing Then shown.Dispose()
         End Try
-    End Sub
+        Return others
+    End Function
 
     <Fact>
     Public Sub RoundListShowsCountsFiltersSelectionAndDeletes()
@@ -109,6 +123,62 @@ Public Class RoundTests
                                        f.cmdClose.PerformClick()
                                    End Sub, Sub() ClickCell(view, "dgRundgang_CellContentClick", view.dgRundgang, "colEdit", 1))
         Assert.Equal("geändert", view.dgRundgang.Rows(1).DataBoundItem("kommentar").ToString())
+    End Sub
+
+    <Fact>
+    Public Sub CameraPhotoIsFiledAsPictureOfTheRoundAndShownAsThumbnail()
+        Dim ds = Db.Fresh()
+        Db.AddProperty("100001")
+        Dim round = AddRound(Now.Date)
+        Dim view = ShowRounds(ds)
+        Assert.False(view.dgRundgang.Columns("colImg1").Visible)
+
+        OnDialog(Of FWebCam)(Sub(f)
+                                 Dim started = Now
+                                 While f.PictureBox1.Image Is Nothing AndAlso (Now - started).TotalSeconds < 5
+                                     Application.DoEvents()
+                                 End While
+                                 f.cmdCreatePhoto.PerformClick()
+                             End Sub, Sub() ClickCell(view, "dgRundgang_CellContentClick", view.dgRundgang, "colKamera", 0))
+
+        Assert.Equal(1L, Db.Value("select count(*) from t_doc_ext e join t_doc_bin b on b.docid = e.docid where e.categoryid = 1460 and e.wid = 15 and e.rkv_id = @p0", "100001-000-" & round))
+        Assert.Equal("1", view.dgRundgang.Rows(0).DataBoundItem("bilder").ToString())
+        Assert.True(view.dgRundgang.Columns("colImg1").Visible)
+        Assert.IsAssignableFrom(Of Image)(view.dgRundgang.Rows(0).Cells("colImg1").Value)
+
+        OnDialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(f)
+                                                     Assert.Equal(1, CType(f.Controls.OfType(Of DataGridView).Single().DataSource, DataTable).Rows.Count)
+                                                     f.Close()
+                                                 End Sub, Sub() ClickCell(view, "dgRundgang_CellContentClick", view.dgRundgang, "colBilderUpload", 0))
+        Dim pictures As Integer
+        Dim errors = OnDialog(Of FWebCam)(Sub(f)
+                                              pictures = f.FlowLayoutPanel1.Controls.OfType(Of PictureBox).Count(Function(p) p.Image IsNot Nothing)
+                                              f.cmdClose.PerformClick()
+                                          End Sub, Sub() ClickCell(view, "dgRundgang_CellContentClick", view.dgRundgang, "colKamera", 0))
+        Assert.Equal(1, pictures)
+        Assert.Empty(errors)
+    End Sub
+
+    <Fact>
+    Public Sub DefectIsAddedAndItsDeadlineExtendedByES1ThenES2ThenReset()
+        Dim ds = Db.Fresh()
+        Db.AddProperty("100001")
+        Dim round = AddRound(Now.Date)
+        Dim defects As New FRundgangMangel(ds, round, "100001")
+        defects.Show()
+        defects.tbBeschreibung.Text = "Tür verstellt"
+        defects.cmdAdd.PerformClick()
+        Assert.Equal({"Tür verstellt"}, Ui.Column(defects.dgMangel, "beschreibung"))
+
+        Dim row As DataRowView = defects.dgMangel.Rows(0).DataBoundItem
+        row("klassifizierung") = "leicht"
+        row("behebungsfrist") = New Date(2025, 3, 1)
+        ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES1", 0)
+        ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES1", 0)
+        Assert.Equal(New Date(2025, 3, 31), row("behebungsfrist"))
+        ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES2", 0)
+        Assert.Equal(New Date(2025, 4, 30), row("behebungsfrist"))
+        Assert.True(defects.cmdSave.Enabled)
     End Sub
 
 End Class
