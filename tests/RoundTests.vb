@@ -160,6 +160,30 @@ Public Class RoundTests
     End Sub
 
     <Fact>
+    Public Sub AdminItemsEditTheDefectLookupsThatTheDefectsOffer()
+        Dim ds = Db.Fresh()
+        Db.AddProperty("100001")
+        Dim round = AddRound(Now.Date)
+        Dim brs = Ui.ShowMain()
+        For Each item In {brs.cmnuRundgangmangelArt, brs.cmnuKlassifizierung}
+            OnDialog(Of FLookup)(Sub(f)
+                                     Dim editor = f.Controls.OfType(Of LookupBearbeiten).Single()
+                                     Dim bar = editor.Controls.OfType(Of FlowLayoutPanel).Single()
+                                     bar.Controls.OfType(Of TextBox).Single().Text = item.Name
+                                     bar.Controls.OfType(Of Button).Single().PerformClick()
+                                     f.Close()
+                                 End Sub, Sub() item.PerformClick())
+        Next
+
+        Dim defects As New FRundgangMangel(ds, round, "100001")
+        defects.Show()
+        Dim offered = Function(field As String) CType(defects.dgMangel.Columns.OfType(Of DataGridViewComboBoxColumn).Single(Function(c) c.DataPropertyName = field).DataSource, DataTable).Rows(0)("value_str").ToString()
+        Assert.Equal("cmnuRundgangmangelArt", offered("Art"))
+        Assert.Equal("cmnuKlassifizierung", offered("Klassifizierung"))
+        defects.Close()
+    End Sub
+
+    <Fact>
     Public Sub DefectIsAddedAndItsDeadlineExtendedByES1ThenES2ThenReset()
         Dim ds = Db.Fresh()
         Db.AddProperty("100001")
