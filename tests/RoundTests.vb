@@ -184,6 +184,40 @@ Public Class RoundTests
     End Sub
 
     <Fact>
+    Public Sub DefectGetsResponsiblePersonAndRoomPickedAndSaved()
+        Dim ds = Db.Fresh()
+        Db.AddProperty("100001")
+        Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam) values ('0000002', 'MM', 'Muster', 'Max')")
+        Dim round = AddRound(Now.Date)
+        Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, beschreibung, behoben) values (@p0, 'Tür verstellt', false)", round)
+        PropertyService.Set("RKVView.Core.LookupPersonenAnzeige", "PNR")
+        Dim defects As New FRundgangMangel(ds, round, "100001")
+        Try
+            defects.Show()
+        Finally
+            PropertyService.Set("RKVView.Core.LookupPersonenAnzeige", "")
+        End Try
+        OnDialog(Of FPersauswahl)(Sub(f)
+                                      Dim grid = f.Controls.OfType(Of DataGridView).Single()
+                                      Dim muster = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.DataBoundItem("pnr").ToString() = "0000002").Index
+                                      GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns("colAuswahl").Index, muster)})
+                                      f.Controls.OfType(Of Control).SelectMany(Function(c) c.Controls.OfType(Of Button)).Single(Function(b) b.Text = "OK").PerformClick()
+                                  End Sub, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colPNR", 0))
+        Assert.Equal("MM", defects.dgMangel.Rows(0).Cells("colVerantwortlicherIdent").Value)
+
+        ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colRaum", 0)
+        Dim room = Application.OpenForms.OfType(Of StandortSelector).Single()
+        room.Controls.OfType(Of FlowLayoutPanel).First().Controls.OfType(Of TextBox).Single().Text = "R 1.07"
+        room.AcceptButton.PerformClick()
+        defects.dgMangel.Focus()
+        defects.cmdSave.Focus()
+        Ui.Answering({DialogResult.OK}, Sub() defects.cmdSave.PerformClick())
+        defects.Close()
+
+        Assert.Equal("0000002|R 1.07", Db.Value("select concat(behebungsverantwortlicherpnr, '|', raum_id) from t_brandschutzbuch_rundgangmangel"))
+    End Sub
+
+    <Fact>
     Public Sub DefectIsAddedAndItsDeadlineExtendedByES1ThenES2ThenReset()
         Dim ds = Db.Fresh()
         Db.AddProperty("100001")

@@ -39,6 +39,15 @@ Namespace TORTERIO
                 Return CType(MyBase.Columns, GridColumns)
             End Get
         End Property
+
+        ''' <summary>
+        ''' Leaving the grid (for a Save button) ends the edit of the current row, as .NET does: values set through the
+        ''' row's DataRowView then count as changes (Mono keeps the row in edit, its RowState Unchanged).
+        ''' </summary>
+        Protected Overrides Sub OnLeave(e As EventArgs)
+            MyBase.OnLeave(e)
+            If DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing Then BindingContext(DataSource, DataMember).EndCurrentEdit()
+        End Sub
     End Class
 
     Public Class TORTERIO_ListView
