@@ -175,8 +175,7 @@ Public Class RoundTests
                                  End Sub, Sub() item.PerformClick())
         Next
 
-        Dim defects As New FRundgangMangel(ds, round, "100001")
-        defects.Show()
+        Dim defects = ShowDefects(ds, round)
         Dim offered = Function(field As String) CType(defects.dgMangel.Columns.OfType(Of DataGridViewComboBoxColumn).Single(Function(c) c.DataPropertyName = field).DataSource, DataTable).Rows(0)("value_str").ToString()
         Assert.Equal("cmnuRundgangmangelArt", offered("Art"))
         Assert.Equal("cmnuKlassifizierung", offered("Klassifizierung"))
@@ -209,34 +208,88 @@ Public Class RoundTests
         Dim room = Application.OpenForms.OfType(Of StandortSelector).Single()
         room.Controls.OfType(Of FlowLayoutPanel).First().Controls.OfType(Of TextBox).Single().Text = "R 1.07"
         room.AcceptButton.PerformClick()
-        defects.dgMangel.Focus()
-        defects.cmdSave.Focus()
-        Ui.Answering({DialogResult.OK}, Sub() defects.cmdSave.PerformClick())
+        Save(defects)
         defects.Close()
 
         Assert.Equal("0000002|R 1.07", Db.Value("select concat(behebungsverantwortlicherpnr, '|', raum_id) from t_brandschutzbuch_rundgangmangel"))
     End Sub
 
+    ''' <summary>The defects of a round as the round view opens them, in the running program (main window, plug-in manager).</summary>
+    Private Shared Function ShowDefects(ds As TORTERIODataSource, round As Integer) As FRundgangMangel
+        Ui.ShowMain()
+        Dim defects As New FRundgangMangel(ds, round, "100001")
+        defects.Show()
+        Return defects
+    End Function
+
+    ''' <summary>Saves the defects as the user does: the focus leaves the grid for the Save button; the success message is answered.</summary>
+    Private Shared Sub Save(defects As FRundgangMangel)
+        defects.Activate()
+        defects.dgMangel.Focus()
+        defects.cmdSave.Focus()
+        Ui.Answering({DialogResult.OK}, Sub() defects.cmdSave.PerformClick())
+    End Sub
+
     <Fact>
-    Public Sub DefectIsAddedAndItsDeadlineExtendedByES1ThenES2ThenReset()
+    Public Sub DefectIsAddedAndItsDeadlineExtendedByES1ThenES2WithReminderThenReset()
         Dim ds = Db.Fresh()
         Db.AddProperty("100001")
         Dim round = AddRound(Now.Date)
-        Dim defects As New FRundgangMangel(ds, round, "100001")
-        defects.Show()
+        Dim defects = ShowDefects(ds, round)
         defects.tbBeschreibung.Text = "Tür verstellt"
         defects.cmdAdd.PerformClick()
         Assert.Equal({"Tür verstellt"}, Ui.Column(defects.dgMangel, "beschreibung"))
 
         Dim row As DataRowView = defects.dgMangel.Rows(0).DataBoundItem
         row("klassifizierung") = "leicht"
+        row("behebungsverantwortlicher") = "0000001"
         row("behebungsfrist") = New Date(2025, 3, 1)
         ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES1", 0)
         ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES1", 0)
         Assert.Equal(New Date(2025, 3, 31), row("behebungsfrist"))
         ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES2", 0)
-        Assert.Equal(New Date(2025, 4, 30), row("behebungsfrist"))
-        Assert.True(defects.cmdSave.Enabled)
+        Save(defects)
+
+        Dim id = CInt(row("autoid"))
+        Assert.Equal("t|t|2025-04-30", Db.Value("select concat(es1, '|', es2, '|', behebungsfrist) from t_brandschutzbuch_rundgangmangel"))
+        Assert.Equal(New Date(2025, 4, 30), Db.Value("select erinnerungsdt from t_fm_termine where bereich = 'Brandschutzbuch' and terkategorie = 'Rundgang' and zuid = @p0 and zuidtext = @p1", id, "100001-" & round))
+        Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'Rundgang' and eventsenderid = @p0 and statusnum <= 30", id.ToString()))
+
+        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colDelES1", 0))
+        Assert.Equal("|t", Db.Value("select concat(es1, '|', es2) from t_brandschutzbuch_rundgangmangel"))
+        defects.Close()
+    End Sub
+
+    <Fact>
+    Public Sub WorkOrderOfADefectIsClosedWhenTheDefectIsFixedThenDocumentsAndDelete()
+        Dim ds = Db.Fresh()
+        Db.AddProperty("100001")
+        Dim round = AddRound(Now.Date)
+        Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, beschreibung, behoben) values (@p0, 'Tür verstellt', false)", round)
+        Dim defects = ShowDefects(ds, round)
+
+        Ui.Answering({DialogResult.OK}, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colCreateAuftrag", 0))
+        Dim order = Db.Value("select auftragid from atv_auftrag_zuw_typed where assign_type = 'Brandschutzrundgangmangel'")
+        Assert.Equal(10, CInt(Db.Value("select statusnum from t_pm_evroot where id = @p0", order)))
+
+        Dim row As DataRowView = defects.dgMangel.Rows(0).DataBoundItem
+        row("behebungsverantwortlicher") = "0000001"
+        row("behoben") = True
+        ClickCell(defects, "dgMangel_CellClick", defects.dgMangel, "colBehoben", 0)
+        Save(defects)
+        Assert.Equal(200, CInt(Db.Value("select statusnum from t_pm_evroot where id = @p0", order)))
+
+        Dim key As String = Nothing
+        OnDialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(f)
+                                                     key = f.Text
+                                                     f.Close()
+                                                 End Sub, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colDokumente", 0))
+        Assert.Equal("Dokumente - 100001-000-" & row("autoid").ToString(), key)
+
+        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colDelete", 0))
+        Assert.Equal(0, defects.dgMangel.Rows.Count)
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_rundgangmangel"))
+        defects.Close()
     End Sub
 
 End Class
