@@ -145,6 +145,7 @@ Public Class RoundTests
         Assert.Equal("1", view.dgRundgang.Rows(0).DataBoundItem("bilder").ToString())
         Assert.True(view.dgRundgang.Columns("colImg1").Visible)
         Assert.IsAssignableFrom(Of Image)(view.dgRundgang.Rows(0).Cells("colImg1").Value)
+        Assert.True(view.dgRundgang.Rows(0).Height > CType(view.dgRundgang.Rows(0).Cells("colImg1").Value, Image).Height)
 
         OnDialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(f)
                                                      Assert.Equal(1, CType(f.Controls.OfType(Of DataGridView).Single().DataSource, DataTable).Rows.Count)

@@ -48,6 +48,12 @@ Namespace TORTERIO
             MyBase.OnLeave(e)
             If DataSource IsNot Nothing AndAlso BindingContext IsNot Nothing Then BindingContext(DataSource, DataMember).EndCurrentEdit()
         End Sub
+
+        ''' <summary>A row sized to its cells grows with a value set later (a thumbnail), as in .NET (Mono keeps its height).</summary>
+        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(e)
+            If e.RowIndex >= 0 AndAlso AutoSizeRowsMode <> DataGridViewAutoSizeRowsMode.None Then AutoResizeRow(e.RowIndex)
+        End Sub
     End Class
 
     Public Class TORTERIO_ListView
