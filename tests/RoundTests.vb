@@ -236,6 +236,8 @@ Public Class RoundTests
         Dim ds = Db.Fresh()
         Db.AddProperty("100001")
         Dim round = AddRound(Now.Date)
+        Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam, email) values ('0000002', 'MM', 'Muster', 'Max', 'max@example.org')")
+        Db.Exec("insert into t_fm_lookup (bereich, subbereich, name, display_name, value_str) values ('Brandschutz', 'Rundgangmangel', 'Behebungsverantwortlicher', 'Muster Max', '0000002')")
         Dim defects = ShowDefects(ds, round)
         defects.tbBeschreibung.Text = "Tür verstellt"
         defects.cmdAdd.PerformClick()
@@ -243,8 +245,12 @@ Public Class RoundTests
 
         Dim row As DataRowView = defects.dgMangel.Rows(0).DataBoundItem
         row("klassifizierung") = "leicht"
-        row("behebungsverantwortlicher") = "0000001"
         row("behebungsfrist") = New Date(2025, 3, 1)
+        defects.dgMangel.CurrentCell = defects.dgMangel.Rows(0).Cells("colVerantwortlicher")
+        defects.dgMangel.BeginEdit(True)
+        CType(defects.dgMangel.EditingControl, ComboBox).SelectedIndex = 1
+        defects.dgMangel.EndEdit()
+        Assert.Equal("Muster Max", defects.dgMangel.Rows(0).Cells("colVerantwortlicher").FormattedValue)
         ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES1", 0)
         ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES1", 0)
         Assert.Equal(New Date(2025, 3, 31), row("behebungsfrist"))
@@ -254,7 +260,8 @@ Public Class RoundTests
         Dim id = CInt(row("autoid"))
         Assert.Equal("t|t|2025-04-30", Db.Value("select concat(es1, '|', es2, '|', behebungsfrist) from t_brandschutzbuch_rundgangmangel"))
         Assert.Equal(New Date(2025, 4, 30), Db.Value("select erinnerungsdt from t_fm_termine where bereich = 'Brandschutzbuch' and terkategorie = 'Rundgang' and zuid = @p0 and zuidtext = @p1", id, "100001-" & round))
-        Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'Rundgang' and eventsenderid = @p0 and statusnum <= 30", id.ToString()))
+        Assert.Equal("0000002", Db.Value("select behebungsverantwortlicher from t_brandschutzbuch_rundgangmangel").ToString())
+        Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'Rundgang' and eventsenderid = @p0 and statusnum <= 30 and params::text like '%<Email1>max@example.org</Email1>%'", id.ToString()))
 
         Ui.Answering({DialogResult.Yes}, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colDelES1", 0))
         Assert.Equal("|t", Db.Value("select concat(es1, '|', es2) from t_brandschutzbuch_rundgangmangel"))

@@ -13,6 +13,34 @@ Namespace TORTERIO.BLL
         NurString = 1
     End Enum
 
+    ''' <summary>A combo cell that stores the value of the item chosen and shows its text, as in .NET (Mono's cell stores and shows the text).</summary>
+    Friend Class ValueComboCell
+        Inherits DataGridViewComboBoxCell
+
+        Public Overrides Function ParseFormattedValue(formattedValue As Object, cellStyle As DataGridViewCellStyle, formattedValueTypeConverter As ComponentModel.TypeConverter,
+                                                      valueTypeConverter As ComponentModel.TypeConverter) As Object
+            Dim table As DataTable = TryCast(DataSource, DataTable)
+            If table IsNot Nothing AndAlso DisplayMember <> "" AndAlso ValueMember <> "" Then
+                For Each r As DataRow In table.Rows
+                    If r(DisplayMember).ToString() = CStr(formattedValue) Then Return r(ValueMember)
+                Next
+            End If
+            Return MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter)
+        End Function
+
+        ''' <summary>Shows the text of the item whose value the cell holds.</summary>
+        Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, valueTypeConverter As ComponentModel.TypeConverter,
+                                                       formattedValueTypeConverter As ComponentModel.TypeConverter, context As DataGridViewDataErrorContexts) As Object
+            Dim table As DataTable = TryCast(DataSource, DataTable)
+            If table IsNot Nothing AndAlso DisplayMember <> "" AndAlso ValueMember <> "" AndAlso value IsNot Nothing AndAlso value IsNot DBNull.Value Then
+                For Each r As DataRow In table.Rows
+                    If r(ValueMember).ToString() = value.ToString() Then Return r(DisplayMember).ToString()
+                Next
+            End If
+            Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+        End Function
+    End Class
+
     Public Class FMCommon
 
         Private Shared Sub AddColumn(dg As DataGridView, col As DataGridViewColumn, name As String, header As String, dataProperty As String, width As Integer,
@@ -22,6 +50,8 @@ Namespace TORTERIO.BLL
             col.DataPropertyName = dataProperty
             col.Width = width
             col.AutoSizeMode = CType(autoSize, DataGridViewAutoSizeColumnMode)
+            ' A column that fills the rest of the grid keeps its width as its least (else it shrinks to 5 pixels).
+            If col.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill Then col.MinimumWidth = Math.Max(2, width)
             col.ReadOnly = onlyRead
             col.Visible = visible
             dg.Columns.Add(col)
@@ -47,7 +77,7 @@ Namespace TORTERIO.BLL
         Public Shared Sub AddCmbBoxColumnToDG(dg As DataGridView, name As String, header As String, dataProperty As String, width As Integer, dataSource As Object, displayMember As String, valueMember As String,
                                               Optional autoSize As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None, Optional onlyRead As Boolean = False,
                                               Optional visible As Boolean = True, Optional format As String = "", Optional alignment As DataGridViewContentAlignment = DataGridViewContentAlignment.NotSet)
-            Dim col As New DataGridViewComboBoxColumn With {.DataSource = dataSource, .DisplayMember = displayMember, .ValueMember = valueMember}
+            Dim col As New DataGridViewComboBoxColumn With {.CellTemplate = New ValueComboCell, .DataSource = dataSource, .DisplayMember = displayMember, .ValueMember = valueMember}
             If format <> "" Then col.DefaultCellStyle.Format = format
             col.DefaultCellStyle.Alignment = alignment
             AddColumn(dg, col, name, header, dataProperty, width, autoSize, onlyRead, visible)
