@@ -61,6 +61,7 @@ Public Class RoundTests
         Db.AddProperty("100001")
         Dim thisMonth = New Date(Now.Year, Now.Month, 1)
         Dim r1 = AddRound(thisMonth, "Erster")
+        AddRound(New Date(Now.Year, If(Now.Month = 1, 2, 1), 1), "Anderer Monat")
         AddRound(thisMonth.AddYears(-1), "Vorjahr")
         Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, behoben) values (@p0, false), (@p0, true)", r1)
         Db.Exec("insert into ixdoc (id, name, path, ext, rkvid) values (7, 'foto', '', 'png', @p0)", "100001-000-" & r1)
@@ -68,25 +69,29 @@ Public Class RoundTests
 
         Dim view = ShowRounds(ds)
         Dim grid = view.dgRundgang
-        Assert.Equal({"Erster"}, Ui.Column(grid, "beschreibung"))
-        Dim row = grid.Rows(0).DataBoundItem
+        Dim shown = Function() String.Join(",", Ui.Column(grid, "beschreibung").OrderBy(Function(x) x))
+        Dim ticked = Function() String.Join(",", grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.DataBoundItem("report").ToString() = "1").Select(Function(r) r.DataBoundItem("beschreibung").ToString()).OrderBy(Function(x) x))
+        Assert.Equal("Anderer Monat,Erster", shown())
+        Dim row = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.DataBoundItem("autoid") = r1).DataBoundItem
         Assert.Equal({"2", "1", "1"}, {row("cntVorhanden").ToString(), row("cntBehoben").ToString(), row("bilder").ToString()})
-
+        view.chkFilterMonat.Checked = True
+        Assert.Equal("Erster", shown())
         view.chkFilter.Checked = False
-        Assert.Equal({"Vorjahr", "Erster"}, Ui.Column(grid, "beschreibung"))
-        Assert.Equal("2", view.lbRundgangAlle.Text)
+        Assert.Equal("Anderer Monat,Erster,Vorjahr", shown())
+        Assert.Equal("3", view.lbRundgangAlle.Text)
 
         view.AlleAuswählenToolStripMenuItem.PerformClick()
-        Assert.Equal({"1", "1"}, Ui.Column(grid, "report"))
+        Assert.Equal("Anderer Monat,Erster,Vorjahr", ticked())
         view.AuswahlUmkehrenToolStripMenuItem.PerformClick()
-        Assert.Equal({"0", "0"}, Ui.Column(grid, "report"))
+        Assert.Equal("", ticked())
         view.DiesesMonatWählenToolStripMenuItem.PerformClick()
-        Assert.Equal({"0", "1"}, Ui.Column(grid, "report"))
+        Assert.Equal("Erster", ticked())
         view.KeineAuswählenToolStripMenuItem.PerformClick()
-        Assert.Equal({"0", "0"}, Ui.Column(grid, "report"))
+        Assert.Equal("", ticked())
 
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(view, "dgRundgang_CellContentClick", grid, "colDelete", 1))
-        Assert.Equal({"Vorjahr"}, Ui.Column(grid, "beschreibung"))
+        Dim index = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.DataBoundItem("autoid") = r1).Index
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(view, "dgRundgang_CellContentClick", grid, "colDelete", index))
+        Assert.Equal("Anderer Monat,Vorjahr", shown())
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_rundgangmangel"))
     End Sub
 
