@@ -71,6 +71,12 @@ Namespace TORTERIO
             EndEdit()
             BindingContext(DataSource, DataMember).EndCurrentEdit()
         End Sub
+
+        ''' <summary>A row sized to its cells grows with a value set later (a thumbnail), as in .NET (Mono keeps its height).</summary>
+        Protected Overrides Sub OnCellValueChanged(e As DataGridViewCellEventArgs)
+            MyBase.OnCellValueChanged(e)
+            If e.RowIndex >= 0 AndAlso AutoSizeRowsMode <> DataGridViewAutoSizeRowsMode.None Then AutoResizeRow(e.RowIndex)
+        End Sub
     End Class
 
     ''' <summary>
@@ -94,7 +100,7 @@ Namespace TORTERIO
             If list Is Nothing OrElse value Is Nothing OrElse value Is DBNull.Value OrElse fromMember = "" OrElse toMember = "" Then Return Nothing
             For Each item As Object In list
                 Dim props = System.ComponentModel.TypeDescriptor.GetProperties(item)
-                If String.Equals(CStr(props(toMember).GetValue(item)), CStr(value)) Then Return props(fromMember).GetValue(item)
+                If String.Equals(CStr(props.Find(toMember, True).GetValue(item)), CStr(value)) Then Return props.Find(fromMember, True).GetValue(item)
             Next
             Return Nothing
         End Function

@@ -22,6 +22,8 @@ Namespace TORTERIO.BLL
             col.DataPropertyName = dataProperty
             col.Width = width
             col.AutoSizeMode = CType(autoSize, DataGridViewAutoSizeColumnMode)
+            ' A column that fills the rest of the grid keeps its width as its least (else it shrinks to 5 pixels).
+            If col.AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill Then col.MinimumWidth = Math.Max(2, width)
             col.ReadOnly = onlyRead
             col.Visible = visible
             dg.Columns.Add(col)
