@@ -276,9 +276,10 @@ Public Class BrandschutzSearchProvider
             ' stays Nothing, and the caller gets an empty result that still has all columns.
             If SecpolBuch.GroupLevel <> 9999 Then
                 ' Filter values go into data-source parameters built by the lambda, not into
-                ' the SQL text; Item1 is the WHERE clause.
-                sqlwhere = GetSQLWhere(Parameter, True, Function(name, value) (m_ds.GetNewParameter(name, value))).Item1
-                ret = Dblayer.GetEigenkontrolleSearch(m_ds, sqlwhere)
+                ' the SQL text; Item1 is the WHERE clause, Item2 the parameters it names.
+                Dim where = GetSQLWhere(Parameter, True, Function(name, value) (m_ds.GetNewParameter(name, value)))
+                sqlwhere = where.Item1
+                ret = Dblayer.GetEigenkontrolleSearch(m_ds, sqlwhere, where.Item2.ToArray())
                 If ret IsNot Nothing Then
                     ' Per-row read checks run only when both levels exceed 100; at 100 or
                     ' below every queried row is kept. When the Brandschutz level is below

@@ -163,7 +163,7 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Public Shared Function GetEigenkontrolleSearch(ByVal ds As TORTERIODataSource, Optional ByVal sqlFilter As String = "") As DataTable
+    Public Shared Function GetEigenkontrolleSearch(ByVal ds As TORTERIODataSource, Optional ByVal sqlFilter As String = "", Optional ByVal sqlParameters As System.Data.Common.DbParameter() = Nothing) As DataTable
         Dim sqlstring As String = "select *,'Protokoll'  as mangel,norm.norm as normtext," & vbCrLf
         sqlstring &= "(select COUNT(autoid) from T_Brandschutzbuch_EigenkontrolleMangel where eigen.AutoID = T_Brandschutzbuch_EigenkontrolleMangel.EigenkontrolleID) as protokollcnt," & vbCrLf
         sqlstring &= "(select COUNT(autoid) from T_Brandschutzbuch_EigenkontrolleMangel where eigen.AutoID = T_Brandschutzbuch_EigenkontrolleMangel.EigenkontrolleID and isnull(IsMangel,0) <> 0) as mangelcnt," & vbCrLf
@@ -254,7 +254,7 @@ Partial Public Class Dblayer
         End If
         sqlstring &= "order by Wirtschaftskoerper,Jahr,norm.norm,Obergruppenname,ogrp.Sortierung,eigen.sortierung" & vbCrLf
 
-        Return ds.RunQuery(sqlstring)
+        Return ds.RunQuery(sqlstring, sqlParameters)
     End Function
 
     Public Shared Function GetJahrEigenkontrolle(ByVal ds As TORTERIODataSource, ByVal LiegID As String) As DataTable

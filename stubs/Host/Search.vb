@@ -133,8 +133,9 @@ Namespace TORTERIO.Search
         Public MustOverride Function Search(parameter As List(Of ISearchParameter)) As ISearchResultList
 
         ''' <summary>
-        ''' Builds "cond and cond …" from the parameters that have a value; each value becomes a parameter made by
-        ''' createParameter. Placeholders $JAHR$, $VORJAHR$, $NACHJAHR$ become years.
+        ''' Builds "cond and cond …" (withAnd) or "cond or cond …" from the parameters that have a value; each value
+        ''' becomes a parameter made by createParameter. Placeholders $JAHR$, $VORJAHR$, $NACHJAHR$ become years.
+        ''' The caller puts the clause after its own WHERE/AND.
         ''' </summary>
         Protected Function GetSQLWhere(parameter As List(Of ISearchParameter), withAnd As Boolean, createParameter As Func(Of String, Object, DbParameter)) As Tuple(Of String, List(Of DbParameter))
             Dim parts As New List(Of String)
@@ -162,8 +163,8 @@ Namespace TORTERIO.Search
                 End Select
                 dbParameters.Add(createParameter(paramName, value))
             Next
-            Dim where As String = String.Join(" and ", parts)
-            If withAnd AndAlso where <> "" Then where = " and " & where
+            Dim where As String = String.Join(If(withAnd, " and ", " or "), parts)
+            If parts.Count > 1 Then where = "(" & where & ")"
             Return Tuple.Create(where, dbParameters)
         End Function
 

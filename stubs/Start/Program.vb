@@ -1,6 +1,7 @@
 ' The start: does the host program's part and no more. It reads its settings, creates the PostgreSQL database with
 ' the schemas when it is missing, registers the data source with the active project, signs the user in, lets the
-' plug-in manager load the plug-in assembly and create its plug-ins, and shows BRSMain in a main window.
+' plug-in manager load the plug-in assembly and create its plug-ins, shows BRSMain in a main window and offers the
+' global search (menu "Suche").
 Imports System.Configuration
 Imports System.IO
 Imports Npgsql
@@ -45,6 +46,14 @@ Namespace Start
                     view.BringToFront()
                 End If
             Next
+            ' The host's own menu (the plug-in may hide the menu it is given) with the global search over the search
+            ' providers the plug-ins registered.
+            Dim hostMenu As New MenuStrip
+            Dim search As New ToolStripMenuItem("Suche")
+            AddHandler search.Click, Sub() Call New SearchWindow().Show(main)
+            hostMenu.Items.Add(search)
+            main.Controls.Add(hostMenu)
+            main.MainMenuStrip = hostMenu
             Application.Run(main)
         End Sub
 
