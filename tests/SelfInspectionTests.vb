@@ -22,12 +22,45 @@ Public Class SelfInspectionTests
 
     ''' <summary>The self-inspections view as the logbook creates it for its "eigen" line, shown in a window.</summary>
     Private Shared Function ShowSelfInspections(jahr As String) As ucEigenkontrolle
-        Dim uc As New ucEigenkontrolle(XMLProject.ActiveProject.DefaultDataSource, 1, jahr, "100001", PlugInManager.Instance, "000") With {.Dock = DockStyle.Fill}
+        Dim uc As New ucEigenkontrolle(Ds(), 1, jahr, "100001", PlugInManager.Instance, "000") With {.Dock = DockStyle.Fill}
         Dim f As New Form With {.Size = New Size(1400, 800)}
         f.Controls.Add(uc)
         f.Show()
         Application.DoEvents()
         Return uc
+    End Function
+
+    Private Shared Function Ds() As TORTERIODataSource
+        Return XMLProject.ActiveProject.DefaultDataSource
+    End Function
+
+    ''' <summary>A click on a grid cell as the grid reports it: CellClick, CellMouseClick, CellContentClick.</summary>
+    Private Shared Sub ClickCell(dgv As DataGridView, column As String, row As Integer, Optional button As MouseButtons = MouseButtons.Left)
+        Dim col = dgv.Columns(column).Index
+        For Each raise In {"OnCellClick", "OnCellMouseClick", "OnCellContentClick"}
+            Dim args As Object = If(raise = "OnCellMouseClick", New DataGridViewCellMouseEventArgs(col, row, 1, 1, New MouseEventArgs(button, 1, 1, 1, 0)), New DataGridViewCellEventArgs(col, row))
+            GetType(DataGridView).GetMethod(raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {args})
+        Next
+    End Sub
+
+    ''' <summary>Runs action and returns the first modal window of type T it opens, closed (Cancel) after its Load.</summary>
+    Private Shared Function Opened(Of T As Form)(action As Action) As T
+        Dim found As T = Nothing
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                                   If found Is Nothing AndAlso f IsNot Nothing Then
+                                       found = f
+                                       f.DialogResult = DialogResult.Cancel
+                                   End If
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Return found
     End Function
 
     <Fact>
@@ -61,8 +94,8 @@ Public Class SelfInspectionTests
         Dim search As New Start.SearchWindow()
         search.Show()
         Dim find = Function(name As String, value As String) As List(Of String)
-                       For Each input In search.Inputs.Values
-                           input.Text = ""
+                       For Each box In search.Inputs.Values
+                           box.Text = ""
                        Next
                        search.Inputs.First(Function(e) e.Key.Name = name).Value.Text = value
                        search.RunSearch()
@@ -76,6 +109,65 @@ Public Class SelfInspectionTests
         Db.Exec("update t_brandschutzbuch_eigenkontrolle set jahr = @p0 where autoid = 2", (Now.Year + 1).ToString)
         Assert.Empty(find("Ueberfaellig", "Ja"))
         Assert.Equal({"Notausgänge"}, find("vonJahr", "$NACHJAHR$"))
+    End Sub
+
+    <Fact>
+    Public Sub ClosedByListsTheTickedMonthsOfASelfInspection()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolledatum (eigenkontrolleid, monat, chuid, chdat) values (2, 'Mai', 1, '2026-05-20 10:00'), (1, 'Juni', 1, now())")
+        Ui.ShowMain()
+        Dim uc = ShowSelfInspections("2026")
+
+        Dim f = Opened(Of FAbgeschlossenVon)(Sub() ClickCell(uc.dgEigenkontrolleEingabe, "colZuweisungen", 1))
+
+        Assert.Equal({"Mai"}, Ui.Column(f.dgAbgeschlossen, "monat"))
+        Assert.Equal("Administrator", f.dgAbgeschlossen.Rows(0).Cells("colBenutzer").Value)
+    End Sub
+
+    <Fact>
+    Public Sub HoursAreAddedListedAndDeleted()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Db.Exec("insert into t_fms_person (pnr, ident) values ('0000002', 'Huber Anna')")
+        Db.Exec("update t_brandschutz set bs_bswart = '0000002;'")
+        Ui.ShowMain()
+        Dim f As New FStundenaufwand(Ds(), 1, "2026", "100001", "000")
+        f.Show()
+
+        f.cbBeauftragter.SelectedValue = "0000002"
+        f.cbMonat.Text = "März"
+        f.nudAufwand.Value = 2.5D
+        f.btnAdd.PerformClick()
+
+        Assert.Equal({"Huber Anna"}, Ui.Column(f.dgStundenaufwand, "BeauftragterName"))
+        Assert.Equal(2.5D, CDec(Db.Value("select aufwand from t_brandschutzbuch_stundenaufwand where monat = 'März' and brandjahr = '2026' and objid = '000'")))
+        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(f.dgStundenaufwand, "colDelete", 0))
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_stundenaufwand"))
+    End Sub
+
+    <Fact>
+    Public Sub TemplatesAreNamedAndGetTheirItemsAndMonths()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, obergrpid, inhalt, zielsetzung) values ('Vorlage', '', 1, 'Brandschutztüren', 'Schließen')")
+        Ui.ShowMain()
+        Dim names As New FAddVorlageEigenkontrolle(Ds())
+        names.Show()
+        names.tbVorlage.Text = "Büro"
+        Ui.Answering({DialogResult.OK}, Sub() names.cmdAdd.PerformClick())
+        Assert.Equal({"Büro"}, Ui.Column(names.dgVorlagen, "vorlagenname"))
+
+        Dim zuw As New FEigenkontrolleVorlagenZuw(Ds(), 1)
+        zuw.Show()
+        Assert.Equal({"Brandschutztüren"}, Ui.Column(zuw.dgEigenkontrollen, "inhalt"))
+        zuw.dgEigenkontrollen.Rows(0).Cells("colCHK").Value = True
+        zuw.dgEigenkontrollen.Rows(0).Cells("colApr").Value = True
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() zuw.cmdSave.PerformClick())
+
+        Assert.Equal(True, Db.Value("select apr from t_brandschutzbuch_eigenkontrollenvorlagenzuw where vorlagenid = 1 and eigenkontrollenid = 3"))
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(names.dgVorlagen, "colDelete", 0))
+        Assert.Equal(1L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollenvorlagen"))
     End Sub
 
 End Class
