@@ -170,4 +170,25 @@ Public Class SelfInspectionTests
         Assert.Equal(1L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollenvorlagen"))
     End Sub
 
+    <Fact>
+    Public Sub ItemsAreAddedToTheLogbookAndAsTemplates()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Db.Exec("update t_security_policy set grouplevel = 500 where objectname = 'BrandschutzbuchEigenkontrolleMitPersonenzuweisung'")
+        Ui.ShowMain()
+        For Each kind In {FEigenkontrolledef.VorlageOrEigenkontrolle.Eigenkontrolle, FEigenkontrolledef.VorlageOrEigenkontrolle.Vorlage}
+            Dim f As New FEigenkontrollenBearbeiten(Ds(), "100001", 1, "2026", kind)
+            f.Show()
+            f.cbObergruppen.SelectedValue = 1
+            f.tbInhalt.Text = "Rauchmelder " & kind.ToString()
+            f.tbZiel.Text = "Funktion"
+            Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
+            Assert.Equal("", f.tbInhalt.Text)
+        Next
+
+        Assert.Equal("100001 2026 1", Db.Value("select rkv_id || ' ' || jahr || ' ' || brandbuchid from t_brandschutzbuch_eigenkontrolle where inhalt = 'Rauchmelder Eigenkontrolle'"))
+        Assert.Equal("Vorlage  0", Db.Value("select rkv_id || ' ' || jahr || ' ' || brandbuchid from t_brandschutzbuch_eigenkontrolle where inhalt = 'Rauchmelder Vorlage'"))
+        Assert.Equal("0000001", Db.Value("select pnr from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = 3 and rkvid = '100001' and jahr = '2026'"))
+    End Sub
+
 End Class
