@@ -191,4 +191,20 @@ Public Class SelfInspectionTests
         Assert.Equal("0000001", Db.Value("select pnr from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = 3 and rkvid = '100001' and jahr = '2026'"))
     End Sub
 
+    <Fact>
+    Public Sub AutomaticAssignmentGivesTheSectionsOnlyPersonToUnassignedItems()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Db.Exec("insert into t_fms_person (pnr, ident) values ('0000002', 'Huber Anna'), ('0000003', 'Maier Max')")
+        Db.Exec("insert into t_brandschutzbuch_brandabschnitt (rkvid, brandabschnitt, pnrs) values ('100001', 'BA 1', '0000002;')")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (rkvid, jahr, eigenkontrolleid, pnr) values ('100001', '2026', 2, '0000003')")
+        Ui.ShowMain()
+        Dim uc = ShowSelfInspections("2026")
+
+        Ui.Answering({DialogResult.Yes}, Sub() uc.cmdAutomZuweisung.PerformClick())
+
+        Assert.Equal({"Huber Anna;", "Maier Max;"}, Ui.Column(uc.dgEigenkontrolleEingabe, "idents"))
+        Assert.Equal({"BA 1", ""}, Ui.Column(uc.dgEigenkontrolleEingabe, "BrandAbschnitt"))
+    End Sub
+
 End Class
