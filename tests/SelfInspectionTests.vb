@@ -43,15 +43,18 @@ Public Class SelfInspectionTests
         Next
     End Sub
 
-    ''' <summary>Runs action and returns the first modal window of type T it opens, closed (Cancel) after its Load.</summary>
-    Private Shared Function Opened(Of T As Form)(action As Action) As T
+    ''' <summary>
+    ''' Runs action and returns the first modal window of type T it opens, after handle did its part in it (handle
+    ''' must close it); without handle the window is closed (Cancel) after its Load.
+    ''' </summary>
+    Private Shared Function Opened(Of T As Form)(action As Action, Optional handle As Action(Of T) = Nothing) As T
         Dim found As T = Nothing
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
                                    If found Is Nothing AndAlso f IsNot Nothing Then
                                        found = f
-                                       f.DialogResult = DialogResult.Cancel
+                                       If handle Is Nothing Then f.DialogResult = DialogResult.Cancel Else handle(f)
                                    End If
                                End Sub
         timer.Start()
@@ -205,6 +208,33 @@ Public Class SelfInspectionTests
 
         Assert.Equal({"Huber Anna;", "Maier Max;"}, Ui.Column(uc.dgEigenkontrolleEingabe, "idents"))
         Assert.Equal({"BA 1", ""}, Ui.Column(uc.dgEigenkontrolleEingabe, "BrandAbschnitt"))
+    End Sub
+
+    <Fact>
+    Public Sub PersonsAreAssignedThroughThePicker()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Db.Exec("insert into t_fms_person (pnr, ident) values ('0000002', 'Huber Anna'), ('0000003', 'Maier Max')")
+        Db.Exec("insert into t_brandschutzbuch_brandabschnitt (rkvid, brandabschnitt, pnrs) values ('100001', 'BA 1', '0000002;'), ('100001', 'BA 2', '0000003;')")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (rkvid, jahr, eigenkontrolleid, pnr) values ('100001', '2026', 1, '0000003')")
+        Ui.ShowMain()
+        Dim uc = ShowSelfInspections("2026")
+        Dim pick = Sub(rows As Integer())
+                       Opened(Of FAuswahl)(Sub() ClickCell(uc.dgEigenkontrolleEingabe, "colPNR", 0),
+                                           Sub(f)
+                                               Dim grid = f.Controls.OfType(Of DataGridView).First()
+                                               For Each r In rows
+                                                   ClickCell(grid, "colAuswahl", r)
+                                               Next
+                                               f.Controls.OfType(Of Control).SelectMany(Function(c) c.Controls.OfType(Of Button)).First(Function(b) b.Text = "OK").PerformClick()
+                                           End Sub)
+                   End Sub
+
+        pick({0})
+        Assert.Equal("Huber Anna;", Ui.Column(uc.dgEigenkontrolleEingabe, "idents")(0))
+        Assert.Equal("0000002", Db.Value("select string_agg(pnr, ',') from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = 1 and rkvid = '100001'"))
+        pick({})
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolleperson"))
     End Sub
 
 End Class

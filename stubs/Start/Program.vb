@@ -1,7 +1,7 @@
 ' The start: does the host program's part and no more. It reads its settings, creates the PostgreSQL database with
 ' the schemas when it is missing, registers the data source with the active project, signs the user in, lets the
 ' plug-in manager load the plug-in assembly and create its plug-ins, shows BRSMain in a main window and offers the
-' global search (menu "Suche").
+' global search (menu "Suche"), and hands a deep link given on its command line to the session.
 Imports System.Configuration
 Imports System.IO
 Imports Npgsql
@@ -16,7 +16,7 @@ Namespace Start
         Public ReadOnly SchemaFiles As String() = {"host.sql", "schema.sql", "compat.sql"}
 
         <STAThread>
-        Public Sub Main()
+        Public Sub Main(args As String())
             Application.EnableVisualStyles()
             Dim settings = ConfigurationManager.AppSettings
             Dim baseDir As String = AppDomain.CurrentDomain.BaseDirectory
@@ -54,6 +54,13 @@ Namespace Start
             hostMenu.Items.Add(search)
             main.Controls.Add(hostMenu)
             main.MainMenuStrip = hostMenu
+            ' A deep link on the command line (key=value, e.g. Brand_ShowEigenkontrolle=100001-000;5;2026) becomes a
+            ' session value once the window is shown, as when the host follows a link into a plug-in.
+            AddHandler main.Shown, Sub()
+                                       For Each arg As String In args.Where(Function(a) a.Contains("="))
+                                           TORTERIO.SessionService.Set("Start", arg.Substring(0, arg.IndexOf("="c)), arg.Substring(arg.IndexOf("="c) + 1))
+                                       Next
+                                   End Sub
             Application.Run(main)
         End Sub
 
