@@ -237,4 +237,20 @@ Public Class SelfInspectionTests
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolleperson"))
     End Sub
 
+    <Fact>
+    Public Sub DefinitionsShowTheMonthsAndKeepItemsWithDoneMonths()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        AddDueMonth(1, "März")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolledatum (eigenkontrolleid, monat, chuid, chdat) values (1, 'März', 1, now())")
+        Ui.ShowMain()
+        Dim f As New FEigenkontrolledef(Ds(), 1, "2026", "100001")
+        f.Show()
+
+        Assert.Equal({"Feuerlöscher", "Notausgänge"}, Ui.Column(f.dgEigenkontrolle, "inhalt"))
+        Assert.Equal({"1", "0"}, Ui.Column(f.dgEigenkontrolle, "terMar"))
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(f.dgEigenkontrolle, "colDelete", 0))
+        Assert.Equal(2L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolle"))
+    End Sub
+
 End Class
