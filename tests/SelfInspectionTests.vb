@@ -20,10 +20,10 @@ Public Class SelfInspectionTests
         Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('BrandschutzBuch', 'Brandschutzbuch', @p0, @p1, '100001')", "Eigenkontrolle-" & monat, eigenkontrolleId)
     End Sub
 
-    ''' <summary>The self-inspections view as the logbook creates it for its "eigen" line, shown in a window.</summary>
+    ''' <summary>The self-inspections view as the logbook creates it for its "eigen" line, in a window wide enough for all months.</summary>
     Private Shared Function ShowSelfInspections(jahr As String) As ucEigenkontrolle
         Dim uc As New ucEigenkontrolle(Ds(), 1, jahr, "100001", PlugInManager.Instance, "000") With {.Dock = DockStyle.Fill}
-        Dim f As New Form With {.Size = New Size(1400, 800)}
+        Dim f As New Form With {.Size = New Size(3000, 800)}
         f.Controls.Add(uc)
         f.Show()
         Application.DoEvents()
@@ -65,6 +65,12 @@ Public Class SelfInspectionTests
         End Try
         Return found
     End Function
+
+    ''' <summary>Speichern as the user clicks it: leaving the grid commits the row being edited.</summary>
+    Private Shared Sub Save(uc As ucEigenkontrolle)
+        uc.BindingContext(uc.dgEigenkontrolleEingabe.DataSource).EndCurrentEdit()
+        uc.cmdSave.PerformClick()
+    End Sub
 
     <Fact>
     Public Sub GridShowsDueAndDoneMonths()
@@ -251,6 +257,53 @@ Public Class SelfInspectionTests
         Assert.Equal({"1", "0"}, Ui.Column(f.dgEigenkontrolle, "terMar"))
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(f.dgEigenkontrolle, "colDelete", 0))
         Assert.Equal(2L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolle"))
+    End Sub
+
+    Private Shared ReadOnly MonthColumns As String() = {"colJan", "colFeb", "colMar", "colApr", "colMai", "colJun", "colJul", "colAug", "colSep", "colOkt", "colNov", "colDez"}
+    Private Shared ReadOnly Months As String() = {"Jänner", "Februar", "März", "April", "Mai", "Juni", "Juli", "August", "September", "Oktober", "November", "Dezember"}
+
+    <Fact>
+    Public Sub TickingAMonthWithoutDateCreatesTheDateAndSavingRecordsTheMonth()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Ui.ShowMain()
+        Dim uc = ShowSelfInspections("2026")
+
+        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(uc.dgEigenkontrolleEingabe, "colMar", 0, MouseButtons.Right))
+        Assert.Equal(New DateTime(2026, 3, 1), Db.Value("select erinnerungsdt from t_fm_termine where bereich = 'BrandschutzBuch' and terkategorie = 'Eigenkontrolle-März' and zuid = 1 and zuidtext = '100001'"))
+        Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'Eigenkontrolle-März' and eventsenderid = '1' and statusnum <= 30"))
+        Assert.Equal("Brandschutzbuch", Ui.Column(uc.dgEigenkontrolleEingabe, "BerMar")(0))
+        Save(uc)
+        Assert.Equal("true März Administrator", Db.Value("select e.mar || ' ' || d.monat || ' ' || u.name from t_brandschutzbuch_eigenkontrolle e join t_brandschutzbuch_eigenkontrolledatum d on d.eigenkontrolleid = e.autoid join ixuser u on u.id = d.chuid where e.autoid = 1"))
+
+        ClickCell(uc.dgEigenkontrolleEingabe, "colMar", 0, MouseButtons.Right)
+        Save(uc)
+        Assert.Equal(False, Db.Value("select mar from t_brandschutzbuch_eigenkontrolle where autoid = 1"))
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolledatum"))
+    End Sub
+
+    <Fact>
+    Public Sub MonthsOlderThanTwoMonthsAreLockedUnlessThePolicyAllowsThem()
+        For Each allowed In {False, True}
+            Db.Fresh()
+            If Not allowed Then Db.Exec("delete from t_security_policy where objectname = 'BrandschutzBuch2MonateZurueck'")
+            AddSelfInspections((Now.Year - 1).ToString)
+            Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, brandbuchid, jahr, obergrpid, inhalt) values ('100001', 1, @p0, 1, 'Brandmelder')", Now.Year.ToString)
+            AddDueMonth(1, "Jänner")
+            AddDueMonth(3, Months(Now.Month - 1))
+            Ui.ShowMain()
+            Dim lastYear = ShowSelfInspections((Now.Year - 1).ToString)
+            Dim thisYear = ShowSelfInspections(Now.Year.ToString)
+            Dim current = MonthColumns(Now.Month - 1)
+            lastYear.nupVon.Value = 1 ' the user shows January too; shown month cells are formatted (and locked)
+            lastYear.dgEigenkontrolleEingabe.Refresh()
+            Dim seen = Ui.Answering({DialogResult.OK}, Sub() ClickCell(lastYear.dgEigenkontrolleEingabe, "colJan", 0, MouseButtons.Right))
+            ClickCell(thisYear.dgEigenkontrolleEingabe, current, 0, MouseButtons.Right)
+
+            Assert.Equal(If(allowed, 0, 1), seen.Count)
+            Assert.Equal(allowed, True.Equals(lastYear.dgEigenkontrolleEingabe.Rows(0).Cells("colJan").Value))
+            Assert.True(CBool(thisYear.dgEigenkontrolleEingabe.Rows(0).Cells(current).Value))
+        Next
     End Sub
 
 End Class

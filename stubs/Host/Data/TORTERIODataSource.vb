@@ -166,6 +166,7 @@ Namespace TORTERIO.XMLStructure
         Friend Function PrepareCommand(sql As String, parameters As IEnumerable, Optional rewrite As Boolean = True) As NpgsqlCommand
             EnsureOpen()
             Dim cmd As New NpgsqlCommand(If(rewrite, TSqlRewrite.Rewrite(sql), sql), m_Conn)
+            If Environment.GetEnvironmentVariable("I4TRACE") IsNot Nothing Then IO.File.AppendAllText("/tmp/i4/trace.sql", cmd.CommandText & vbLf & String.Join(",", parameters.Cast(Of Object).Where(Function(x) x IsNot Nothing).Select(Function(x) DirectCast(x, IDataParameter).ParameterName & "=" & Convert.ToString(DirectCast(x, IDataParameter).Value))) & vbLf & "-----" & vbLf)
             If m_Root IsNot Nothing Then cmd.Transaction = m_Root
             If parameters IsNot Nothing Then
                 For Each p In parameters
