@@ -306,4 +306,39 @@ Public Class SelfInspectionTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub ProtocolEntriesGetRemindersAndWorkOrdersAndCanBeDeleted()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Ui.ShowMain()
+        Dim uc = ShowSelfInspections("2026")
+        Dim protocol = Opened(Of FMangel)(Sub() ClickCell(uc.dgEigenkontrolleEingabe, "colMangel", 1))
+        Assert.Equal("Protokollauflistung Brandschutzbuch 2026", protocol.Text)
+        Assert.Contains("Notausgänge", protocol.lbUeberschrift.Text)
+
+        Dim f As New FMangel(Ds(), "100001", 2, "2026", "Notausgänge", PlugInManager.Instance)
+        f.Show()
+        f.cbBemerkung.Text = "Tür verstellt"
+        f.cmdAdd.PerformClick()
+        f.dgMangel.Rows(0).Cells("colChk").Value = True
+        f.dgMangel.Rows(0).Cells("colErinnerungsDatum").Value = New Date(2027, 1, 10)
+        f.BindingContext(f.dgMangel.DataSource).EndCurrentEdit()
+        Ui.Answering({DialogResult.No}, Sub() f.cmdSave.PerformClick())
+
+        Assert.Equal("2 2026 Tür verstellt true 2027-01-10", Db.Value("select eigenkontrolleid || ' ' || jahr || ' ' || bemerkung || ' ' || ismangel || ' ' || erinnerungsdatum from t_brandschutzbuch_eigenkontrollemangel where autoid = 1"))
+        Assert.Equal("Mangel,ProtokollEintrag", Db.Value("select string_agg(terkategorie, ',' order by terkategorie) from t_fm_termine where zuid = 1 and zuidtext = '100001'"))
+        Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'ProtokollEintrag' and eventsenderid = '1' and statusnum <= 30"))
+
+        Ui.Answering({DialogResult.OK}, Sub() ClickCell(f.dgMangel, "colCreateAuftrag", 0))
+        Dim order = "select statusnum from t_pm_evroot p join atv_auftrag_zuw_typed z on z.auftragid = p.id where z.assign_type = 'Brandschutzeigenkontrollmangel' and z.assign_value_int = 1"
+        Assert.True(CInt(Db.Value(order)) <= 30)
+        f.dgMangel.Rows(0).Cells("colBehoben").Value = True
+        f.BindingContext(f.dgMangel.DataSource).EndCurrentEdit()
+        f.cmdSave.PerformClick()
+        Assert.True(CInt(Db.Value(order)) > 30)
+
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(f.dgMangel, "colDelete", 0))
+        Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollemangel"))
+    End Sub
+
 End Class
