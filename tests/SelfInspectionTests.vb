@@ -11,8 +11,8 @@ Public Class SelfInspectionTests
         Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, brandeintrag, sortierung) values ('100001', @p0, 1, '1', 'eigen', 'Eigenkontrollen', 1)", jahr)
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollenormen (norm) values ('TRVB O 120')")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolleobergruppen (obergruppenname, normrefid, sortierung) values ('Löschmittel', 1, 1)")
-        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, brandbuchid, jahr, obergrpid, inhalt, zielsetzung, sortierung) values " &
-                "('100001', 1, @p0, 1, 'Feuerlöscher', 'Griffbereit', 1), ('100001', 1, @p0, 1, 'Notausgänge', 'Frei', 2)", jahr)
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, brandbuchid, jahr, obergrpid, inhalt, zielsetzung, sortierung, kontrollejahr) values " &
+                "('100001', 1, @p0, 1, 'Feuerlöscher', 'Griffbereit', 1, 0), ('100001', 1, @p0, 1, 'Notausgänge', 'Frei', 2, 0)", jahr)
     End Sub
 
     ''' <summary>A due month of a self-inspection, as the date store keeps it.</summary>
@@ -339,6 +339,38 @@ Public Class SelfInspectionTests
 
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(f.dgMangel, "colDelete", 0))
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollemangel"))
+    End Sub
+
+    <Fact>
+    Public Sub DefinitionMonthsPresetsDeleteAndTemplateTakeOver()
+        Db.Fresh()
+        AddSelfInspections("2026")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, obergrpid, inhalt, zielsetzung, sortierung, kontrollejahr) values ('Vorlage', '', 1, 'Brandschutztüren', 'Schließen', 3, 0)")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagen (vorlagenname) values ('Büro')")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagenzuw (vorlagenid, eigenkontrollenid, jun, dez) values (1, 3, true, true)")
+        Ui.ShowMain()
+        Dim f As New FEigenkontrolledef(Ds(), 1, "2026", "100001")
+        f.Show()
+        Dim months = "select string_agg(terkategorie, ',' order by erinnerungsdt) from t_fm_termine where zuid = @p0 and zuidtext = '100001' and tername = 'BrandschutzBuch'"
+
+        f.QuartalswiseAuswahlToolStripMenuItem.PerformClick()
+        f.BindingContext(f.dgEigenkontrolle.DataSource).EndCurrentEdit()
+        f.cmdSave.PerformClick()
+        Assert.Equal("Eigenkontrolle-Jänner,Eigenkontrolle-April,Eigenkontrolle-Juli,Eigenkontrolle-Oktober", Db.Value(months, 2))
+        Assert.Equal(4, Db.Value("select kontrollejahr from t_brandschutzbuch_eigenkontrolle where autoid = 2"))
+        ClickCell(f.dgEigenkontrolle, "colTerminApr", 0)
+        f.cmdSave.PerformClick()
+        Assert.Equal("Eigenkontrolle-Jänner,Eigenkontrolle-Juli,Eigenkontrolle-Oktober", Db.Value(months, 1))
+
+        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(f.dgEigenkontrolle, "colDelete", 1))
+        Assert.Equal({"Feuerlöscher"}, Ui.Column(f.dgEigenkontrolle, "inhalt"))
+        Assert.Null(Db.Value(months, 2))
+
+        Dim take As New FVorlagen(Ds(), "100001", "2026", 1, 1)
+        take.Show()
+        Ui.Answering({DialogResult.Yes}, Sub() take.cmdUebernehmen.PerformClick())
+        Assert.Equal("100001 2026 1 2", Db.Value("select rkv_id || ' ' || jahr || ' ' || brandbuchid || ' ' || kontrollejahr from t_brandschutzbuch_eigenkontrolle where autoid = 4"))
+        Assert.Equal("Eigenkontrolle-Juni,Eigenkontrolle-Dezember", Db.Value(months, 4))
     End Sub
 
 End Class
