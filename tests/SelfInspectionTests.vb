@@ -373,4 +373,30 @@ Public Class SelfInspectionTests
         Assert.Equal("Eigenkontrolle-Juni,Eigenkontrolle-Dezember", Db.Value(months, 4))
     End Sub
 
+    <Fact>
+    Public Sub TemplateCreatesLogbooksWithSelfInspectionsForTickedProperties()
+        Db.Fresh()
+        Db.AddProperty("100001")
+        Db.Exec("insert into t_liegenschaft (liegid, wirtschaftskoerper) values ('100002', 'Nebenwerk')")
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, brandnr, brandtyp, brandeintrag, sortierung) values ('DRARALIO_DEF', '1', 'eigen', 'Eigenkontrollen', 100)")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrollenormen (norm) values ('TRVB O 120')")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolleobergruppen (obergruppenname, normrefid, sortierung) values ('Löschmittel', 1, 1)")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, obergrpid, inhalt, zielsetzung, sortierung, kontrollejahr) values ('Vorlage', '', 1, 'Brandschutztüren', 'Schließen', 3, 0)")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagen (vorlagenname) values ('Büro')")
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagenzuw (vorlagenid, eigenkontrollenid, mar) values (1, 1, true)")
+        Dim brs = Ui.ShowMain()
+        Dim listed = Opened(Of FEigenkontrollenCreateCopy)(Sub() brs.cmnEigenkontrollencreate.PerformClick())
+        Assert.Equal({"100001-001", "100002", "100001-000", "100002-000"}, Ui.Column(listed.dgZuweisung, "liegid"))
+
+        Dim f As New FEigenkontrollenCreateCopy(Ds())
+        f.Show()
+        f.dgZuweisung.Rows(1).Cells("colCHK").Value = True
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() f.cmdSave.PerformClick())
+
+        Assert.Equal("100002 " & Now.Year & " Eigenkontrollen", Db.Value("select string_agg(rkv_id || ' ' || jahr || ' ' || brandeintrag, ',') from t_brandschutzbuch where rkv_id <> 'DRARALIO_DEF'"))
+        Dim brandbuch = Db.Value("select brandbuch from t_brandschutzbuch where rkv_id = '100002'")
+        Assert.Equal("Brandschutztüren 1", Db.Value("select inhalt || ' ' || kontrollejahr from t_brandschutzbuch_eigenkontrolle where rkv_id = '100002' and jahr = @p0 and brandbuchid = @p1", Now.Year.ToString, brandbuch))
+        Assert.Equal(New DateTime(Now.Year, 3, 1), Db.Value("select erinnerungsdt from t_fm_termine where terkategorie = 'Eigenkontrolle-März' and zuidtext = '100002'"))
+    End Sub
+
 End Class
