@@ -399,4 +399,42 @@ Public Class SelfInspectionTests
         Assert.Equal(New DateTime(Now.Year, 3, 1), Db.Value("select erinnerungsdt from t_fm_termine where terkategorie = 'Eigenkontrolle-März' and zuidtext = '100002'"))
     End Sub
 
+    ''' <summary>Runs action and returns the texts of the message boxes it shows (each answered OK).</summary>
+    Private Shared Function Messages(action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim field = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm").GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso x.DialogResult = DialogResult.None).ToList()
+                                       texts.Add(If(field.DeclaringType.IsInstanceOfType(f), CStr(field.GetValue(f)), f.Text))
+                                       f.DialogResult = DialogResult.OK
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Dispose()
+        End Try
+        Return texts
+    End Function
+
+    <Fact>
+    Public Sub SessionKeyOpensTheLogbookAtTheSelfInspection()
+        Db.Fresh()
+        AddSelfInspections(Now.Year.ToString)
+        ' One main list listens to the session, as in a fresh process (the earlier tests' lists stay subscribed).
+        GetType(SessionService).GetField("SessionValueChangedEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
+        Dim brs = Ui.ShowMain()
+
+        Dim shown = Messages(Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;2;" & Now.Year))
+
+        Dim book = brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
+        Dim uc = book.m_ucEigenkontrolle
+        Assert.Equal({"Notausgänge"}, Ui.Column(uc.dgEigenkontrolleEingabe, "inhalt"))
+        Assert.True(uc.dgEigenkontrolleEingabe.Rows(0).Selected)
+        Assert.DoesNotContain(shown, Function(t) t.Contains("Eigenkontrolle"))
+        Assert.Contains(Messages(Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;99;" & Now.Year)), Function(t) t.EndsWith("Eigenkontrolle konnte nicht gefunden werden!"))
+    End Sub
+
 End Class
