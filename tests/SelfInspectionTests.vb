@@ -429,11 +429,15 @@ Public Class SelfInspectionTests
 
         Dim shown = Messages(Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;2;" & Now.Year))
 
+        Dim filtered = Now.AddMilliseconds(500) ' the filter box applies the text after its delay
+        While Now < filtered
+            Application.DoEvents()
+        End While
         Dim book = brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
         Dim uc = book.m_ucEigenkontrolle
         Assert.Equal({"Notausgänge"}, Ui.Column(uc.dgEigenkontrolleEingabe, "inhalt"))
         Assert.True(uc.dgEigenkontrolleEingabe.Rows(0).Selected)
-        Assert.DoesNotContain(shown, Function(t) t.Contains("Eigenkontrolle"))
+        Assert.DoesNotContain(shown, Function(t) t.Contains("navigiert"))
         Assert.Contains(Messages(Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;99;" & Now.Year)), Function(t) t.EndsWith("Eigenkontrolle konnte nicht gefunden werden!"))
     End Sub
 

@@ -96,8 +96,8 @@ Namespace TORTERIO
                 Return m_Text.Text
             End Get
             Set(value As String)
+                ' Applied after the filter delay, as typed text is (a caller may still select a row of the unfiltered grid).
                 m_Text.Text = value
-                ApplyFilter()
             End Set
         End Property
 
