@@ -39,6 +39,18 @@ Namespace TORTERIO
                 Return CType(MyBase.Columns, GridColumns)
             End Get
         End Property
+
+        ''' <summary>A number in a check box column is drawn ticked when it is not 0, as in .NET (Mono draws it unticked).</summary>
+        Protected Overrides Sub OnCellPainting(e As DataGridViewCellPaintingEventArgs)
+            MyBase.OnCellPainting(e)
+            If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse Not TypeOf MyBase.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn OrElse
+               e.Value Is Nothing OrElse TypeOf e.Value Is Boolean OrElse Not IsNumeric(e.Value) Then Return
+            e.Paint(e.CellBounds, DataGridViewPaintParts.All And Not DataGridViewPaintParts.ContentForeground)
+            Dim state = If(CDec(e.Value) <> 0, VisualStyles.CheckBoxState.CheckedNormal, VisualStyles.CheckBoxState.UncheckedNormal)
+            Dim box As Size = CheckBoxRenderer.GetGlyphSize(e.Graphics, state)
+            CheckBoxRenderer.DrawCheckBox(e.Graphics, New Point(e.CellBounds.X + (e.CellBounds.Width - box.Width) \ 2, e.CellBounds.Y + (e.CellBounds.Height - box.Height) \ 2), state)
+            e.Handled = True
+        End Sub
     End Class
 
     Public Class TORTERIO_ListView
