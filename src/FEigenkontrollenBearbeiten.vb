@@ -28,6 +28,7 @@ Public Class FEigenkontrollenBearbeiten
         m_BrandID = BrandID
         m_jahr = Jahr
         m_VorOrEigen = VorlageOrEigen
+        m_uid = DRARALIOSecurityProvider.CurrentUser.ID
         m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung = TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.GetInheritedSecPolicy("BrandschutzbuchEigenkontrolleMitPersonenzuweisung")
 
     End Sub

@@ -195,7 +195,7 @@ Public Class SelfInspectionTests
             Assert.Equal("", f.tbInhalt.Text)
         Next
 
-        Assert.Equal("100001 2026 1", Db.Value("select rkv_id || ' ' || jahr || ' ' || brandbuchid from t_brandschutzbuch_eigenkontrolle where inhalt = 'Rauchmelder Eigenkontrolle'"))
+        Assert.Equal("100001 2026 1 1", Db.Value("select rkv_id || ' ' || jahr || ' ' || brandbuchid || ' ' || cruid from t_brandschutzbuch_eigenkontrolle where inhalt = 'Rauchmelder Eigenkontrolle'"))
         Assert.Equal("Vorlage  0", Db.Value("select rkv_id || ' ' || jahr || ' ' || brandbuchid from t_brandschutzbuch_eigenkontrolle where inhalt = 'Rauchmelder Vorlage'"))
         Assert.Equal("0000001", Db.Value("select pnr from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = 3 and rkvid = '100001' and jahr = '2026'"))
     End Sub
