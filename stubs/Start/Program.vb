@@ -1,6 +1,7 @@
 ' The start: does the host program's part and no more. It reads its settings, creates the PostgreSQL database with
 ' the schemas when it is missing, registers the data source with the active project, signs the user in, lets the
-' plug-in manager load the plug-in assembly and create its plug-ins, and shows BRSMain in a main window.
+' plug-in manager load the plug-in assembly and create its plug-ins, shows BRSMain in a main window and offers the
+' global search (menu "Suche"), and hands a deep link given on its command line to the session.
 Imports System.Configuration
 Imports System.IO
 Imports Npgsql
@@ -15,7 +16,7 @@ Namespace Start
         Public ReadOnly SchemaFiles As String() = {"host.sql", "schema.sql", "compat.sql"}
 
         <STAThread>
-        Public Sub Main()
+        Public Sub Main(args As String())
             Application.EnableVisualStyles()
             ' The host runs in its users' German locale (de-AT where the machine names none): the plug-in writes dates
             ' into its SQL in that culture and reads them back with styles 103/104 (FUebersichtBrandschutzEintraege).
@@ -54,6 +55,21 @@ Namespace Start
                     view.BringToFront()
                 End If
             Next
+            ' The host's own menu (the plug-in may hide the menu it is given) with the global search over the search
+            ' providers the plug-ins registered.
+            Dim hostMenu As New MenuStrip
+            Dim search As New ToolStripMenuItem("Suche")
+            AddHandler search.Click, Sub() Call New SearchWindow().Show(main)
+            hostMenu.Items.Add(search)
+            main.Controls.Add(hostMenu)
+            main.MainMenuStrip = hostMenu
+            ' A deep link on the command line (key=value, e.g. Brand_ShowEigenkontrolle=100001-000;5;2026) becomes a
+            ' session value once the window is shown, as when the host follows a link into a plug-in.
+            AddHandler main.Shown, Sub()
+                                       For Each arg As String In args.Where(Function(a) a.Contains("="))
+                                           TORTERIO.SessionService.Set("Start", arg.Substring(0, arg.IndexOf("="c)), arg.Substring(arg.IndexOf("="c) + 1))
+                                       Next
+                                   End Sub
             Application.Run(main)
         End Sub
 
