@@ -1,6 +1,8 @@
 ' Stand-in for the host's report window (TORTERIO.BLL.DRARALIO.FReports) and Microsoft's ReportParameter. The report
 ' renderer is not rebuilt: the window shows the chosen group and report, its SQL and report parameters, and a grid per
 ' dataset of the report's definition file (stubs/reports), after the plug-in's UpdateReportDataSet hooks have run.
+Imports System.Text.RegularExpressions
+
 Namespace Microsoft.Reporting.WinForms
 
     Public Class ReportParameter
@@ -75,6 +77,10 @@ Namespace TORTERIO.BLL.DRARALIO
     ''' parameters and one grid per dataset. A report is a definition file ReportsPath\Group\Name.sql holding one SELECT
     ''' per dataset, each after a line "-- dataset: Name"; its @ parameters come from SQLParameters (@ids: the ids joined
     ''' by ","). Each dataset is handed to UpdateReportDataSetEvent, and what a handler sets as UpdatedData is shown.
+    ''' The callers hand a parameter over in one of three forms: a value (@jahr = 2024), a list written as SQL writes it
+    ''' ('5','9': the ticked ids) or a condition (@filter = "jan=1 or feb=1"). In a definition "in (@p)" takes the
+    ''' entries of the list, one bound value each; "{@p}" takes the caller's condition as SQL text; any other @p binds
+    ''' the value (a single quoted entry without its quotes).
     ''' </summary>
     Public Class FReports
         Inherits Form
@@ -180,6 +186,7 @@ Namespace TORTERIO.BLL.DRARALIO
             info.AppendLine("Gruppe: " & Group & "   Bericht: " & SelectedReport & "   Filter: " & Filter.ToString())
             info.AppendLine("SQL-Parameter: " & String.Join(", ", SQLParameters.Select(Function(p) p.Key & "=" & Convert.ToString(p.Value))))
             info.AppendLine("Berichtsparameter: " & String.Join(", ", ReportParameters.Select(Function(p) p.Name & "=" & String.Join("|", p.Values))))
+            If Not String.IsNullOrEmpty(ZusatzinfoForEmail) Then info.AppendLine("Zusatzinfo für E-Mail: " & ZusatzinfoForEmail)
             If IO.File.Exists(file) Then
                 For Each part As String In IO.File.ReadAllText(file).Split(New String() {"-- dataset:"}, StringSplitOptions.None).Skip(1)
                     Dim nl As Integer = part.IndexOf(ControlChars.Lf)
@@ -199,34 +206,69 @@ Namespace TORTERIO.BLL.DRARALIO
         End Sub
 
         Private Function Query(sql As String) As DataTable
+            Dim values As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+            values("@ids") = If(TypeOf Ids Is IEnumerable AndAlso Not TypeOf Ids Is String, String.Join(",", CType(Ids, IEnumerable).Cast(Of Object)), Convert.ToString(Ids))
+            For Each p In SQLParameters
+                values(If(p.Key.StartsWith("@"), p.Key, "@" & p.Key)) = p.Value
+            Next
+            Dim bound As New List(Of KeyValuePair(Of String, Object))
+            sql = Regex.Replace(sql, "\{(@\w+)\}", Function(m) If(values.ContainsKey(m.Groups(1).Value), Convert.ToString(values(m.Groups(1).Value)), m.Value))
+            sql = Regex.Replace(sql, "\bin\s*\(\s*(@\w+)\s*\)",
+                                Function(m)
+                                    If Not values.ContainsKey(m.Groups(1).Value) Then Return m.Value
+                                    Dim list As List(Of String) = Entries(values(m.Groups(1).Value))
+                                    If list.Count = 0 Then Return "in (null)"
+                                    Dim names = list.Select(Function(v, i) m.Groups(1).Value & "_" & i).ToList()
+                                    bound.AddRange(names.Select(Function(n, i) New KeyValuePair(Of String, Object)(n, list(i))))
+                                    Return "in (" & String.Join(", ", names) & ")"
+                                End Function, RegexOptions.IgnoreCase)
+            For Each p In values
+                If Regex.IsMatch(sql, Regex.Escape(p.Key) & "\b", RegexOptions.IgnoreCase) Then
+                    Dim quoted As Boolean = TypeOf p.Value Is String AndAlso CStr(p.Value).Trim().StartsWith("'")
+                    bound.Add(New KeyValuePair(Of String, Object)(p.Key, If(quoted, Entries(p.Value).FirstOrDefault(), p.Value)))
+                End If
+            Next
             Dim wasOpen As Boolean = Connection.State = ConnectionState.Open
             If Not wasOpen Then Connection.Open()
             Try
                 Using cmd As System.Data.Common.DbCommand = Connection.CreateCommand()
                     cmd.CommandText = sql
-                    For Each p In SQLParameters
-                        If sql.IndexOf(p.Key, StringComparison.OrdinalIgnoreCase) >= 0 Then
-                            Dim param = cmd.CreateParameter()
-                            param.ParameterName = p.Key
-                            param.Value = If(p.Value, DBNull.Value)
-                            cmd.Parameters.Add(param)
-                        End If
-                    Next
-                    If sql.IndexOf("@ids", StringComparison.OrdinalIgnoreCase) >= 0 AndAlso Not SQLParameters.Any(Function(p) p.Key.Equals("@ids", StringComparison.OrdinalIgnoreCase)) Then
+                    For Each p In bound
                         Dim param = cmd.CreateParameter()
-                        param.ParameterName = "@ids"
-                        param.Value = If(TypeOf Ids Is IEnumerable AndAlso Not TypeOf Ids Is String, String.Join(",", CType(Ids, IEnumerable).Cast(Of Object)), Convert.ToString(Ids))
+                        param.ParameterName = p.Key
+                        param.Value = If(p.Value, DBNull.Value)
                         cmd.Parameters.Add(param)
-                    End If
+                    Next
+                    ' Filled as a data adapter fills (no keys, no read-only columns), so that the hooks can change the rows.
                     Dim dt As New DataTable
                     Using reader = cmd.ExecuteReader()
-                        dt.Load(reader)
+                        For i As Integer = 0 To reader.FieldCount - 1
+                            Dim name As String = reader.GetName(i)
+                            Dim n As Integer = 0
+                            While dt.Columns.Contains(If(n = 0, name, name & n))
+                                n += 1
+                            End While
+                            dt.Columns.Add(If(n = 0, name, name & n), reader.GetFieldType(i))
+                        Next
+                        Dim row(reader.FieldCount - 1) As Object
+                        While reader.Read()
+                            reader.GetValues(row)
+                            dt.Rows.Add(row)
+                        End While
                     End Using
+                    dt.AcceptChanges()
                     Return dt
                 End Using
             Finally
                 If Not wasOpen Then Connection.Close()
             End Try
+        End Function
+
+        ''' <summary>The entries of a list as the callers write it ('a','b'); a value without quotes is one entry, "" none.</summary>
+        Private Shared Function Entries(value As Object) As List(Of String)
+            Dim text As String = Convert.ToString(value).Trim()
+            If Not text.StartsWith("'") Then Return If(text = "", New List(Of String), New List(Of String) From {text})
+            Return Regex.Matches(text, "'((?:[^']|'')*)'").Cast(Of Match).Select(Function(m) m.Groups(1).Value.Replace("''", "'")).ToList()
         End Function
     End Class
 
