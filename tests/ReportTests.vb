@@ -64,4 +64,102 @@ Public Class ReportTests
         Assert.Equal({"Huber Anna;Maier Max", "Maier Max", "Maier Max"}, {rows(0)("bs_beauf"), rows(0)("bs_beauf_stv"), rows(0)("bs_bswart")})
         Assert.Equal("Huber Anna;Maier Max", rows(1)("bs_beauf"))
     End Sub
+    ''' <summary>A 900 x 600 PNG filed as a document (ixdoc, t_doc_bin, t_doc_ext) under a key, tagged as preview.</summary>
+    Private Shared Sub AddPhoto(id As Integer, category As Integer, wid As Integer, key As String)
+        Using bmp As New Bitmap(900, 600), ms As New IO.MemoryStream()
+            bmp.Save(ms, Imaging.ImageFormat.Png)
+            Db.Exec("insert into ixdoc (id, name, ext, rkvid) values (@p0, 'Foto', 'png', @p1)", id, key)
+            Db.Exec("insert into t_doc_bin (docid, data) values (@p0, @p1)", id, ms.ToArray())
+        End Using
+        Db.Exec("insert into t_doc_ext (docid, categoryid, wid, rkv_id, schlagwoerter) values (@p0, @p1, @p2, @p3, 'Vorschaubild')", id, category, wid, key)
+    End Sub
+
+    <Fact>
+    Public Sub BerichteHookRewritesTrainingsRoundSumsDrillsAndPhotos()
+        Dim brs = MainWithEntries()
+        Db.Exec("insert into t_brandschutz_schulung (pnr, schulungsname, schulungsdt) values ('0001', 'Grundkurs', '2024-02-01')")
+        Db.Exec("insert into t_brandschutzbuch_rundgang (rkv_id, jahr, rundgangwann) values ('100001', '2024', '2024-03-05')")
+        Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, art, klassifizierung, behoben) values (1, 'Elektro', 'A', false)")
+        Db.Exec("insert into t_brandschutzbuch_uebung (rkvid, jahr, abgeschlossen, raeumungsuebung, brandschutzuebung) values ('100001', '2024', '2024-05-02', true, false)")
+        AddPhoto(1, 1460, 16, "100001-000-1")
+        Tick(brs, 0)
+        brs.cmdReport.PerformClick()
+        Dim r = Report()
+        Dim run = Function(name As String) As DataTable
+                      r.SelectedReport = name
+                      r.RunReport()
+                      Return r.Results.Values.First()
+                  End Function
+
+        Dim schulung = run("Brandschutz Schulung")
+        Assert.Equal({"0001 Bsb Ja", "0002 Bsb Nein", "0002 Bsbstv. Nein", "0002 Bsw Nein"},
+                     schulung.Rows.Cast(Of DataRow).Select(Function(x) x("PNR") & " " & x("Organisation") & " " & x("geschult")).OrderBy(Function(x) x).ToArray())
+        Dim summe = run("Brandschutzbuch - Rundgang Mangel (Summe)").Rows(0)
+        Assert.Equal({"1", "A: 1" & vbNewLine, "Elektro: 1" & vbNewLine, "März"}, {summe("gesamtrundgaenge").ToString(), summe("summeklassifizierung"), summe("summeart"), summe("monatsanzeige")})
+        Dim uebung = run("Brandschutzbuch Räumungsübung").Rows(0)
+        Assert.Equal({"02.05.2024", "2024", "False", "True"}, {uebung("abgeschlossen"), uebung("jahr"), uebung("raeumungsuebung"), uebung("brandschutzuebung")})
+        Dim fotos = run("Brandschutzbuch - Offene Mängel mit Fotos").Rows(0)
+        Using img = Image.FromStream(New IO.MemoryStream(Convert.FromBase64String(fotos("docdata1").ToString())))
+            Assert.Equal(New Size(450, 300), img.Size)
+        End Using
+    End Sub
+    <Fact>
+    Public Sub PrintMenuOverviewsHandTheChosenYearMonthAndOfficer()
+        Dim brs = MainWithEntries()
+        Db.Exec("insert into t_brandschutzbuch_rundgang (rkv_id, jahr, rundgangwann, dauer, dauermin) values ('100001', '2023', '2023-03-05', 1, 30)")
+        brs.cmnuCmbJahr.SelectedItem = 2023
+        brs.cmnuMonatsAuswahl.SelectedIndex = 2
+        brs.cmnuCmbMitarbeiter.ComboBox.SelectedValue = "0002"
+
+        brs.cmnuBSBUebersicht.PerformClick()
+        Assert.Equal({"Gesamtübersicht Brandschutzbuch", "2023", "1:30 h"}, {Report().SelectedReport, Sql(Report(), "@jahr"), Par(Report(), "RundgangZeitInStunden")})
+        brs.cmnuPrintMonatsbericht.PerformClick()
+        Assert.Equal({"Gesamtübersicht Brandschutzbuch(Monat)", "mar", "3", "März", "1:30 h"}, {Report().SelectedReport, Sql(Report(), "@monat"), Sql(Report(), "@monnr"), Par(Report(), "Monat"), Par(Report(), "RundgangZeitInStunden")})
+        brs.cmnuPrintMitarbeiter.PerformClick()
+        Assert.Equal({"Gesamtübersicht Brandschutzbuch Mitarbeiter", "'100001'", "Maier Max"}, {Report().SelectedReport, Sql(Report(), "@Lids"), Par(Report(), "Mitarbeiter")})
+        brs.cmnuBSBRundgangMangelSumme.PerformClick()
+        Assert.Equal({"Alle Mängel (Summe)", "2023", "1"}, {Report().SelectedReport, Sql(Report(), "@jahr"), Report().Results("Rundgang").Rows(0)("allerundgaenge").ToString()})
+        brs.cmnuAlleRundgangmaengel.PerformClick()
+        Assert.Equal("Alle Mängel (Rundgang)", Report().SelectedReport)
+        Assert.Empty(Report().SQLParameters)
+    End Sub
+
+    <Fact>
+    Public Sub QuarterAndAnnualReportsOfTheTickedPropertiesGetAnAddressRowPerProperty()
+        Dim brs = MainWithEntries()
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, inhalt, apr, okt) values ('100001', @p0, 'Feuerlöscher', true, false), ('100001', @p0, 'Notausgang', false, true)", Now.Year.ToString())
+        Assert.Equal(1, Ui.Answering({DialogResult.OK}, Sub() brs.cmnQuartal4.PerformClick()).Count)
+        Tick(brs, 0, 2)
+
+        brs.cmnQuartal2.PerformClick()
+        Dim r = Report()
+        Assert.Equal({"Quartalsübersicht mehrere Liegenschaften", "2", "'100001','100002'", "apr=1 or mai=1 or jun=1", "False|True"},
+                     {r.SelectedReport, Sql(r, "@quartal"), Sql(r, "@selrkvids"), Sql(r, "@filter"), Par(r, "ShowMar") & "|" & Par(r, "ShowApr")})
+        Dim rows = r.Results("Eigenkontrollen").Rows
+        Assert.Equal({"Feuerlöscher", "Adresse"}, rows.Cast(Of DataRow).Select(Function(x) If(x("inhalt") Is DBNull.Value, x("unterscheidung"), x("inhalt"))).ToArray())
+        Assert.Equal("Hauptwerk (100001), Ringstraße 1, 1010 Wien", rows(1)("BSBAdresse"))
+
+        brs.JahresübersichtLiegenschaftsÜbergreifendToolStripMenuItem.PerformClick()
+        r = Report()
+        Assert.Equal({"Jahresübersicht mehrere Liegenschaften", "True", "Adresse"}, {r.SelectedReport, Par(r, "ShowDez"), r.Results("Eigenkontrollen").Rows(2)("unterscheidung")})
+    End Sub
+
+    <Fact>
+    Public Sub DefectListsHandTheTickedPropertiesAndTheYear()
+        Dim brs = MainWithEntries()
+        Db.Exec("insert into t_brandschutzbuch_rundgang (rkv_id, jahr) values ('100001', '2023'), ('100002', '2023')")
+        Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, beschreibung, es1, es2) values (1, 'Tür klemmt', true, false), (2, 'Schild fehlt', false, true)")
+        brs.cmnuCmbJahr.SelectedItem = 2023
+        Tick(brs, 0)
+        Dim shown As New List(Of String)
+        For Each item In {brs.cmnuBSBOffeneAufJahr, brs.cmnuBSBAlleMangelErinnerungen, brs.BrandschutzbuchAlleMängelMitErinnerungenAusgewähltesJahrToolStripMenuItem, brs.ES1, brs.ES2, brs.ES1undES2}
+            item.PerformClick()
+            Dim r = Report()
+            Assert.Equal("'100001'", Sql(r, "@selrkvids"))
+            shown.Add(r.SelectedReport.Replace("Brandschutzbuch - ", "") & ":" & String.Join(",", r.Results.Values.First().Rows.Cast(Of DataRow).Select(Function(x) x("beschreibung"))))
+        Next
+        Assert.Equal({"Offene Mängel Ausgewähltes Jahr:Tür klemmt", "Alle Mängel mit Erinnerungen Ausgewähltes Jahr:", "Offene Mängel - Alle Jahre - Listenform:Tür klemmt",
+                      "Offene Mängel - Alle Jahre - Listenform ES1:Tür klemmt", "Offene Mängel - Alle Jahre - Listenform ES2:", "Offene Mängel - Alle Jahre - Listenform ES1 + ES2:Tür klemmt"}, shown)
+        Assert.Equal("2023", Sql(Application.OpenForms.OfType(Of FReports)()(1), "@jahr"))
+    End Sub
 End Class
