@@ -162,4 +162,50 @@ Public Class ReportTests
                       "Offene Mängel - Alle Jahre - Listenform ES1:Tür klemmt", "Offene Mängel - Alle Jahre - Listenform ES2:", "Offene Mängel - Alle Jahre - Listenform ES1 + ES2:Tür klemmt"}, shown)
         Assert.Equal("2023", Sql(Application.OpenForms.OfType(Of FReports)()(1), "@jahr"))
     End Sub
+    ''' <summary>This year's logbook of 100001 with two self-inspections (April; October with a May date) opened from the main list.</summary>
+    Private Shared Function OpenLogbook(brs As BRSMain) As ucBrandschutzbuch
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, docanzahl, brandeintrag, sortierung) values ('100001', @p0, 1, '2', 'eigen', 0, 'Eigenkontrollen', 200)", ThisYear)
+        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, inhalt, apr, okt) values ('100001', @p0, 'Feuerlöscher', true, false), ('100001', @p0, 'Notausgang', false, true), ('100001', @p0, 'Rampe', false, false)", ThisYear)
+        Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('Brandschutzbuch', 'Brandschutzbuch', 'Eigenkontrolle-Mai', 2, '100001')")
+        Ui.Answering({}, Sub()
+                             Dim e As New DataGridViewCellEventArgs(brs.dgBrand.Columns(brs.colBrandschutzbuch.Name).Index, 0)
+                             brs.GetType().GetMethod("dgBrand_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(brs, {brs.dgBrand, e})
+                         End Sub)
+        Return brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
+    End Function
+
+    Private Shared ReadOnly ThisYear As String = Now.Year.ToString()
+
+    <Fact>
+    Public Sub LogbookReportsHandTheLogbookYearAndPeriodAndTheHookKeepsTheQuarter()
+        Dim brs = MainWithEntries()
+        Dim uc = OpenLogbook(brs)
+        uc.cmdPrint.PerformClick()
+
+        uc.cmnQuartal2.PerformClick()
+        Dim r = Report()
+        Assert.Equal({"Quartalsübersicht", "100001", ThisYear, "100001-000", "2", "1", ThisYear, "1=1", "True"},
+                     {r.SelectedReport, Sql(r, "@selrkvids"), Sql(r, "@jahr"), Sql(r, "@zuidtext"), Sql(r, "@quartal"), Sql(r, "@AbgeschlosseneMaengelQuartal"), Sql(r, "@AbgeschlosseneMaengelYear"), Sql(r, "@filter"), Par(r, "ShowMai")})
+        Assert.Equal({"Feuerlöscher False", "Notausgang True"}, r.Results("FM_Brandschutz_T_BrandschutzbuchEigen").Rows.Cast(Of DataRow).Select(Function(x) x("inhalt") & " " & x("maidef")))
+        uc.cmnQuartal1.PerformClick()
+        Assert.Equal({"4", (Now.Year - 1).ToString()}, {Sql(Report(), "@AbgeschlosseneMaengelQuartal"), Sql(Report(), "@AbgeschlosseneMaengelYear")})
+        uc.cmnuKeineMangel.PerformClick()
+        Assert.Equal({"100001", ThisYear}, {Sql(Report(), "@id"), Report().Results("Brandschutzbuch").Rows(0)("jahr")})
+        uc.cmnBrandschutzbuchStundenaufwand.PerformClick()
+        Assert.Equal({"100001", "000", "1"}, {Sql(Report(), "@StundenLiegID"), Sql(Report(), "@StundenObjID"), Sql(Report(), "@brandbuchid")})
+
+        Dim plans As New TreeNode("Themenberichte")
+        plans.Nodes.Add("BRANDSCHUTZPLAENE").Nodes.Add("100001 Erdgeschoss.pdf")
+        brs.PlugInManager.Information("nodes|FMS Baum") = New List(Of TreeNode) From {plans}
+        uc.cmnBrandschutzbuch.PerformClick()
+        Assert.Equal({"Brandschutzbuch", "8", "100001 Erdgeschoss"}, {Report().SelectedReport, Sql(Report(), "@CntFuerKat"), Report().Results("FM_Brandschutz_T_BranschutzbuchPlan").Rows(0)("dwgname")})
+
+        PropertyService.Set("RKVView.Costumer", "VELLENO")
+        Try
+            uc.cmdMaerz.PerformClick()
+        Finally
+            PropertyService.Set("RKVView.Costumer", "")
+        End Try
+        Assert.Equal({"Monatsübersicht FIX", "3", "mar=1", "März", "Hauptwerk"}, {Report().SelectedReport, Sql(Report(), "@Monat"), Sql(Report(), "@filter"), Par(Report(), "Monatname"), Par(Report(), "Wirtschaftseinheit")})
+    End Sub
 End Class
