@@ -164,8 +164,11 @@ Public Class ReportTests
     End Sub
     ''' <summary>This year's logbook of 100001 with two self-inspections (April; October with a May date) opened from the main list.</summary>
     Private Shared Function OpenLogbook(brs As BRSMain) As ucBrandschutzbuch
-        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, docanzahl, brandeintrag, sortierung) values ('100001', @p0, 1, '2', 'eigen', 0, 'Eigenkontrollen', 200)", ThisYear)
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, docanzahl, brandeintrag, sortierung) values ('100001', @p0, 1, '1', 'eigen', 0, 'Eigenkontrollen', 1), " &
+                "('100001', @p0, 1, '2', 'rundgang', 0, 'Rundgänge', 2), ('100001', @p0, 1, '3', 'uebung', 0, 'Übungen', 3), ('100001', @p0, 1, '4', 'freigabeschein', 0, 'Freigabescheine', 4), " &
+                "('100001', @p0, 1, '5', 'Veranstaltungsbuch', 0, 'Veranstaltungsbuch', 5)", ThisYear)
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, inhalt, apr, okt) values ('100001', @p0, 'Feuerlöscher', true, false), ('100001', @p0, 'Notausgang', false, true), ('100001', @p0, 'Rampe', false, false)", ThisYear)
+        Db.Exec("update t_brandschutzbuch_eigenkontrolle set " & String.Join(", ", "jan feb mar apr mai jun jul aug sep okt nov dez".Split(" "c).Select(Function(m) m & " = coalesce(" & m & ", false)")))
         Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('Brandschutzbuch', 'Brandschutzbuch', 'Eigenkontrolle-Mai', 2, '100001')")
         Ui.Answering({}, Sub()
                              Dim e As New DataGridViewCellEventArgs(brs.dgBrand.Columns(brs.colBrandschutzbuch.Name).Index, 0)
@@ -207,5 +210,101 @@ Public Class ReportTests
             PropertyService.Set("RKVView.Costumer", "")
         End Try
         Assert.Equal({"Monatsübersicht FIX", "3", "mar=1", "März", "Hauptwerk"}, {Report().SelectedReport, Sql(Report(), "@Monat"), Sql(Report(), "@filter"), Par(Report(), "Monatname"), Par(Report(), "Wirtschaftseinheit")})
+    End Sub
+    ''' <summary>The view of the logbook line of that type, opened as a click on the line opens it (an open view is closed first).</summary>
+    Private Shared Function View(Of T As Control)(uc As ucBrandschutzbuch, typ As String) As T
+        For Each open As Control In uc.SplitContainer1.Panel2.Controls.Cast(Of Control).ToList()
+            CType(open.Controls.Find("cmdClose", True).First(), Button).PerformClick()
+        Next
+        Dim row = uc.dgBrandbuch.Rows.Cast(Of DataGridViewRow).Single(Function(x) x.Cells("colBrandTyp").Value = typ).Index
+        uc.dgBrandbuch_CellContentClick(uc.dgBrandbuch, New DataGridViewCellEventArgs(uc.dgBrandbuch.Columns("colBrandEintrag").Index, row))
+        Return uc.SplitContainer1.Panel2.Controls.OfType(Of T)().Single()
+    End Function
+
+    ''' <summary>Runs trigger; the dialog of type T it opens gets act and is then closed, message boxes are answered OK.</summary>
+    Private Shared Sub InDialog(Of T As Form)(trigger As Action, act As Action(Of T))
+        Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso handled.Add(x)).ToList()
+                                       ' Posted, so that the timer answers the messages act opens while act waits for them.
+                                       f.BeginInvoke(Sub()
+                                                         If TypeOf f Is T Then act(CType(f, T))
+                                                         f.DialogResult = DialogResult.OK
+                                                     End Sub)
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            trigger()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SelfInspectionAndDrillPrintsHandTheLogbookYearAndMonths()
+        Dim uc = OpenLogbook(MainWithEntries())
+        Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('Brandschutzbuch', 'Brandschutzbuch', 'Eigenkontrolle-April', 1, '100001')")
+        Db.Exec("insert into t_brandschutzbuch_uebung (brandid, rkvid, jahr, abgeschlossen, beschreibung, raeumungsuebung, brandschutzuebung, unterweisung, raeumungsuebungoebb, inaktiv) values (1, '100001', @p0, now(), 'Probealarm', true, false, false, false, false)", ThisYear)
+        Dim eigen = View(Of ucEigenkontrolle)(uc, "eigen")
+        eigen.cmnuEigenkontrollen.PerformClick()
+        Assert.Equal({"Brandschutz Eigenkontrollen", "100001", ThisYear, "3"}, {Report().SelectedReport, Sql(Report(), "@rkv_id"), Sql(Report(), "@jahr"), Report().Results("Eigenkontrollen").Rows.Count.ToString()})
+        eigen.nupVon.Value = 4
+        eigen.nupBis.Value = 6
+        eigen.chkAusgabe.Checked = True
+        eigen.cmnuEigenkontrollen.PerformClick()
+        Assert.Equal({"Brandschutz Eigenkontrollen Anstehende Arbeit", "Feuerlöscher,Notausgang"}, {Report().SelectedReport, String.Join(",", Report().Results("Eigenkontrollen").Rows.Cast(Of DataRow).Select(Function(x) x("inhalt")))})
+        Assert.StartsWith(" and (terApr.Bereich = 'Brandschutzbuch' or terMai", Sql(Report(), "@filter"))
+        eigen.cmnuEigenKontrolleExcel.PerformClick()
+        Assert.Equal({"Eigenkontrollen Excel", "100001", PlugInManager.AppDataPath}, {Report().SelectedReport, Sql(Report(), "@rkv_id"), Sql(Report(), "@TempPfad")})
+
+        Dim uebung As ucUebung = Nothing
+        Ui.Answering({}, Sub() uebung = View(Of ucUebung)(uc, "uebung"))
+        uebung.cmdPrint.PerformClick()
+        Assert.Equal({"Brandschutzübungen", "1", "100001", "Probealarm"}, {Report().SelectedReport, Sql(Report(), "@brandid"), Sql(Report(), "@rkvid"), Report().Results("Uebungen").Rows(0)("beschreibung")})
+    End Sub
+
+    <Fact>
+    Public Sub RoundAndPermitPrintsGetTheTickedRoundsPhotosAndThePermitsQrCode()
+        Dim uc = OpenLogbook(MainWithEntries())
+        Db.Exec("insert into t_brandschutzbuch_rundgang (rkv_id, jahr, brandbuchid, rundgangwann, dauer, dauermin, crdat) values ('100001', @p0, 1, now(), 1, 15, now()), ('100001', @p0, 1, now(), 2, 0, now())", ThisYear)
+        Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, beschreibung, behoben) values (2, 'Tür klemmt', false)")
+        AddPhoto(1, 1460, 16, "100001-000-1")
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, inactive) values (4, 'Dach', false)")
+        Dim rundgang = View(Of ucRundgang)(uc, "rundgang")
+        Dim rounds As DataTable = rundgang.dgRundgang.DataSource
+        rounds.Select("autoid = 2")(0)("report") = 1
+        rundgang.cmdReport.PerformClick()
+        Dim r = Report()
+        Assert.Equal({"BRANDRUNDGANG", "'2'", "120"}, {r.Group, Sql(r, "@rundgangIDs"), Par(r, "RundgangZeitInStunden")})
+        r.SelectedReport = "Rundgangbericht"
+        r.RunReport()
+        Dim mangel = r.Results("Mangel").Rows(0)
+        Assert.Equal("Tür klemmt", mangel("beschreibung"))
+        Assert.Equal(450, Image.FromStream(New IO.MemoryStream(Convert.FromBase64String(mangel("docdata1").ToString()))).Width)
+
+        Dim permits = View(Of ucFreigabescheinUebersicht)(uc, "freigabeschein").dgFreigabescheine
+        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(permits, {New DataGridViewCellEventArgs(permits.Columns("colFreigabeschein").Index, 0)})
+        Dim permit = Report().Results("Freigabeschein").Rows(0)
+        Assert.Equal({"Freigabeschein", "1", "FR-1"}, {Report().SelectedReport, Sql(Report(), "@FreigabescheinID"), permit("FRNR")})
+        Using qr = New Bitmap(New IO.MemoryStream(CType(permit("FRNRQR"), Byte())))
+            Assert.Equal({Color.Black.ToArgb(), Color.White.ToArgb()}, (From x In Enumerable.Range(0, qr.Width) From y In Enumerable.Range(0, qr.Height) Select qr.GetPixel(x, y).ToArgb()).Distinct().OrderBy(Function(c) c).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SupervisorSignOffAndEventLogPrintThePropertyAndTheDay()
+        Dim uc = OpenLogbook(MainWithEntries())
+        Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid) values ('2026-02-03', @p0, '100001')", ThisYear)
+        Db.Exec("insert into t_brandschutzbuch_vb_personen (datumrefid, pnr, von, bis) values (1, '0001', '18:00', '23:00')")
+        InDialog(Of FVorgesetzter)(Sub() uc.cmdVorgesetzter.PerformClick(), Sub(f) f.cmdQuittieren.PerformClick())
+        Dim r = Report()
+        Assert.Equal({"Brandschutzbuch_Quartalsbestätigung", "'100001'", "'000'", "01.01." & ThisYear & " bis 31.03." & ThisYear, "Hauptwerk", "Quartal 1"},
+                     {r.SelectedReport, Sql(r, "@LiegID"), Sql(r, "@ObjektID"), Par(r, "QuartalZeitraum"), r.Results("Objekt").Rows(0)("wirtschaftskoerper"), r.Results("Quittierungen").Rows(0)("quartal")})
+        Dim log = View(Of ucVeranstaltungsbuch)(uc, "Veranstaltungsbuch").dgDaten
+        InDialog(Of FVBEingabe)(Sub() log.GetType().GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(log, {New DataGridViewCellEventArgs(log.Columns("colDatum").Index, 0)}),
+                                Sub(f) f.cmdPrint.PerformClick())
+        Assert.Equal({"Veranstaltungsbuch", "1", "03.02.2026", "Huber Anna"}, {Report().SelectedReport, Sql(Report(), "@DatumRefID"), Report().Results("Datum").Rows(0)("datum"), Report().Results("Personen").Rows(0)("name")})
     End Sub
 End Class
