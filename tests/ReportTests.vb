@@ -307,4 +307,38 @@ Public Class ReportTests
                                 Sub(f) f.cmdPrint.PerformClick())
         Assert.Equal({"Veranstaltungsbuch", "1", "03.02.2026", "Huber Anna"}, {Report().SelectedReport, Sql(Report(), "@DatumRefID"), Report().Results("Datum").Rows(0)("datum"), Report().Results("Personen").Rows(0)("name")})
     End Sub
+    <Fact>
+    Public Sub TablePrintsOfTheOverviewAndTheExternalInspectionsRenderTheirGrids()
+        Dim pages = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "reporttests_" & Guid.NewGuid().ToString("N"))).FullName
+        Dim appData = PlugInManager.AppDataPath
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        PlugInManager.AppDataPath = pages
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-AT")
+        Dim printed = Function() As Integer
+                          Dim files = IO.Directory.GetFiles(pages, "Tabelle_*.png")
+                          Array.ForEach(files, AddressOf IO.File.Delete)
+                          Return files.Length
+                      End Function
+        Try
+            Dim brs = MainWithEntries()
+            Dim restored As Boolean
+            InDialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(),
+                                                         Sub(f)
+                                                             f.cmdPrint.PerformClick()
+                                                             restored = f.dgDaten.Columns("colCHK").Visible AndAlso Not f.dgDaten.Columns("ColCHKAnzeige").Visible
+                                                         End Sub)
+            Assert.Equal({1, 1}, {printed(), If(restored, 1, 0)})
+
+            ' The external inspections' print button is hidden by the view (ucExterneBrandschutz.New); its handler prints the grid.
+            Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, docanzahl, brandeintrag, sortierung) values ('100001', @p0, 1, '6', 'externeInfo', 0, 'Externe Überprüfungen', 6)", ThisYear)
+            Dim extern = View(Of ucExterneBrandschutz)(OpenLogbook(brs), "externeInfo")
+            Ui.Answering({}, Sub() extern.GetType().GetMethod("cmdPrint_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(extern, {extern.cmdPrint, EventArgs.Empty}))
+            Assert.Equal(1, printed())
+            Assert.True(extern.dgExtern.Columns("colDokumente").Visible)
+        Finally
+            PlugInManager.AppDataPath = appData
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+            IO.Directory.Delete(pages, True)
+        End Try
+    End Sub
 End Class

@@ -25,10 +25,6 @@ Namespace Start
             End If
 
             Dim ds As TORTERIODataSource = Connect(settings("DataSource"), connectionString, CInt(settings("UserId")))
-            ' The host's properties (PropertyService) are the settings named RKVView.*, e.g. RKVView.Costumer.
-            For Each key As String In settings.AllKeys.Where(Function(k) k.StartsWith("RKVView.", StringComparison.OrdinalIgnoreCase))
-                TORTERIO.PropertyService.Set(key, settings(key))
-            Next
             PlugInManager.ReportsPath = Path.Combine(baseDir, settings("ReportsPath"))
             PlugInManager.AppDataPath = Path.Combine(baseDir, settings("AppDataPath"))
             Directory.CreateDirectory(PlugInManager.AppDataPath)
