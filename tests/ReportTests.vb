@@ -271,7 +271,7 @@ Public Class ReportTests
         Db.Exec("insert into t_brandschutzbuch_rundgang (rkv_id, jahr, brandbuchid, rundgangwann, dauer, dauermin, crdat) values ('100001', @p0, 1, now(), 1, 15, now()), ('100001', @p0, 1, now(), 2, 0, now())", ThisYear)
         Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, beschreibung, behoben) values (2, 'Tür klemmt', false)")
         AddPhoto(1, 1460, 16, "100001-000-1")
-        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, inactive) values (4, 'Dach', false)")
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, startdatumvon, inactive) values (4, 'Dach', '2026-05-04 07:30', false)")
         Dim rundgang = View(Of ucRundgang)(uc, "rundgang")
         Dim rounds As DataTable = rundgang.dgRundgang.DataSource
         rounds.Select("autoid = 2")(0)("report") = 1
@@ -287,7 +287,7 @@ Public Class ReportTests
         Dim permits = View(Of ucFreigabescheinUebersicht)(uc, "freigabeschein").dgFreigabescheine
         GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(permits, {New DataGridViewCellEventArgs(permits.Columns("colFreigabeschein").Index, 0)})
         Dim permit = Report().Results("Freigabeschein").Rows(0)
-        Assert.Equal({"Freigabeschein", "1", "FR-1"}, {Report().SelectedReport, Sql(Report(), "@FreigabescheinID"), permit("FRNR")})
+        Assert.Equal({"Freigabeschein", "1", "FR-1", "07:30:00"}, {Report().SelectedReport, Sql(Report(), "@FreigabescheinID"), permit("FRNR"), permit("startvon")})
         Using qr = New Bitmap(New IO.MemoryStream(CType(permit("FRNRQR"), Byte())))
             Assert.Equal({Color.Black.ToArgb(), Color.White.ToArgb()}, (From x In Enumerable.Range(0, qr.Width) From y In Enumerable.Range(0, qr.Height) Select qr.GetPixel(x, y).ToArgb()).Distinct().OrderBy(Function(c) c).ToArray())
         End Using

@@ -11,7 +11,7 @@
 '   3. stuff(X, 1, 0, '')  -> X
 '   4. (src) as t pivot (agg(c) for k in ([v1], ...)) as p  -> (select cols, agg(c) filter (where k = 'v1') as "v1", ... group by cols) as p
 '   5. select [distinct] top n ...  -> select ... limit n
-'   6. convert(type, x[, style])  -> cast(x as type) / to_char / to_date (styles 102, 103, 104)
+'   6. convert(type, x[, style])  -> cast(x as type) / to_char / to_date (styles 102, 103, 104; 108 time of day)
 '   7. col.value('(/a/b)[1]', 'nvarchar(max)')  -> (select v from xmltable('(/a/b)[1]' passing col columns v text path '.'))
 '   8. cross apply  -> cross join lateral
 '   9. delete T where  -> delete from T where
@@ -426,6 +426,7 @@ Namespace TORTERIO.XMLStructure
                 Case "102" : Return "YYYY.MM.DD"
                 Case "103" : Return "DD/MM/YYYY"
                 Case "104" : Return "DD.MM.YYYY"
+                Case "108" : Return "HH24:MI:SS"
                 Case Else : Return Nothing
             End Select
         End Function

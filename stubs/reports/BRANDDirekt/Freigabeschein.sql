@@ -3,8 +3,8 @@
 -- (FRNR) into the permit's row.
 -- dataset: Freigabeschein
 select f.autoid, f.freigabescheinreference, f.auftraggeber, f.arbeitsort, f.arbeitsbereich, f.taetigkeit,
-       convert(varchar(10), f.startdatum, 104) as startdatum, convert(varchar(5), f.startdatumvon, 108) as startvon, convert(varchar(5), f.startdatumbis, 108) as startbis,
-       convert(varchar(10), f.enddatum, 104) as enddatum, convert(varchar(5), f.enddatumvon, 108) as endevon, convert(varchar(5), f.enddatumbis, 108) as endebis,
+       convert(varchar(10), f.startdatum, 104) as startdatum, convert(varchar(8), f.startdatumvon, 108) as startvon, convert(varchar(8), f.startdatumbis, 108) as startbis,
+       convert(varchar(10), f.enddatum, 104) as enddatum, convert(varchar(8), f.enddatumvon, 108) as endevon, convert(varchar(8), f.enddatumbis, 108) as endebis,
        f.firmadurchfuehrenden, f.nameverantdurchfuehrenden, f.eigenfirmadurchfuehrenden, f.eigennameverantdurchfuehrenden,
        f.brandrisiko, f.brandsicherheitswachename, f.brandsicherheitswachezeit, f.brandschutzmassnahmen,
        convert(varchar(10), f.freigabegiltbisdatum, 104) as freigabegiltbis, f.melderbedienungsgruppen, f.freigabename,
@@ -18,7 +18,7 @@ join t_fm_lookup l on l.id = m.lookupid
 where m.freigabescheinid = @FreigabescheinID and isnull(m.inactive, 0) = 0
 order by l.sortierung, l.display_name
 -- dataset: Nachkontrollen
-select convert(varchar(16), n.datum, 120) as datum, n.pnr, p.ident, n.kommentar
+select convert(varchar(10), n.datum, 104) as datum, convert(varchar(8), n.datum, 108) as uhrzeit, n.pnr, p.ident, n.kommentar
 from t_brandschutzbuch_freigabeschein_nachkontrolle n
 left join t_fms_person p on p.pnr = n.pnr
 where n.freigabescheinid = @FreigabescheinID and isnull(n.inactive, 0) = 0

@@ -1,7 +1,7 @@
 -- The chosen inspection rounds (V5, print of ucRundgang: @rundgangIDs) and their defects; rkv_id-MangelID is the key
 -- the defect's photos are filed under (FRundgangMangel.vb), the hook of ucRundgang.vb puts them into DocData1-4.
 -- dataset: Rundgang
-select r.autoid, r.rkv_id, r.jahr, r.art, r.beschreibung, r.rundgangvonwem, convert(varchar(16), r.rundgangwann, 120) as rundgangwann,
+select r.autoid, r.rkv_id, r.jahr, r.art, r.beschreibung, r.rundgangvonwem, convert(varchar(10), r.rundgangwann, 104) as datum, convert(varchar(8), r.rundgangwann, 108) as uhrzeit,
        r.dauer, r.dauermin, r.kommentar
 from t_brandschutzbuch_rundgang r
 where r.autoid in (@rundgangIDs)
