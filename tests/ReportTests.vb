@@ -118,7 +118,7 @@ Public Class ReportTests
         brs.cmnuPrintMitarbeiter.PerformClick()
         Assert.Equal({"Gesamtübersicht Brandschutzbuch Mitarbeiter", "'100001'", "Maier Max"}, {Report().SelectedReport, Sql(Report(), "@Lids"), Par(Report(), "Mitarbeiter")})
         brs.cmnuBSBRundgangMangelSumme.PerformClick()
-        Assert.Equal({"Alle Mängel (Summe)", "2023", "1"}, {Report().SelectedReport, Sql(Report(), "@jahr"), Report().Results("Rundgang").Rows(0)("allerundgaenge").ToString()})
+        Assert.Equal({"Alle Mängel (Summe)", "2023", "1", "März"}, {Report().SelectedReport, Sql(Report(), "@jahr"), Report().Results("Rundgang").Rows(0)("allerundgaenge").ToString(), Report().Results("Rundgang").Rows(0)("monatsanzeige")})
         brs.cmnuAlleRundgangmaengel.PerformClick()
         Assert.Equal("Alle Mängel (Rundgang)", Report().SelectedReport)
         Assert.Empty(Report().SQLParameters)
@@ -162,8 +162,8 @@ Public Class ReportTests
                       "Offene Mängel - Alle Jahre - Listenform ES1:Tür klemmt", "Offene Mängel - Alle Jahre - Listenform ES2:", "Offene Mängel - Alle Jahre - Listenform ES1 + ES2:Tür klemmt"}, shown)
         Assert.Equal("2023", Sql(Application.OpenForms.OfType(Of FReports)()(1), "@jahr"))
     End Sub
-    ''' <summary>This year's logbook of 100001 with two self-inspections (April; October with a May date) opened from the main list.</summary>
-    Private Shared Function OpenLogbook(brs As BRSMain) As ucBrandschutzbuch
+    ''' <summary>This year's logbook of 100001 with self-inspections (April; October with a May date; none) opened from a row of the main list.</summary>
+    Private Shared Function OpenLogbook(brs As BRSMain, Optional row As Integer = 0) As ucBrandschutzbuch
         Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, docanzahl, brandeintrag, sortierung) values ('100001', @p0, 1, '1', 'eigen', 0, 'Eigenkontrollen', 1), " &
                 "('100001', @p0, 1, '2', 'rundgang', 0, 'Rundgänge', 2), ('100001', @p0, 1, '3', 'uebung', 0, 'Übungen', 3), ('100001', @p0, 1, '4', 'freigabeschein', 0, 'Freigabescheine', 4), " &
                 "('100001', @p0, 1, '5', 'Veranstaltungsbuch', 0, 'Veranstaltungsbuch', 5)", ThisYear)
@@ -171,7 +171,7 @@ Public Class ReportTests
         Db.Exec("update t_brandschutzbuch_eigenkontrolle set " & String.Join(", ", "jan feb mar apr mai jun jul aug sep okt nov dez".Split(" "c).Select(Function(m) m & " = coalesce(" & m & ", false)")))
         Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('Brandschutzbuch', 'Brandschutzbuch', 'Eigenkontrolle-Mai', 2, '100001')")
         Ui.Answering({}, Sub()
-                             Dim e As New DataGridViewCellEventArgs(brs.dgBrand.Columns(brs.colBrandschutzbuch.Name).Index, 0)
+                             Dim e As New DataGridViewCellEventArgs(brs.dgBrand.Columns(brs.colBrandschutzbuch.Name).Index, row)
                              brs.GetType().GetMethod("dgBrand_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(brs, {brs.dgBrand, e})
                          End Sub)
         Return brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
@@ -182,12 +182,12 @@ Public Class ReportTests
     <Fact>
     Public Sub LogbookReportsHandTheLogbookYearAndPeriodAndTheHookKeepsTheQuarter()
         Dim brs = MainWithEntries()
-        Dim uc = OpenLogbook(brs)
+        Dim uc = OpenLogbook(brs, 1)
         uc.cmdPrint.PerformClick()
 
         uc.cmnQuartal2.PerformClick()
         Dim r = Report()
-        Assert.Equal({"Quartalsübersicht", "100001", ThisYear, "100001-000", "2", "1", ThisYear, "1=1", "True"},
+        Assert.Equal({"Quartalsübersicht", "100001", ThisYear, "100001-001", "2", "1", ThisYear, "1=1", "True"},
                      {r.SelectedReport, Sql(r, "@selrkvids"), Sql(r, "@jahr"), Sql(r, "@zuidtext"), Sql(r, "@quartal"), Sql(r, "@AbgeschlosseneMaengelQuartal"), Sql(r, "@AbgeschlosseneMaengelYear"), Sql(r, "@filter"), Par(r, "ShowMai")})
         Assert.Equal({"Feuerlöscher False", "Notausgang True"}, r.Results("FM_Brandschutz_T_BrandschutzbuchEigen").Rows.Cast(Of DataRow).Select(Function(x) x("inhalt") & " " & x("maidef")))
         uc.cmnQuartal1.PerformClick()
@@ -195,7 +195,7 @@ Public Class ReportTests
         uc.cmnuKeineMangel.PerformClick()
         Assert.Equal({"100001", ThisYear}, {Sql(Report(), "@id"), Report().Results("Brandschutzbuch").Rows(0)("jahr")})
         uc.cmnBrandschutzbuchStundenaufwand.PerformClick()
-        Assert.Equal({"100001", "000", "1"}, {Sql(Report(), "@StundenLiegID"), Sql(Report(), "@StundenObjID"), Sql(Report(), "@brandbuchid")})
+        Assert.Equal({"100001", "001", "1"}, {Sql(Report(), "@StundenLiegID"), Sql(Report(), "@StundenObjID"), Sql(Report(), "@brandbuchid")})
 
         Dim plans As New TreeNode("Themenberichte")
         plans.Nodes.Add("BRANDSCHUTZPLAENE").Nodes.Add("100001 Erdgeschoss.pdf")
@@ -203,13 +203,18 @@ Public Class ReportTests
         uc.cmnBrandschutzbuch.PerformClick()
         Assert.Equal({"Brandschutzbuch", "8", "100001 Erdgeschoss"}, {Report().SelectedReport, Sql(Report(), "@CntFuerKat"), Report().Results("FM_Brandschutz_T_BranschutzbuchPlan").Rows(0)("dwgname")})
 
+        AddPhoto(1, 1450, 0, "0002")
+        Db.Exec("update t_doc_ext set schlagwoerter = 'Unterschrift;'")
         PropertyService.Set("RKVView.Costumer", "VELLENO")
         Try
             uc.cmdMaerz.PerformClick()
         Finally
             PropertyService.Set("RKVView.Costumer", "")
         End Try
-        Assert.Equal({"Monatsübersicht FIX", "3", "mar=1", "März", "Hauptwerk"}, {Report().SelectedReport, Sql(Report(), "@Monat"), Sql(Report(), "@filter"), Par(Report(), "Monatname"), Par(Report(), "Wirtschaftseinheit")})
+        Dim signature = Report().Results("DSUnterschrift").Rows(0)
+        Assert.Equal({"Monatsübersicht FIX", "3", "mar=1", "März", "Gebäude A", "Huber AnnaMaier Max", "509"},
+                     {Report().SelectedReport, Sql(Report(), "@Monat"), Sql(Report(), "@filter"), Par(Report(), "Monatname"), Par(Report(), "Objektbez"), Par(Report(), "BSB"), signature("pnr")})
+        Assert.Equal(900, Image.FromStream(New IO.MemoryStream(CType(signature("unterschrift"), Byte()))).Width)
     End Sub
     ''' <summary>The view of the logbook line of that type, opened as a click on the line opens it (an open view is closed first).</summary>
     Private Shared Function View(Of T As Control)(uc As ucBrandschutzbuch, typ As String) As T

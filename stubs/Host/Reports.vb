@@ -175,28 +175,42 @@ Namespace TORTERIO.BLL.DRARALIO
         Protected Overrides Sub OnShown(e As EventArgs)
             MyBase.OnShown(e)
             m_Reports.Enabled = SelectReportEnabled
+            If m_Tabs.TabPages.Count = 0 Then m_Info.Text = Info().ToString()
         End Sub
 
-        ''' <summary>Runs the chosen report: each dataset's SELECT, then the hooks, then the grids.</summary>
+        ''' <summary>Group, report, filter and the parameters handed over.</summary>
+        Private Function Info() As Text.StringBuilder
+            Dim text As New Text.StringBuilder
+            text.AppendLine("Gruppe: " & Group & "   Bericht: " & SelectedReport & "   Filter: " & Filter.ToString())
+            text.AppendLine("SQL-Parameter: " & String.Join(", ", SQLParameters.Select(Function(p) p.Key & "=" & Convert.ToString(p.Value))))
+            text.AppendLine("Berichtsparameter: " & String.Join(", ", ReportParameters.Select(Function(p) p.Name & "=" & String.Join("|", p.Values))))
+            If Not String.IsNullOrEmpty(ZusatzinfoForEmail) Then text.AppendLine("Zusatzinfo für E-Mail: " & ZusatzinfoForEmail)
+            Return text
+        End Function
+
+        ''' <summary>
+        ''' Runs the chosen report: each dataset's SELECT, then the hooks, then the grids. The hooks get the report's own
+        ''' name, which a line "-- report: Name" before the datasets gives when it differs from the file's (the name the
+        ''' callers choose it by).
+        ''' </summary>
         Public Sub RunReport()
             Results.Clear()
             m_Tabs.TabPages.Clear()
             Dim file As String = IO.Path.Combine(If(ReportsPath, ""), Group, SelectedReport & ".sql")
-            Dim info As New Text.StringBuilder
-            info.AppendLine("Gruppe: " & Group & "   Bericht: " & SelectedReport & "   Filter: " & Filter.ToString())
-            info.AppendLine("SQL-Parameter: " & String.Join(", ", SQLParameters.Select(Function(p) p.Key & "=" & Convert.ToString(p.Value))))
-            info.AppendLine("Berichtsparameter: " & String.Join(", ", ReportParameters.Select(Function(p) p.Name & "=" & String.Join("|", p.Values))))
-            If Not String.IsNullOrEmpty(ZusatzinfoForEmail) Then info.AppendLine("Zusatzinfo für E-Mail: " & ZusatzinfoForEmail)
+            Dim info As Text.StringBuilder = Me.Info()
             If IO.File.Exists(file) Then
-                For Each part As String In IO.File.ReadAllText(file).Split(New String() {"-- dataset:"}, StringSplitOptions.None).Skip(1)
+                Dim parts As String() = IO.File.ReadAllText(file).Split(New String() {"-- dataset:"}, StringSplitOptions.None)
+                Dim own As Match = Regex.Match(parts(0), "^--\s*report:\s*(.+?)\s*$", RegexOptions.Multiline)
+                Dim reportName As String = If(own.Success, own.Groups(1).Value, SelectedReport)
+                For Each part As String In parts.Skip(1)
                     Dim nl As Integer = part.IndexOf(ControlChars.Lf)
                     Dim name As String = part.Substring(0, nl).Trim()
                     Dim data As DataTable = Query(part.Substring(nl + 1))
-                    Dim args As New UpdateReportDataSetEventArgs(SelectedReport, name, data)
+                    Dim args As New UpdateReportDataSetEventArgs(reportName, name, data)
                     RaiseEvent UpdateReportDataSetEvent(Me, args)
                     Results(name) = If(args.UpdatedData, data)
                     Dim page As New TabPage(name)
-                    page.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .DataSource = Results(name), .ReadOnly = True})
+                    page.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .DataSource = Results(name), .ReadOnly = True, .AllowUserToAddRows = False})
                     m_Tabs.TabPages.Add(page)
                 Next
             Else

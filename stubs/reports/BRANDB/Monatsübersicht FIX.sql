@@ -1,5 +1,8 @@
 -- The logbook's month report in the layout "Monatsübersicht FIX" (B5, months): the self-inspections due in the month ({@filter}:
 -- its column, e.g. mar=1) with the day they were done, and the defects reported in the month (@Monat).
+-- Its own name is the one the hook of ucBrandschutzbuch.6.vb reads: it puts the officer's signature (ParameterFuerVELLENO)
+-- into DSUnterschrift.
+-- report: Monatsübersicht VELLENO
 -- dataset: Eigenkontrollen
 select k.autoid, k.rkv_id, k.jahr, g.obergruppenname, k.inhalt, k.zielsetzung, k.hinweis, k.zustaendig, k.anmerkung,
        k.jan, k.feb, k.mar, k.apr, k.mai, k.jun, k.jul, k.aug, k.sep, k.okt, k.nov, k.dez,
@@ -17,3 +20,5 @@ from t_brandschutzbuch_eigenkontrollemangel m
 join t_brandschutzbuch_eigenkontrolle k on k.autoid = m.eigenkontrolleid
 where k.rkv_id = @selrkvids and m.jahr = @jahr and month(m.meldedatum) = @Monat and isnull(m.ismangel, 0) <> 0
 order by m.meldedatum
+-- dataset: DSUnterschrift
+select convert(varbinary(max), null) as unterschrift, convert(nvarchar(20), null) as pnr

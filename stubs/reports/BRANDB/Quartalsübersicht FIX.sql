@@ -1,5 +1,8 @@
 -- The logbook's quarterly report in the layout "Quartalsübersicht FIX" (B5): the self-inspections of the year due in any month
 -- ({@filter}), the defects closed in the quarter before (@AbgeschlosseneMaengelQuartal/-Year) and the open defects of the year.
+-- Its own name is the one the hook of ucBrandschutzbuch.6.vb reads: it puts the officer's signature (ParameterFuerVELLENO)
+-- into DSUnterschrift.
+-- report: Quartalsübersicht VELLENO
 -- dataset: Eigenkontrollen
 select k.autoid, k.rkv_id, k.jahr, g.obergruppenname, k.inhalt, k.zielsetzung, k.hinweis, k.zustaendig, k.anmerkung,
        k.jan, k.feb, k.mar, k.apr, k.mai, k.jun, k.jul, k.aug, k.sep, k.okt, k.nov, k.dez
@@ -22,3 +25,5 @@ from t_brandschutzbuch_eigenkontrollemangel m
 join t_brandschutzbuch_eigenkontrolle k on k.autoid = m.eigenkontrolleid
 where k.rkv_id = @selrkvids and isnull(m.behoben, 0) = 0 and isnull(m.ismangel, 0) <> 0 and m.jahr = @jahr
 order by m.meldedatum
+-- dataset: DSUnterschrift
+select convert(varbinary(max), null) as unterschrift, convert(nvarchar(20), null) as pnr

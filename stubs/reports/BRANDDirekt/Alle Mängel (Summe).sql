@@ -1,4 +1,7 @@
--- Inspection rounds of the chosen year per month (M9): all rounds and those without open defects.
+-- Inspection rounds of the chosen year per month (M9): all rounds and those without open defects. Its own name is the one
+-- the hook BRSMain.6.vb reads: it adds the running total of rounds with open defects, the defects by classification and
+-- type, and the month's name.
+-- report: Brandschutzbuch - Rundgang Mangel (Summe)
 -- dataset: Rundgang
 select year(r.rundgangwann) as jahr, month(r.rundgangwann) as monat, count(*) as allerundgaenge,
        sum(case when exists (select 1 from t_brandschutzbuch_rundgangmangel m where m.refidrundgang = r.autoid and isnull(m.behoben, 0) = 0) then 0 else 1 end) as abgrundgaenge,
