@@ -210,7 +210,16 @@ Namespace TORTERIO.BLL.DRARALIO
                     RaiseEvent UpdateReportDataSetEvent(Me, args)
                     Results(name) = If(args.UpdatedData, data)
                     Dim page As New TabPage(name)
-                    page.Controls.Add(New DataGridView With {.Dock = DockStyle.Fill, .DataSource = Results(name), .ReadOnly = True, .AllowUserToAddRows = False})
+                    Dim grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False}
+                    ' Pictures (a QR code, a signature) show as images; Mono's grid leaves byte columns out.
+                    For Each c As DataColumn In Results(name).Columns
+                        If c.DataType Is GetType(Byte()) Then
+                            grid.Columns.Add(New DataGridViewImageColumn With {.Name = c.ColumnName, .DataPropertyName = c.ColumnName, .HeaderText = c.ColumnName, .ImageLayout = DataGridViewImageCellLayout.Zoom})
+                            grid.RowTemplate.Height = 120
+                        End If
+                    Next
+                    grid.DataSource = Results(name)
+                    page.Controls.Add(grid)
                     m_Tabs.TabPages.Add(page)
                 Next
             Else
