@@ -37,6 +37,7 @@ Public Class ReportTests
         Db.Exec("update t_objekt set brand_beauf = '0001;0002', brand_vertret = '0002' where liegid = '100001'")
         Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam) values ('0001', 'Huber Anna', 'Huber', 'Anna'), ('0002', 'Maier Max', 'Maier', 'Max')")
         Db.Exec("insert into t_brandschutz (liegid, objekt_id, bs_bswart) values ('100001', '000', '0002'), ('100001', '001', null), ('100002', '000', null)")
+        Db.Exec("update t_brandschutz set perserinnerung = '0002;' where auto_id = 1")
         Return Ui.ShowMain()
     End Function
 
@@ -63,6 +64,9 @@ Public Class ReportTests
         Dim rows = r.Results("FM_Brandschutz_T_Brandschutz").Rows
         Assert.Equal({"Huber Anna;Maier Max", "Maier Max", "Maier Max"}, {rows(0)("bs_beauf"), rows(0)("bs_beauf_stv"), rows(0)("bs_bswart")})
         Assert.Equal("Huber Anna;Maier Max", rows(1)("bs_beauf"))
+        r.SelectedReport = "Gesamtübersicht"
+        r.RunReport()
+        Assert.Equal({"Huber Anna;Maier Max", "Maier Max", "Maier Max"}, {r.Results("LROOE_QRR_Brandschutz").Rows(0)("bs_beauf_obj"), r.Results("LROOE_QRR_Brandschutz").Rows(0)("bs_ident_bswart"), r.Results("FM_Brandschutz_T_BrandschutzUebersicht_zweiterTeil").Rows(0)("perserinnerung")})
     End Sub
     ''' <summary>A 900 x 600 PNG filed as a document (ixdoc, t_doc_bin, t_doc_ext) under a key, tagged as preview.</summary>
     Private Shared Sub AddPhoto(id As Integer, category As Integer, wid As Integer, key As String)
