@@ -129,7 +129,8 @@ Namespace TORTERIO.BLL.Documents
 
         ''' <summary>
         ''' Files a local file as a document of a key: ixDoc (name, ext, rkvid), T_DOC_BIN (bytes), T_DOC_EXT (docid,
-        ''' categoryid, wid, rkv_id, bezeichnung (the description, else the name), laufzeitvon/bis). Returns the new document id.
+        ''' categoryid, wid, rkv_id, bezeichnung (the description, else the name), laufzeitvon/bis, the keyword Vorschaubild for a
+        ''' picture). Returns the new document id.
         ''' </summary>
         Friend Shared Function AddFile(ds As TORTERIODataSource, categoryId As Integer, wordId As Integer, key As String, fileName As String, documentName As String,
                                        description As String, von As Object, bis As Object) As Integer
@@ -151,6 +152,7 @@ Namespace TORTERIO.BLL.Documents
                 iu.AddDataParameter("bezeichnung", If(String.IsNullOrEmpty(description), name, description))
                 iu.AddDataParameter("laufzeitvon", von)
                 iu.AddDataParameter("laufzeitbis", bis)
+                iu.AddDataParameter("schlagwoerter", If({"png", "jpg", "jpeg", "bmp", "gif"}.Contains(ext.ToLowerInvariant()), CObj("Vorschaubild"), DBNull.Value))
                 iu.PerformInsert()
                 tx.Commit()
                 Return docId

@@ -11,7 +11,7 @@ Namespace TORTERIO.BLL
             Return PropertyService.Get(Of Boolean)("RKVView.Brandschutz.Objektabhaengig", False)
         End Function
 
-        ''' <summary>The ";"-list of the fire-safety officers of an object, or of all objects of the property when objId is "".</summary>
+        ''' <summary>The ";"-list of the fire-safety officers of an object, or of all objects of the property when objId is "" or "000" (the whole property).</summary>
         Public Shared Function GetBsb(ds As TORTERIODataSource, liegId As String, objId As String) As String
             Return Officers(ds, "brand_beauf", liegId, objId)
         End Function
@@ -23,7 +23,7 @@ Namespace TORTERIO.BLL
 
         Private Shared Function Officers(ds As TORTERIODataSource, column As String, liegId As String, objId As String) As String
             Dim dt As DataTable = ds.RunQuery("select distinct s.pnr from t_objekt o cross join lateral dbo.spsplitstring(o." & column & ", ';') s" &
-                                              " where o.liegid = @liegid and (@objid = '' or o.objid = @objid) order by s.pnr",
+                                              " where o.liegid = @liegid and (@objid in ('', '000') or o.objid = @objid) order by s.pnr",
                                               ds.GetNewParameter("@liegid", liegId), ds.GetNewParameter("@objid", If(objId, "")))
             Return String.Join(";", dt.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
         End Function
