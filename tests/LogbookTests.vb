@@ -1,62 +1,13 @@
 ' B1-B4, B6: the logbook of a property/object and year (ucBrandschutzbuch), its template, norms, groups and the
 ' supervisor's sign-off.
-Imports System.Reflection
 
 Public Class LogbookTests
-
-    ''' <summary>Runs action; each modal window it opens gets the next step (run after the window shows).</summary>
-    Private Shared Sub Modal(steps As Action(Of Form)(), action As Action)
-        Dim known As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim seen As New List(Of String)
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If Not known.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
-                                           known.Add(f)
-                                           Dim [step] = If(seen.Count < steps.Length, steps(seen.Count), Answer(DialogResult.Cancel))
-                                           Dim msg = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                           seen.Add(f.Text & ": " & If(msg Is Nothing, "", msg.GetValue(f)))
-                                           f.BeginInvoke(Sub()
-                                                             Try
-                                                                 [step](f)
-                                                             Catch ex As Exception
-                                                                 seen.Add(ex.ToString())
-                                                                 f.DialogResult = DialogResult.Cancel
-                                                             End Try
-                                                         End Sub)
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
-        Assert.True(steps.Length = seen.Count, String.Join(" / ", seen))
-    End Sub
-
-    Private Shared Function Answer(result As DialogResult) As Action(Of Form)
-        Return Sub(f) f.DialogResult = result
-    End Function
-
-    ''' <summary>A click on a grid cell as the grid raises it (CellClick and CellContentClick).</summary>
-    Private Shared Sub ClickCell(dg As DataGridView, column As String, row As Integer)
-        Dim e As New DataGridViewCellEventArgs(dg.Columns(column).Index, row)
-        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dg, {e})
-        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(dg, {e})
-    End Sub
 
     ''' <summary>A cell typed in by the user, who then leaves the row (the grid commits it to the bound table).</summary>
     Private Shared Sub Type(dg As DataGridView, row As Integer, column As String, value As Object)
         dg.Rows(row).Cells(column).Value = value
         dg.FindForm().BindingContext(dg.DataSource).EndCurrentEdit()
     End Sub
-
-    Private Shared Function All(Of T As Control)(parent As Control) As List(Of T)
-        Return parent.Controls.OfType(Of T).Concat(parent.Controls.Cast(Of Control).SelectMany(Function(c) All(Of T)(c))).ToList()
-    End Function
 
     Private Shared Function Rows(sql As String, ParamArray values() As Object) As List(Of String)
         Dim result As New List(Of String)
@@ -82,9 +33,9 @@ Public Class LogbookTests
     End Sub
 
     ''' <summary>The main list with the property's entry; its "Brandschutzbuch" cell clicked; the modal windows get the steps.</summary>
-    Private Shared Function OpenLogbook(ParamArray steps As Action(Of Form)()) As ucBrandschutzbuch
+    Private Shared Function OpenLogbook(ParamArray steps As Object()) As ucBrandschutzbuch
         Dim brs = Ui.ShowMain()
-        Modal(steps, Sub() ClickCell(brs.dgBrand, brs.colBrandschutzbuch.Name, 0))
+        Ui.Answering(steps, Sub() Ui.ClickCell(brs.dgBrand, brs.colBrandschutzbuch.Name, 0), exact:=True)
         Return brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
     End Function
 
@@ -171,7 +122,7 @@ Public Class LogbookTests
                                           k.cmdCopy.PerformClick()
                                       End Sub
 
-        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBCopy), copy, Answer(DialogResult.OK))
+        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBCopy), copy, DialogResult.OK)
 
         Assert.Equal(LastYear & "-" & ThisYear, years)
         Assert.Equal({"Pläne", "Eigenkontrollen", "Begehung"}, Ui.Column(uc.dgBrandbuch, "brandeintrag"))
@@ -192,9 +143,9 @@ Public Class LogbookTests
         Assert.True(uc.cmdAddBrandbuch.Visible)
         uc.cbjahr.SelectedValue = LastYear
         Dim pick As Action(Of Form) = Sub(f)
-                                          Dim grid = All(Of DataGridView)(f).Single()
-                                          ClickCell(grid, "colAuswahl", Ui.Column(grid, "rkvid").FindIndex(Function(r) r.StartsWith("100002")))
-                                          All(Of Button)(f).Single(Function(b) b.Text = "OK").PerformClick()
+                                          Dim grid = Ui.All(Of DataGridView)(f).Single()
+                                          Ui.ClickCell(grid, "colAuswahl", Ui.Column(grid, "rkvid").FindIndex(Function(r) r.StartsWith("100002")))
+                                          Ui.All(Of Button)(f).Single(Function(b) b.Text = "OK").PerformClick()
                                       End Sub
         Dim copy As Action(Of Form) = Sub(f)
                                           Dim k = CType(f, FBrandschutzbuchKopieren)
@@ -203,7 +154,7 @@ Public Class LogbookTests
                                           k.cmdCopy.PerformClick()
                                       End Sub
 
-        Modal({copy, pick, Answer(DialogResult.OK)}, Sub() uc.cmdCopy.PerformClick())
+        Ui.Answering({copy, pick, DialogResult.OK}, Sub() uc.cmdCopy.PerformClick(), exact:=True)
 
         Assert.Equal({"100002|8|3"}, Rows("select rkv_id, brandbuch, count(*) from t_brandschutzbuch where jahr = @p0 group by rkv_id, brandbuch", ThisYear))
         Assert.Equal({"100002|Türen frei|0000001"}, Rows("select e.rkv_id, e.inhalt, p.pnr from t_brandschutzbuch_eigenkontrolle e join t_brandschutzbuch_eigenkontrolleperson p on p.eigenkontrolleid = e.autoid where e.jahr = @p0", ThisYear))
@@ -224,7 +175,7 @@ Public Class LogbookTests
         Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang) values (30), (31)")
         Db.Exec("insert into t_brandschutzbuch_rundgangmangeluebernahme (vonrundgangid, nachrundgangid, mangelid) values (31, 30, 2)")
 
-        Modal({Answer(DialogResult.Yes), Answer(DialogResult.OK)}, Sub() uc.cmdDelete.PerformClick())
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() uc.cmdDelete.PerformClick(), exact:=True)
 
         Assert.Empty(Ui.Column(uc.dgBrandbuch, "brandeintrag"))
         For Each t In {"t_brandschutzbuch", "t_brandschutzbuch_eigenkontrolle", "t_brandschutzbuch_rundgang"}
@@ -251,13 +202,13 @@ Public Class LogbookTests
 
         For Each entry In {"Pläne", "Löschanlagen"}
             f.tbBrandeintrag.Text = entry
-            Modal({Answer(DialogResult.OK)}, Sub() f.cmdAdd.PerformClick())
+            Ui.Answering({DialogResult.OK}, Sub() f.cmdAdd.PerformClick(), exact:=True)
         Next
         Type(f.dgDefinitionen, 1, "colBrandNr", "3")
         Type(f.dgDefinitionen, 1, "colDokAnzahl", 2)
         Assert.True(f.cmdSave.Enabled)
-        Modal({Answer(DialogResult.OK)}, Sub() f.cmdSave.PerformClick())
-        Modal({Answer(DialogResult.Yes)}, Sub() ClickCell(f.dgDefinitionen, "colDelete", 0))
+        Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick(), exact:=True)
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(f.dgDefinitionen, "colDelete", 0), exact:=True)
 
         Assert.Equal({"DRARALIO_DEF|3|Löschanlagen|2|200"}, Rows("select rkv_id, brandnr, brandeintrag, docanzahl, sortierung from t_brandschutzbuch"))
         f.Close()
@@ -285,10 +236,10 @@ Public Class LogbookTests
                               End Sub
                    End Function
 
-        Modal({push(False), Answer(DialogResult.OK)}, Sub() ClickCell(f.dgDefinitionen, "colImg", 0))
+        Ui.Answering({push(False), DialogResult.OK}, Sub() Ui.ClickCell(f.dgDefinitionen, "colImg", 0), exact:=True)
         Assert.Equal({"100001|Alt|", "100002|Pläne neu|5", "100002|Alt|"}, Rows("select rkv_id, brandeintrag, docanzahl from t_brandschutzbuch where brandnr = '1' and rkv_id <> 'DRARALIO_DEF' order by brandbuch"))
 
-        Modal({push(True), Answer(DialogResult.OK)}, Sub() ClickCell(f.dgDefinitionen, "colImg", 1))
+        Ui.Answering({push(True), DialogResult.OK}, Sub() Ui.ClickCell(f.dgDefinitionen, "colImg", 1), exact:=True)
         Assert.Equal({"100001|1", "100002|2", "100002|3"}, Rows("select rkv_id, brandbuch from t_brandschutzbuch where brandnr = '2' and rkv_id <> 'DRARALIO_DEF' order by brandbuch"))
         f.Close()
     End Sub
@@ -310,7 +261,7 @@ Public Class LogbookTests
                                               Next
                                               norms.Close()
                                           End Sub
-        Modal({addNorms}, Sub() f.cmdOgrpAdd.PerformClick())
+        Ui.Answering({addNorms}, Sub() f.cmdOgrpAdd.PerformClick(), exact:=True)
         f.cbNorm.SelectedValue = CInt(Db.Value("select autoid from t_brandschutzbuch_eigenkontrollenormen where norm = 'TRVB'"))
 
         For Each name In {"Fluchtwege", "Löscher"}
@@ -319,8 +270,8 @@ Public Class LogbookTests
         Next
         Dim i As Integer = Ui.Column(f.dgObergruppen, "obergruppenname").IndexOf("Fluchtwege")
         Type(f.dgObergruppen, i, "colSortierung", 5)
-        Modal({Answer(DialogResult.OK)}, Sub() f.cmdSave.PerformClick())
-        Modal({Answer(DialogResult.Yes), Answer(DialogResult.OK)}, Sub() ClickCell(f.dgObergruppen, "colDelete", 1 - i))
+        Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick(), exact:=True)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(f.dgObergruppen, "colDelete", 1 - i), exact:=True)
 
         Assert.Equal({"TRVB|Fluchtwege|5"}, Rows("select n.norm, g.obergruppenname, g.sortierung from t_brandschutzbuch_eigenkontrolleobergruppen g join t_brandschutzbuch_eigenkontrollenormen n on n.autoid = g.normrefid"))
         Assert.Equal(2L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollenormen"))
@@ -339,9 +290,9 @@ Public Class LogbookTests
         Dim norms As New FNormEdit(ds)
         norms.Show()
 
-        Dim refused = Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(groups.dgObergruppen, "colDelete", 0))
-        refused.AddRange(Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(norms.dgNorm, "colDelete", 1)))
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(norms.dgNorm, "colDelete", 0))
+        Dim refused = Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(groups.dgObergruppen, "colDelete", 0))
+        refused.AddRange(Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(norms.dgNorm, "colDelete", 1)))
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(norms.dgNorm, "colDelete", 0))
 
         Assert.Equal(4, refused.Count)
         Assert.Equal({"TRVB"}, Rows("select norm from t_brandschutzbuch_eigenkontrollenormen"))
@@ -368,11 +319,11 @@ Public Class LogbookTests
                                           offered.AddRange(CType(v.cmbQuartal.DataSource, DataTable).Rows.Cast(Of DataRow).Select(Function(r) r("Quartal").ToString()))
                                           Type(v.dgStammdaten, 0, "colAnmerkung", "geprüft")
                                           v.cmdSave.PerformClick()
-                                          ClickCell(v.dgStammdaten, "colDelete", 1)
+                                          Ui.ClickCell(v.dgStammdaten, "colDelete", 1)
                                           v.Close()
                                       End Sub
 
-        Modal({sign, Answer(DialogResult.OK), Answer(DialogResult.OK), Answer(DialogResult.OK), Answer(DialogResult.Yes), Answer(DialogResult.OK)}, Sub() uc.cmdVorgesetzter.PerformClick())
+        Ui.Answering({sign, DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.Yes, DialogResult.OK}, Sub() uc.cmdVorgesetzter.PerformClick(), exact:=True)
 
         Assert.Equal({"Quartal 1", "Quartal 4"}, offered)
         Assert.Equal({"Quartal 2|geprüft|1|Administrator"}, Rows("select v.quartal, v.anmerkung, v.unterscheidung, u.name from t_brandschutzbuch_eigenkontrollevorgesetzter v join ixuser u on u.id = v.cruid"))
@@ -393,12 +344,7 @@ Public Class LogbookTests
         Dim uc = OpenLogbook()
         Assert.Equal("1", uc.dgBrandbuch.Rows(0).DataBoundItem("cntDokumente").ToString())
         Dim shown As String = ""
-        Dim look As Action(Of Form) = Sub(f)
-                                          shown = f.Text & ": " & String.Join(",", Ui.Column(f.Controls.OfType(Of DataGridView).Single(), "name"))
-                                          f.Close()
-                                      End Sub
-
-        Modal({look}, Sub() ClickCell(uc.dgBrandbuch, "colDokument", 0))
+        Ui.Dialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub() Ui.ClickCell(uc.dgBrandbuch, "colDokument", 0), Sub(f) shown = f.Text & ": " & String.Join(",", Ui.Column(Ui.All(Of DataGridView)(f).Single(), "name")))
         Assert.Equal("Dokumente - 100001-Buch-1: Fluchtplan", shown)
     End Sub
 
@@ -406,14 +352,7 @@ Public Class LogbookTests
     Public Sub ResponsiblePersonsAreKeptInTheirLookup()
         Setup()
         Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
-        Dim add As Action(Of Form) = Sub(f)
-                                         Dim editor = All(Of LookupBearbeiten)(f).Single()
-                                         All(Of TextBox)(editor).Single().Text = "Haustechnik"
-                                         All(Of Button)(editor).Single().PerformClick()
-                                         f.Close()
-                                     End Sub
-
-        Modal({add}, Sub() uc.cmnuVerantwortlicher.PerformClick())
+        Ui.Answering({Ui.AddLookupValue("Haustechnik")}, Sub() uc.cmnuVerantwortlicher.PerformClick(), exact:=True)
 
         Assert.Equal({"Brandschutz|Rundgangmangel|Behebungsverantwortlicher|Haustechnik"}, Rows("select bereich, subbereich, name, value_str from t_fm_lookup"))
     End Sub

@@ -1,7 +1,6 @@
 ' M4, M6, M7, M10, M11, M14: adding and deleting entries, the overview of coming dates, the change history and the
 ' admin items of the main list.
 Imports System.Globalization
-Imports System.Reflection
 
 Public Class MainAdminTests
     Implements IDisposable
@@ -17,55 +16,9 @@ Public Class MainAdminTests
         Threading.Thread.CurrentThread.CurrentCulture = m_Culture
     End Sub
 
-    ''' <summary>A click on the content of a grid cell, as the grid raises it.</summary>
-    Private Shared Sub ClickCell(grid As DataGridView, column As String, row As Integer)
-        GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
-    End Sub
-
-    ''' <summary>A click on an item of a context menu, as the menu reports it.</summary>
-    Private Shared Sub ClickItem(menu As ToolStrip, item As ToolStripItem)
-        GetType(ToolStrip).GetMethod("OnItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(menu, {New ToolStripItemClickedEventArgs(item)})
-    End Sub
-
     Private Shared Function RowOf(grid As DataGridView, liegId As String, objId As String) As Integer
         Return grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.DataBoundItem("liegid").ToString() = liegId AndAlso r.DataBoundItem("objekt_id").ToString() = objId).Index
     End Function
-
-    ''' <summary>
-    ''' Runs open, which shows a dialog of type T modally; once it shows, runs inside on it and closes it. Another window
-    ''' left open for a second (an error message, not answered by Ui.Answering) is answered and fails the test.
-    ''' </summary>
-    Private Shared Sub InDialog(Of T As Form)(open As Action, inside As Action(Of T))
-        Dim failure As Exception = Nothing
-        Dim seen As New Dictionary(Of Form, Date)
-        Dim watch As New Timer With {.Interval = 100}
-        AddHandler watch.Tick, Sub()
-                                   For Each other In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not TypeOf x Is T).ToList()
-                                       If Not seen.ContainsKey(other) Then seen(other) = Now
-                                       If (Now - seen(other)).TotalSeconds < 1 Then Continue For
-                                       failure = New Exception("Unexpected window: " & other.Text)
-                                       other.DialogResult = DialogResult.OK
-                                   Next
-                               End Sub
-        Dim run As New Timer With {.Interval = 50}
-        AddHandler run.Tick, Sub()
-                                 Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                 If f Is Nothing Then Return
-                                 run.Stop()
-                                 Try
-                                     inside(f)
-                                 Catch ex As Exception
-                                     If failure Is Nothing Then failure = ex
-                                 End Try
-                                 f.Close()
-                             End Sub
-        watch.Start()
-        run.Start()
-        open()
-        watch.Dispose()
-        run.Dispose()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-    End Sub
 
     <Fact>
     Public Sub AddPicksAnObjectWithoutEntryAndTheListShowsTheNewEntry()
@@ -75,13 +28,13 @@ Public Class MainAdminTests
         Db.Exec("insert into t_brandschutz (liegid, objekt_id) values ('100001', '001')")
         Dim brs = Ui.ShowMain()
 
-        ClickItem(brs.cmnuBrs, brs.add_brandschutz)
+        Ui.Raise(brs.cmnuBrs, "OnItemClicked", New ToolStripItemClickedEventArgs(brs.add_brandschutz))
         Dim pick = brs.panMain.Controls.OfType(Of BrsAuswahl)().Single()
         Assert.Equal({"100001-000", "100002-000", "100002-001"}, pick.dgLiegenschaft.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colLiegID").Value & "-" & r.Cells("colOBJID").Value))
         pick.txtFilter.Text = "Lager"
         Assert.Equal(2, pick.dgLiegenschaft.Rows.Count)
         ' The edit view (WPF) is asked for and can't open here: one message, then the list again.
-        Dim shown = Ui.Answering({DialogResult.OK}, Sub() ClickCell(pick.dgLiegenschaft, "colAuswahl", 1))
+        Dim shown = Ui.Answering({DialogResult.OK}, Sub() Ui.ClickCell(pick.dgLiegenschaft, "colAuswahl", 1))
 
         Assert.Equal({"Fehler"}, shown)
         Assert.Equal(1L, Db.Value("select count(*) from t_brandschutz where liegid = '100002' and objekt_id = '001'"))
@@ -99,8 +52,8 @@ Public Class MainAdminTests
         Db.Exec("insert into t_brandschutz_schulung (brs_autoid, pnr) values (1, '0000001'), (2, '0000001')")
         Dim brs = Ui.ShowMain()
 
-        Assert.Equal(2, Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(brs.dgBrand, "colDelete", RowOf(brs.dgBrand, "100001", "000"))).Count)
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(brs.dgBrand, "colDelete", RowOf(brs.dgBrand, "100001", "001")))
+        Assert.Equal(2, Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(brs.dgBrand, "colDelete", RowOf(brs.dgBrand, "100001", "000"))).Count)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(brs.dgBrand, "colDelete", RowOf(brs.dgBrand, "100001", "001")))
 
         Assert.Equal({"000"}, Ui.Column(brs.dgBrand, "objekt_id"))
         Assert.Equal("1", Db.Value("select string_agg(auto_id::text, ',') from t_brandschutz"))
@@ -136,7 +89,7 @@ Public Class MainAdminTests
         Dim brs = Ui.ShowMain()
         Dim listed As List(Of String) = Nothing, left As Integer = -1
 
-        InDialog(Of FFehlendeObjIDsAnlegen)(Sub() brs.cmnuFehlendeLiegenschaften.PerformClick(),
+        Ui.Dialog(Of FFehlendeObjIDsAnlegen)(Sub() brs.cmnuFehlendeLiegenschaften.PerformClick(),
                                             Sub(f)
                                                 listed = Ui.Column(f.dgFehlende, "liegid")
                                                 f.cmnuAlle.PerformClick()
@@ -167,7 +120,7 @@ Public Class MainAdminTests
         Dim brs = Ui.ShowMain()
         Dim all, rounds, ofLager As List(Of String)
 
-        InDialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(),
+        Ui.Dialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(),
                                                      Sub(f)
                                                          f.chkFilterBSB.Checked = False
                                                          all = Ui.Column(f.dgDaten, "beschreibung")
@@ -190,17 +143,17 @@ Public Class MainAdminTests
         Db.AddProperty("100002", "Lager Nord")
         Dim brs = Ui.ShowMain()
         Dim none As Integer = -1, own, readable As List(Of String)
-        InDialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(), Sub(f) none = f.dgDaten.Rows.Count + If(f.chkFilterBSB.Checked, 0, 100))
+        Ui.Dialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(), Sub(f) none = f.dgDaten.Rows.Count + If(f.chkFilterBSB.Checked, 0, 100))
 
         For Each id In {"100001", "100002"}
             Db.Exec("insert into t_brandschutzbuch_uebung (rkvid, beschreibung, abgeschlossen) values (@p0, @p0, @p1)", id & "-001", Today.AddDays(1))
         Next
         ' The signed-in user (PNR 0000001) is officer of 100002 only; without full rights, 100002 may not be read.
         Db.Exec("update t_objekt set brand_beauf = '0000001' where liegid = '100002'")
-        InDialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(), Sub(f) own = Ui.Column(f.dgDaten, "beschreibung"))
+        Ui.Dialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(), Sub(f) own = Ui.Column(f.dgDaten, "beschreibung"))
         Db.Exec("update t_security_policy set grouplevel = 200 where objectname in ('Brandschutz', 'BrandschutzBuch')")
         Db.Exec("insert into t_security_policy (userid, objectname, rkv_id, allowread, allowwrite, grouplevel) values (1, 'Brandschutz', '100002', false, false, 200)")
-        InDialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(),
+        Ui.Dialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(),
                                                      Sub(f)
                                                          f.chkFilterBSB.Checked = False
                                                          readable = Ui.Column(f.dgDaten, "beschreibung")
@@ -225,7 +178,7 @@ Public Class MainAdminTests
         Dim brs = Ui.ShowMain()
         Dim users, entries As List(Of String), shown As List(Of String) = Nothing
 
-        InDialog(Of FDatenHistorie)(Sub() brs.cmnuHistorie.PerformClick(),
+        Ui.Dialog(Of FDatenHistorie)(Sub() brs.cmnuHistorie.PerformClick(),
                                     Sub(f)
                                         users = f.cmbBenutzer.Items.Cast(Of DataRowView).Select(Function(r) r("benutzername").ToString()).ToList()
                                         f.cmbBenutzer.SelectedValue = "mmuster"

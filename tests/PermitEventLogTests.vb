@@ -1,80 +1,10 @@
 ' V7 hot-work permits (ucFreigabescheinUebersicht, ucFreigabeschein) and V8 the event log (ucVeranstaltungsbuch,
 ' VB_Verwaltung, FVBEingabe, ucVeranstaltungsbuchDetail), created as the logbook creates them.
-Imports System.Reflection
 Imports GarlaRen
 
 Public Class PermitEventLogTests
 
 #Region "helpers"
-    ''' <summary>Shows a control in a window of its own, as the logbook's panel holds it; no error message may show.</summary>
-    Private Shared Function Shown(Of T As Control)(c As T) As T
-        Dim f As New Form With {.Size = New Size(1300, 900)}
-        c.Dock = DockStyle.Fill
-        f.Controls.Add(c)
-        Assert.Empty(Answer(Sub() f.Show()))
-        Application.DoEvents()
-        Return c
-    End Function
-
-    ''' <summary>A click on a grid cell as the grid reports it (CellClick, then CellContentClick).</summary>
-    Private Shared Sub Click(dgv As DataGridView, column As String, row As Integer)
-        Dim args As New DataGridViewCellEventArgs(dgv.Columns(column).Index, row)
-        For Each raise In {"OnCellClick", "OnCellContentClick"}
-            GetType(DataGridView).GetMethod(raise, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dgv, {args})
-        Next
-    End Sub
-
-    Private Shared Function All(Of T As Control)(root As Control) As IEnumerable(Of T)
-        Return root.Controls.Cast(Of Control).SelectMany(Function(c) If(TypeOf c Is T, {CType(c, T)}, {}).Concat(All(Of T)(c)))
-    End Function
-
-    ''' <summary>
-    ''' Runs action; each modal window it opens gets the next answer: a DialogResult, or a Sub that works the window
-    ''' (and closes it). Returns the captions of the windows, in order.
-    ''' </summary>
-    Private Shared Function Answer(action As Action, ParamArray answers() As Object) As List(Of String)
-        Dim seen As New List(Of String)
-        Dim known As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                       If known.Contains(f) OrElse Not f.Modal OrElse Not f.Visible Then Continue For
-                                       known.Add(f)
-                                       seen.Add(f.Text)
-                                       Dim a As Object = If(seen.Count <= answers.Length, answers(seen.Count - 1), DialogResult.Cancel)
-                                       If TypeOf a Is DialogResult Then f.DialogResult = CType(a, DialogResult) Else CType(a, Action(Of Form))(f)
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Stop()
-            timer.Dispose()
-        End Try
-        Return seen
-    End Function
-
-    ''' <summary>Works the person picker: ticks the persons, then OK.</summary>
-    Private Shared Function Pick(ParamArray pnrs() As String) As Action(Of Form)
-        Return Sub(f)
-                   Dim grid = All(Of DataGridView)(f).First()
-                   For Each r As DataGridViewRow In grid.Rows
-                       If pnrs.Contains(r.DataBoundItem("pnr").ToString()) Then Click(grid, "colAuswahl", r.Index)
-                   Next
-                   All(Of Button)(f).First(Function(b) b.Text = "OK").PerformClick()
-               End Sub
-    End Function
-
-    ''' <summary>Works a lookup editor window: enters a value, adds it, closes the window.</summary>
-    Private Shared Function AddLookupValue(value As String) As Action(Of Form)
-        Return Sub(f)
-                   All(Of TextBox)(f).First().Text = value
-                   All(Of Button)(f).First(Function(b) b.Text = "Hinzufügen").PerformClick()
-                   f.Close()
-               End Sub
-    End Function
-
     ''' <summary>The host's plug-in manager with its security provider, as the start makes it.</summary>
     Private Shared Function Manager() As TORTERIO.PlugInLib.PlugInManager
         Return New TORTERIO.PlugInLib.PlugInManager With {.SecurityProvider = DRARALIOSecurity.DRARALIOSecurityProvider.Instance}
@@ -91,12 +21,7 @@ Public Class PermitEventLogTests
 
     ''' <summary>Leaving a grid: the edit of its current row is committed to the data.</summary>
     Private Shared Sub Leave(dgv As DataGridView)
-        Fire(dgv, "OnLeave")
-    End Sub
-
-    ''' <summary>Raises an event of a control as the control does (OnClick of a picture box, OnLeave, OnLinkClicked).</summary>
-    Private Shared Sub Fire(c As Control, onEvent As String, Optional args As EventArgs = Nothing)
-        c.GetType().GetMethod(onEvent, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {If(args, EventArgs.Empty)})
+        Ui.Raise(dgv, "OnLeave")
     End Sub
 #End Region
 
@@ -111,15 +36,15 @@ Public Class PermitEventLogTests
         Manager()
         Persons()
         Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, inactive, crdat) values (7, '0000002;', 'Halle 1', 'Dach', false, now()), (7, '0000003', 'Halle 2', 'Keller', true, now()), (8, '', 'Andere', 'x', false, now())")
-        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
 
         Assert.Equal({"Halle 1"}, Ui.Column(list.dgFreigabescheine, "Arbeitsort"))
         Assert.Equal({"ABerger"}, Ui.Column(list.dgFreigabescheine, "AuftraggeberName"))
         list.cbInactive.Checked = True
         Assert.Equal({"Halle 1", "Halle 2"}, Ui.Column(list.dgFreigabescheine, "Arbeitsort"))
 
-        Assert.Equal({"Dokumente - Freigabeschein-7-1"}, Answer(Sub() Click(list.dgFreigabescheine, "colDokumenteHinzufuegen", 0), DialogResult.Cancel))
-        Answer(Sub() Click(list.dgFreigabescheine, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Assert.Equal({"Dokumente - Freigabeschein-7-1"}, Ui.Answering({DialogResult.Cancel}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colDokumenteHinzufuegen", 0)))
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colDelete", 0))
         Assert.Equal("(t,1)", Rows("select inactive, chuid from t_brandschutzbuch_freigabeschein where autoid = 1"))
     End Sub
 
@@ -128,11 +53,11 @@ Public Class PermitEventLogTests
         Dim ds = Db.Fresh()
         Manager()
         Persons()
-        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
-        Assert.Empty(Answer(Sub() list.cmdAddFreigabeschein.PerformClick()))
+        Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        Assert.Empty(Ui.Answering({}, Sub() list.cmdAddFreigabeschein.PerformClick()))
         Dim ed = Editor(list)
-        Answer(Sub() ed.bAuftraggeber.PerformClick(), Pick("0000002"))
-        Answer(Sub() ed.bFreigabeName.PerformClick(), Pick("0000003"))
+        Ui.Answering({Ui.Pick("pnr", "0000002")}, Sub() ed.bAuftraggeber.PerformClick())
+        Ui.Answering({Ui.Pick("pnr", "0000003")}, Sub() ed.bFreigabeName.PerformClick())
         ed.tbArbeitsbereich.Text = "Dach"
         ed.tbArbeitsort.Text = "Halle 1"
         ed.rbTaetigkeit.Checked = True
@@ -147,13 +72,13 @@ Public Class PermitEventLogTests
         ed.nudNachkontrolleStunden.Value = 3
         Assert.Contains("4712", ed.tbTelefonnummer.Text)
 
-        Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
+        Ui.Answering({DialogResult.Yes}, Sub() ed.bSpeichern.PerformClick())
         Assert.Equal("(1,7,0000002;,""Halle 1"",Dach,6,Bohren,""2026-12-15 00:00:00"",""2026-12-15 08:30:00"",3,3,2,0000003;,3)",
                      Rows("select autoid, freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, art, taetigkeit, startdatum, startdatumvon, brandrisiko, brandsicherheitswachegruppe, brandsicherheitswachezeit, freigabename, nachkontrolledauer from t_brandschutzbuch_freigabeschein"))
         ed.bSchliessen.PerformClick()
         Assert.Equal({"ABerger"}, Ui.Column(list.dgFreigabescheine, "AuftraggeberName"))
 
-        Assert.Empty(Answer(Sub() Click(list.dgFreigabescheine, "colEdit", 0)))
+        Assert.Empty(Ui.Answering({}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colEdit", 0)))
         ed = Editor(list)
         Assert.Equal({"Berger Anna", "Huber Karl", "Bohren"}, {ed.tbAuftraggeber.Text, ed.tbFreigabeName.Text, ed.tbArtTaetigkeit.Text})
         Assert.True(ed.rbFeuerwehr.Checked AndAlso ed.rbZeitweiseAnwesend.Checked AndAlso ed.rbHohesRisiko.Checked AndAlso ed.rbTaetigkeit.Checked)
@@ -165,17 +90,17 @@ Public Class PermitEventLogTests
         Dim ds = Db.Fresh()
         Manager()
         Persons()
-        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
-        Assert.Empty(Answer(Sub() list.cmdAddFreigabeschein.PerformClick()))
+        Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        Assert.Empty(Ui.Answering({}, Sub() list.cmdAddFreigabeschein.PerformClick()))
         Dim ed = Editor(list)
         ed.tbArbeitsbereich.Text = "Dach"
 
-        Assert.Equal(1, Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.OK).Count)
+        Assert.Equal(1, Ui.Answering({DialogResult.OK}, Sub() ed.bSpeichern.PerformClick()).Count)
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_freigabeschein"))
 
         ed.tbArbeitsort.Text = "Halle 1"
-        Answer(Sub() ed.bAuftraggeber.PerformClick(), Pick("0000002"))
-        Answer(Sub() ed.bSchliessen.PerformClick(), DialogResult.Yes, DialogResult.Yes)
+        Ui.Answering({Ui.Pick("pnr", "0000002")}, Sub() ed.bAuftraggeber.PerformClick())
+        Ui.Answering({DialogResult.Yes, DialogResult.Yes}, Sub() ed.bSchliessen.PerformClick())
         Assert.Equal(1L, Db.Value("select count(*) from t_brandschutzbuch_freigabeschein"))
         Assert.False(list.SplitContainer1.Panel1Collapsed)
     End Sub
@@ -188,14 +113,14 @@ Public Class PermitEventLogTests
         Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, art, brandrisiko, brandsicherheitswachegruppe, brandsicherheitswachezeit, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, '0000002', 'Halle 1', 'Dach', 2, 1, 3, 2, '12;', false, 4, false)")
         Db.Exec("insert into t_brandschutzbuch_freigabeschein_massnahmen (freigabescheinid, lookupid, inactive) values (1, 5, false)")
         Db.Exec("insert into t_brandschutzbuch_freigabeschein_nachkontrolle (freigabescheinid, datum, pnr, kommentar, inactive) values (1, now(), '0000002', 'ok', false)")
-        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
 
-        Assert.Empty(Answer(Sub() Click(list.dgFreigabescheine, "colCopy", 0)))
+        Assert.Empty(Ui.Answering({}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colCopy", 0)))
         Dim ed = Editor(list)
         Assert.Equal(0, ed.dgNachkontrolle.Rows.Count)
         Assert.Equal(1, ed.dgMassnahmen.Rows.Count)
         ed.tbArbeitsort.Text = "Halle 3"
-        Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
+        Ui.Answering({DialogResult.Yes}, Sub() ed.bSpeichern.PerformClick())
 
         Assert.Equal("(2,""Halle 3"",2,3,2,12;)", Rows("select autoid, arbeitsort, art, brandsicherheitswachegruppe, brandsicherheitswachezeit, melderbedienungsgruppen from t_brandschutzbuch_freigabeschein where autoid = 2"))
         Assert.Equal("(1,5)|(2,5)", Rows("select freigabescheinid, lookupid from t_brandschutzbuch_freigabeschein_massnahmen"))
@@ -209,28 +134,28 @@ Public Class PermitEventLogTests
         Persons()
         Db.Exec("insert into t_fm_lookup (id, bereich, subbereich, name, display_name, value_str) values (5, 'Brandschutzbuch', 'Freigabeschein', 'Massnahmen', 'Feuerlöscher', 'Feuerlöscher')")
         Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, arbeitsbereich, auftraggeber, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, 'Halle 1', 'Dach', '0000002', '12;7;', false, 2, false), (9, 'x', 'y', 'z', '30;', false, 2, false)")
-        Dim list = Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
-        Assert.Empty(Answer(Sub() Click(list.dgFreigabescheine, "colEdit", 0)))
+        Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        Assert.Empty(Ui.Answering({}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colEdit", 0)))
         Dim ed = Editor(list)
 
         ' Follow-up checks: added at once, a person picked, saved; deleted.
         ed.cmsNachkontrolleAdd.PerformClick()
-        Answer(Sub() Click(ed.dgNachkontrolle, "colPerson", 0), Pick("0000003"))
+        Ui.Answering({Ui.Pick("pnr", "0000003")}, Sub() Ui.ClickCell(ed.dgNachkontrolle, "colPerson", 0))
         ed.dgNachkontrolle.Rows(0).DataBoundItem("Kommentar") = "keine Glutnester"
         Leave(ed.dgNachkontrolle)
-        Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
+        Ui.Answering({DialogResult.Yes}, Sub() ed.bSpeichern.PerformClick())
         Assert.Equal("(0000003,""keine Glutnester"",f)", Rows("select pnr, kommentar, inactive from t_brandschutzbuch_freigabeschein_nachkontrolle"))
-        Answer(Sub() Click(ed.dgNachkontrolle, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(ed.dgNachkontrolle, "colDelete", 0))
         Assert.Equal("(t)", Rows("select inactive from t_brandschutzbuch_freigabeschein_nachkontrolle"))
 
         ' Measures: the lookup edited in its window, one added from it, deleted.
-        Answer(Sub() Fire(ed.pbMassnahmen, "OnClick"), AddLookupValue("Brandwache"))
+        Ui.Answering({Ui.AddLookupValue("Brandwache")}, Sub() Ui.Raise(ed.pbMassnahmen, "OnClick"))
         Dim offered = ed.cmsMassnahmenComboBox.Items.Cast(Of DataRowView).Select(Function(r) r("DISPLAY_NAME").ToString()).ToList()
         Assert.Equal({"Brandwache", "Feuerlöscher"}, offered.OrderBy(Function(x) x))
         ed.cmsMassnahmenComboBox.SelectedIndex = offered.IndexOf("Brandwache")
         ed.cmsMassnahmeAdd.PerformClick()
         Assert.Equal({"Brandwache"}, Ui.Column(ed.dgMassnahmen, "DISPLAY_NAME"))
-        Answer(Sub() Click(ed.dgMassnahmen, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(ed.dgMassnahmen, "colDelete", 0))
         Assert.Equal("(t)", Rows("select inactive from t_brandschutzbuch_freigabeschein_massnahmen"))
 
         ' Detector groups: the combo offers the groups of all permits; one chosen, one typed, one deleted, saved.
@@ -240,8 +165,8 @@ Public Class PermitEventLogTests
         ed.cmsMelderComboBox.SelectedIndex = -1
         ed.cmsMelderComboBox.Text = "44"
         ed.cmsMelderAdd.PerformClick()
-        Answer(Sub() Click(ed.dgMeldergruppe, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
-        Answer(Sub() ed.bSpeichern.PerformClick(), DialogResult.Yes)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(ed.dgMeldergruppe, "colDelete", 0))
+        Ui.Answering({DialogResult.Yes}, Sub() ed.bSpeichern.PerformClick())
         Assert.Equal("7;30;44;", Db.Value("select melderbedienungsgruppen from t_brandschutzbuch_freigabeschein where autoid = 1"))
     End Sub
 #End Region
@@ -251,24 +176,18 @@ Public Class PermitEventLogTests
         Return DRARALIOSecurity.DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
     End Function
 
-    Private Shared Function Opened(Of T As Form)(f As T) As T
-        Assert.Empty(Answer(Sub() f.Show()))
-        Application.DoEvents()
-        Return f
-    End Function
-
     <Fact>
     Public Sub EventLogDatesAreAddedOpenedAndDeleted()
         Dim ds = Db.Fresh()
-        Dim vb = Shown(New ucVeranstaltungsbuch(ds, "100001", "2026", Manager(), Policy()))
+        Dim vb = Ui.Shown(New ucVeranstaltungsbuch(ds, "100001", "2026", Manager(), Policy()))
         vb.dtp1.Value = #12/15/2026#
-        Answer(Sub() vb.cmdAddDatum.PerformClick(), DialogResult.Yes)
+        Ui.Answering({DialogResult.Yes}, Sub() vb.cmdAddDatum.PerformClick())
         Assert.Equal("(2026-12-15,2026,100001)", Rows("select datum, jahr, rkvid from t_brandschutzbuch_vb_datum"))
         Assert.Equal({"1"}, Ui.Column(vb.dgDaten, "autoid"))
 
-        Assert.Equal({"Veranstaltungsbuch Eingabe"}, Answer(Sub() Click(vb.dgDaten, "colDatum", 0), DialogResult.Cancel))
+        Assert.Equal({"Veranstaltungsbuch Eingabe"}, Ui.Answering({DialogResult.Cancel}, Sub() Ui.ClickCell(vb.dgDaten, "colDatum", 0)))
         Db.Exec("insert into t_brandschutzbuch_vb_personen (datumrefid, pnr) values (1, '0000002')")
-        Answer(Sub() Click(vb.dgDaten, "colDelete", 0), DialogResult.Yes, DialogResult.OK)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(vb.dgDaten, "colDelete", 0))
         Assert.Equal(0, vb.dgDaten.Rows.Count)
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_vb_personen"))
     End Sub
@@ -278,22 +197,22 @@ Public Class PermitEventLogTests
         Dim ds = Db.Fresh()
         Manager()
         Persons()
-        Dim pool = Opened(New VB_Verwaltung(ds, EnumVorlagenArt.MitarbeiterPool))
+        Dim pool = Ui.Shown(New VB_Verwaltung(ds, EnumVorlagenArt.MitarbeiterPool))
         pool.tbVorlageAdd.Text = "Frühdienst"
-        Answer(Sub() pool.cmdAddVorlage.PerformClick(), DialogResult.Yes)
+        Ui.Answering({DialogResult.Yes}, Sub() pool.cmdAddVorlage.PerformClick())
         Assert.Equal("Frühdienst", pool.cmbVorlagen.Text)
-        Answer(Sub() pool.AddPNR.PerformClick(), Pick("0000002", "0000003"))
+        Ui.Answering({Ui.Pick("pnr", "0000002", "0000003")}, Sub() pool.AddPNR.PerformClick())
         pool.cmdSave.PerformClick()
         Assert.Equal("0000002;0000003", Db.Value("select pnr from t_brandschutzbuch_vb_vorlagen"))
         Assert.Equal({"ABerger", "KHuber"}, Ui.Column(pool.dgDaten, "IDENT"))
-        Answer(Sub() Click(pool.dgDaten, "colDelete", 0), DialogResult.Yes)
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(pool.dgDaten, "colDelete", 0))
         pool.cmdSave.PerformClick()
         Assert.Equal("0000003", Db.Value("select pnr from t_brandschutzbuch_vb_vorlagen"))
-        Answer(Sub() pool.cmdDelete.PerformClick(), DialogResult.Yes, DialogResult.OK)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() pool.cmdDelete.PerformClick())
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_vb_vorlagen"))
 
-        Dim doctors = Opened(New VB_Verwaltung(ds, EnumVorlagenArt.Arzt))
-        Answer(Sub() doctors.AddPNR.PerformClick(), Pick("0000004"))
+        Dim doctors = Ui.Shown(New VB_Verwaltung(ds, EnumVorlagenArt.Arzt))
+        Ui.Answering({Ui.Pick("pnr", "0000004")}, Sub() doctors.AddPNR.PerformClick())
         doctors.cmdSave.PerformClick()
         Assert.Equal("(PNR_Arzt,0000004)", Rows("select vorlagenname, pnr from t_brandschutzbuch_vb_vorlagen"))
     End Sub
@@ -304,18 +223,18 @@ Public Class PermitEventLogTests
         Persons()
         Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid) values ('2026-12-15', '2026', '100001')")
         Db.Exec("insert into t_brandschutzbuch_vb_vorlagen (vorlagenname, pnr) values ('Spätdienst', '0000003;0000004'), ('PNR_Arzt', '0000004')")
-        Dim f = Opened(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
         Assert.Equal("Datum: 15.12.2026", f.lbUeberschrift.Text)
         Assert.Equal({"Spätdienst"}, f.cmbVorlage.Items.Cast(Of DataRowView).Select(Function(r) r("vorlagenname").ToString()))
 
-        Answer(Sub() f.AddPNR.PerformClick(), Pick("0000002"))
+        Ui.Answering({Ui.Pick("pnr", "0000002")}, Sub() f.AddPNR.PerformClick())
         Dim row = CType(f.dgPersonen.Rows(0).DataBoundItem, DataRowView)
         row("von") = "18:00" : row("bis") = "23:00" : row("krank") = True : row("kranktext") = "Grippe"
         Leave(f.dgPersonen)
-        Answer(Sub() f.cmdSave.PerformClick(), DialogResult.OK)
+        Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
         Assert.Equal("(0000002,18:00,23:00,t,Grippe,f)", Rows("select pnr, von, bis, krank, kranktext, urlaub from t_brandschutzbuch_vb_personen"))
 
-        Answer(Sub() f.cmdUebernahme.PerformClick(), DialogResult.Yes, DialogResult.OK)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() f.cmdUebernahme.PerformClick())
         Assert.Equal({"EMaier", "KHuber"}, Ui.Column(f.dgPersonen, "ident"))
     End Sub
 
@@ -324,17 +243,17 @@ Public Class PermitEventLogTests
         Dim ds = Db.Fresh()
         Db.Exec("insert into ixuser (id, name, pnr) values (2, 'Kollegin', '0000003')")
         Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid, quittiert, quittiertvon) values ('2026-12-15', '2026', '100001', null, null), ('2026-12-16', '2026', '100001', true, 2)")
-        Dim f = Opened(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
         Assert.True(f.AddPNR.Enabled AndAlso f.cmdUebernahme.Enabled AndAlso Not f.chkAbgezeichnet.Enabled)
 
-        Answer(Sub() f.chkQuittierung.Checked = True, DialogResult.OK)
+        Ui.Answering({DialogResult.OK}, Sub() f.chkQuittierung.Checked = True)
         Assert.Equal("(t,1)", Rows("select quittiert, quittiertvon from t_brandschutzbuch_vb_datum where autoid = 1"))
         Assert.Equal("Administrator", f.lbQuittiert.Text)
         Assert.False(f.AddPNR.Enabled OrElse f.cmdSave.Enabled OrElse f.cmdAddVeranstaltung.Enabled)
-        Answer(Sub() f.chkAbgezeichnet.Checked = True, DialogResult.OK)
+        Ui.Answering({DialogResult.OK}, Sub() f.chkAbgezeichnet.Checked = True)
         Assert.Equal("(t,1)", Rows("select abgezeichnet, abgezeichnetvon from t_brandschutzbuch_vb_datum where autoid = 1"))
 
-        Dim other = Opened(New FVBEingabe(ds, "2026", "100001", 2, Manager(), Policy()))
+        Dim other = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 2, Manager(), Policy()))
         Assert.Equal("Kollegin", other.lbQuittiert.Text)
         Assert.True(other.chkQuittierung.Checked)
         Assert.False(other.AddPNR.Enabled OrElse other.cmdSave.Enabled OrElse other.cmdUebernahme.Enabled)
@@ -348,7 +267,7 @@ Public Class PermitEventLogTests
         Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid) values ('2026-12-15', '2026', '100001')")
         Db.Exec("insert into t_brandschutzbuch_vb_personen (datumrefid, pnr) values (1, '0000002'), (1, '0000003')")
         Db.Exec("insert into t_brandschutzbuch_vb_vorlagen (vorlagenname, pnr) values ('PNR_Arzt', '0000004')")
-        Dim f = Opened(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
         f.tbVeranstaltung.Text = "Abendvorstellung"
         f.cmdAddVeranstaltung.PerformClick()
         Application.DoEvents()
@@ -359,17 +278,17 @@ Public Class PermitEventLogTests
         d.cmbP1.SelectedValue = "0000003"
         d.cmbArzt.SelectedValue = "0000004"
         d.tbBesucher.Text = "350"
-        Answer(Sub() d.cmdSave.PerformClick(), DialogResult.OK)
+        Ui.Answering({DialogResult.OK}, Sub() d.cmdSave.PerformClick())
         Assert.Equal("(Abendvorstellung,Theater,19:30,22:00,0000003,0000004,350)", Rows("select beschreibung, art, beginn, ende, pers1, meddienst, besucher from t_brandschutzbuch_vb_abnahmen"))
 
         Application.DoEvents()
         d = CType(f.TabControl1.TabPages(0).Controls(0), ucVeranstaltungsbuchDetail)
         Assert.Equal({"Abendvorstellung", "Theater", "KHuber", "EMaier"}, {f.TabControl1.TabPages(0).Text, d.ComboLookupValueArt.SelValue, d.cmbP1.Text, d.cmbArzt.Text})
-        Assert.Equal({"Dokumente - 100001-1"}, Answer(Sub() Fire(d.lbDokumente, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(d.lbDokumente.Links(0))), DialogResult.Cancel))
-        Answer(Sub() Fire(d.pbVergleich, "OnClick"), AddLookupValue("Lesung"))
-        Assert.Contains("Lesung", All(Of ComboBox)(d.ComboLookupValueArt).First().Items.Cast(Of Object).Select(Function(o) o.ToString()))
+        Assert.Equal({"Dokumente - 100001-1"}, Ui.Answering({DialogResult.Cancel}, Sub() Ui.Raise(d.lbDokumente, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(d.lbDokumente.Links(0)))))
+        Ui.Answering({Ui.AddLookupValue("Lesung")}, Sub() Ui.Raise(d.pbVergleich, "OnClick"))
+        Assert.Contains("Lesung", Ui.All(Of ComboBox)(d.ComboLookupValueArt).First().Items.Cast(Of Object).Select(Function(o) o.ToString()))
 
-        Answer(Sub() d.cmnuVeranstaltungDel.PerformClick(), DialogResult.Yes, DialogResult.OK)
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() d.cmnuVeranstaltungDel.PerformClick())
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_vb_abnahmen"))
         Assert.Equal(0, f.TabControl1.TabPages.Count)
     End Sub

@@ -174,10 +174,7 @@ Public Class ReportTests
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, inhalt, apr, okt) values ('100001', @p0, 'Feuerlöscher', true, false), ('100001', @p0, 'Notausgang', false, true), ('100001', @p0, 'Rampe', false, false)", ThisYear)
         Db.Exec("update t_brandschutzbuch_eigenkontrolle set " & String.Join(", ", "jan feb mar apr mai jun jul aug sep okt nov dez".Split(" "c).Select(Function(m) m & " = coalesce(" & m & ", false)")))
         Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('Brandschutzbuch', 'Brandschutzbuch', 'Eigenkontrolle-Mai', 2, '100001')")
-        Ui.Answering({}, Sub()
-                             Dim e As New DataGridViewCellEventArgs(brs.dgBrand.Columns(brs.colBrandschutzbuch.Name).Index, row)
-                             brs.GetType().GetMethod("dgBrand_CellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(brs, {brs.dgBrand, e})
-                         End Sub)
+        Ui.Answering({}, Sub() Ui.ClickCell(brs.dgBrand, brs.colBrandschutzbuch.Name, row), exact:=True)
         Return brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
     End Function
 
@@ -226,30 +223,9 @@ Public Class ReportTests
             CType(open.Controls.Find("cmdClose", True).First(), Button).PerformClick()
         Next
         Dim row = uc.dgBrandbuch.Rows.Cast(Of DataGridViewRow).Single(Function(x) x.Cells("colBrandTyp").Value = typ).Index
-        uc.dgBrandbuch_CellContentClick(uc.dgBrandbuch, New DataGridViewCellEventArgs(uc.dgBrandbuch.Columns("colBrandEintrag").Index, row))
+        Ui.ClickCell(uc.dgBrandbuch, "colBrandEintrag", row)
         Return uc.SplitContainer1.Panel2.Controls.OfType(Of T)().Single()
     End Function
-
-    ''' <summary>Runs trigger; the dialog of type T it opens gets act and is then closed, message boxes are answered OK.</summary>
-    Private Shared Sub InDialog(Of T As Form)(trigger As Action, act As Action(Of T))
-        Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso handled.Add(x)).ToList()
-                                       ' Posted, so that the timer answers the messages act opens while act waits for them.
-                                       f.BeginInvoke(Sub()
-                                                         If TypeOf f Is T Then act(CType(f, T))
-                                                         f.DialogResult = DialogResult.OK
-                                                     End Sub)
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            trigger()
-        Finally
-            timer.Dispose()
-        End Try
-    End Sub
 
     <Fact>
     Public Sub SelfInspectionAndDrillPrintsHandTheLogbookYearAndMonths()
@@ -294,7 +270,7 @@ Public Class ReportTests
         Assert.Equal(450, Image.FromStream(New IO.MemoryStream(Convert.FromBase64String(mangel("docdata1").ToString()))).Width)
 
         Dim permits = View(Of ucFreigabescheinUebersicht)(uc, "freigabeschein").dgFreigabescheine
-        GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(permits, {New DataGridViewCellEventArgs(permits.Columns("colFreigabeschein").Index, 0)})
+        Ui.ClickCell(permits, "colFreigabeschein", 0)
         Dim permit = Report().Results("Freigabeschein").Rows(0)
         Assert.Equal({"Freigabeschein", "1", "FR-1", "07:30:00"}, {Report().SelectedReport, Sql(Report(), "@FreigabescheinID"), permit("FRNR"), permit("startvon")})
         Using qr = New Bitmap(New IO.MemoryStream(CType(permit("FRNRQR"), Byte())))
@@ -307,13 +283,12 @@ Public Class ReportTests
         Dim uc = OpenLogbook(MainWithEntries())
         Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid) values ('2026-02-03', @p0, '100001')", ThisYear)
         Db.Exec("insert into t_brandschutzbuch_vb_personen (datumrefid, pnr, von, bis) values (1, '0001', '18:00', '23:00')")
-        InDialog(Of FVorgesetzter)(Sub() uc.cmdVorgesetzter.PerformClick(), Sub(f) f.cmdQuittieren.PerformClick())
+        Ui.Dialog(Of FVorgesetzter)(Sub() uc.cmdVorgesetzter.PerformClick(), Sub(f) Ui.Answering({DialogResult.OK}, Sub() f.cmdQuittieren.PerformClick(), exact:=True))
         Dim r = Report()
         Assert.Equal({"Brandschutzbuch_Quartalsbestätigung", "'100001'", "'000'", "01.01." & ThisYear & " bis 31.03." & ThisYear, "Hauptwerk", "Quartal 1"},
                      {r.SelectedReport, Sql(r, "@LiegID"), Sql(r, "@ObjektID"), Par(r, "QuartalZeitraum"), r.Results("Objekt").Rows(0)("wirtschaftskoerper"), r.Results("Quittierungen").Rows(0)("quartal")})
         Dim log = View(Of ucVeranstaltungsbuch)(uc, "Veranstaltungsbuch").dgDaten
-        InDialog(Of FVBEingabe)(Sub() log.GetType().GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(log, {New DataGridViewCellEventArgs(log.Columns("colDatum").Index, 0)}),
-                                Sub(f) f.cmdPrint.PerformClick())
+        Ui.Dialog(Of FVBEingabe)(Sub() Ui.ClickCell(log, "colDatum", 0), Sub(f) f.cmdPrint.PerformClick())
         Assert.Equal({"Veranstaltungsbuch", "1", "03.02.2026", "Huber Anna"}, {Report().SelectedReport, Sql(Report(), "@DatumRefID"), Report().Results("Datum").Rows(0)("datum"), Report().Results("Personen").Rows(0)("name")})
     End Sub
     <Fact>
@@ -331,9 +306,9 @@ Public Class ReportTests
         Try
             Dim brs = MainWithEntries()
             Dim restored As Boolean
-            InDialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(),
+            Ui.Dialog(Of FUebersichtBrandschutzEintraege)(Sub() brs.cmdUebersicht.PerformClick(),
                                                          Sub(f)
-                                                             f.cmdPrint.PerformClick()
+                                                             Ui.Answering({DialogResult.OK}, Sub() f.cmdPrint.PerformClick(), exact:=True)
                                                              restored = f.dgDaten.Columns("colCHK").Visible AndAlso Not f.dgDaten.Columns("ColCHKAnzeige").Visible
                                                          End Sub)
             Assert.Equal({1, 1}, {printed(), If(restored, 1, 0)})
@@ -341,7 +316,7 @@ Public Class ReportTests
             ' The external inspections' print button is hidden by the view (ucExterneBrandschutz.New); its handler prints the grid.
             Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, docanzahl, brandeintrag, sortierung) values ('100001', @p0, 1, '6', 'externeInfo', 0, 'Externe Überprüfungen', 6)", ThisYear)
             Dim extern = View(Of ucExterneBrandschutz)(OpenLogbook(brs), "externeInfo")
-            Ui.Answering({}, Sub() extern.GetType().GetMethod("cmdPrint_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(extern, {extern.cmdPrint, EventArgs.Empty}))
+            Ui.Answering({DialogResult.OK}, Sub() Ui.Raise(extern.cmdPrint, "OnClick"), exact:=True)
             Assert.Equal(1, printed())
             Assert.True(extern.dgExtern.Columns("colDokumente").Visible)
         Finally

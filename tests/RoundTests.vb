@@ -1,6 +1,5 @@
 ' V5 and M13: inspection rounds (ucRundgang, FRundgangedit), their defects (FRundgangMangel), pictures and camera
 ' (FWebCam), and the lookups of the defects (FLookup from the main list's admin menu).
-Imports System.Reflection
 
 Public Class RoundTests
 
@@ -12,47 +11,7 @@ Public Class RoundTests
     ''' <summary>The round view as the logbook opens it for a "rundgang" line of property 100001 (object "000").</summary>
     Private Shared Function ShowRounds(ds As TORTERIODataSource) As ucRundgang
         Dim brs = Ui.ShowMain()
-        Dim view As New ucRundgang(ds, "1", Now.Year.ToString, "100001", brs.PlugInManager, "000") With {.Dock = DockStyle.Fill}
-        brs.Controls.Add(view)
-        view.BringToFront()
-        Application.DoEvents()
-        Return view
-    End Function
-
-    ''' <summary>Runs a grid's (private) CellContentClick handler for a cell, as a click on it does.</summary>
-    Private Shared Sub ClickCell(owner As Object, handler As String, grid As DataGridView, column As String, row As Integer)
-        owner.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(owner, {grid, New DataGridViewCellEventArgs(grid.Columns(column).Index, row)})
-    End Sub
-
-    ''' <summary>
-    ''' Runs trigger; the first modal dialog of type T it opens is handed to handle (which closes it), then disposed.
-    ''' Other windows opened before it (message boxes) are cancelled; returns their captions.
-    ''' </summary>
-    Private Shared Function OnDialog(Of T As Form)(handle As Action(Of T), trigger As Action) As List(Of String)
-        Dim others As New List(Of String)
-        Dim known As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
-        Dim timer As New Timer With {.Interval = 50}
-        Dim shown As T = Nothing
-        AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso Not known.Contains(x)).ToList()
-                                       known.Add(f)
-                                       If TypeOf f Is T AndAlso shown Is Nothing Then
-                                           shown = CType(f, T)
-                                           handle(shown)
-                                       Else
-                                           others.Add(f.Text)
-                                           f.DialogResult = DialogResult.Cancel
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            trigger()
-        Finally
-            timer.Dispose()
-            If shown IsNot Nothing Then shown.Dispose()
-        End Try
-        Return others
+        Return Ui.Shown(New ucRundgang(ds, "1", Now.Year.ToString, "100001", brs.PlugInManager, "000"))
     End Function
 
     <Fact>
@@ -90,7 +49,7 @@ Public Class RoundTests
         Assert.Equal("", ticked())
 
         Dim index = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.DataBoundItem("autoid") = r1).Index
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(view, "dgRundgang_CellContentClick", grid, "colDelete", index))
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(grid, "colDelete", index))
         Assert.Equal("Anderer Monat,Vorjahr", shown())
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_rundgangmangel"))
     End Sub
@@ -104,11 +63,11 @@ Public Class RoundTests
         Dim view = ShowRounds(ds)
         PropertyService.Set("RKVView.Brandschutzmanagement.BSB.NeuerRundgangMangelUebernehmenVonLetzten", True)
         Try
-            OnDialog(Of FRundgangedit)(Sub(f)
-                                           f.tbBeschreibung.Text = "Zweiter"
-                                           Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
-                                           f.cmdClose.PerformClick()
-                                       End Sub, Sub() view.cmdAdd.PerformClick())
+            Ui.Dialog(Of FRundgangedit)(Sub() view.cmdAdd.PerformClick(), Sub(f)
+                                                                          f.tbBeschreibung.Text = "Zweiter"
+                                                                          Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
+                                                                          f.cmdClose.PerformClick()
+                                                                      End Sub)
         Finally
             PropertyService.Set("RKVView.Brandschutzmanagement.BSB.NeuerRundgangMangelUebernehmenVonLetzten", False)
         End Try
@@ -121,12 +80,12 @@ Public Class RoundTests
         Assert.Equal({"Von Rundgang übernommen", "Von Rundgang übernommen"}, Ui.Column(defects.dgMangel, "statustext"))
         defects.Close()
 
-        OnDialog(Of FRundgangedit)(Sub(f)
-                                       Assert.Equal("Zweiter", f.tbBeschreibung.Text)
-                                       f.tbKommentar.Text = "geändert"
-                                       Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
-                                       f.cmdClose.PerformClick()
-                                   End Sub, Sub() ClickCell(view, "dgRundgang_CellContentClick", view.dgRundgang, "colEdit", 1))
+        Ui.Dialog(Of FRundgangedit)(Sub() Ui.ClickCell(view.dgRundgang, "colEdit", 1), Sub(f)
+                                                                                       Assert.Equal("Zweiter", f.tbBeschreibung.Text)
+                                                                                       f.tbKommentar.Text = "geändert"
+                                                                                       Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
+                                                                                       f.cmdClose.PerformClick()
+                                                                                   End Sub)
         Assert.Equal("geändert", view.dgRundgang.Rows(1).DataBoundItem("kommentar").ToString())
     End Sub
 
@@ -138,13 +97,13 @@ Public Class RoundTests
         Dim view = ShowRounds(ds)
         Assert.False(view.dgRundgang.Columns("colImg1").Visible)
 
-        OnDialog(Of FWebCam)(Sub(f)
-                                 Dim started = Now
-                                 While f.PictureBox1.Image Is Nothing AndAlso (Now - started).TotalSeconds < 5
-                                     Application.DoEvents()
-                                 End While
-                                 f.cmdCreatePhoto.PerformClick()
-                             End Sub, Sub() ClickCell(view, "dgRundgang_CellContentClick", view.dgRundgang, "colKamera", 0))
+        Ui.Dialog(Of FWebCam)(Sub() Ui.ClickCell(view.dgRundgang, "colKamera", 0), Sub(f)
+                                                                                 Dim started = Now
+                                                                                 While f.PictureBox1.Image Is Nothing AndAlso (Now - started).TotalSeconds < 5
+                                                                                     Application.DoEvents()
+                                                                                 End While
+                                                                                 f.cmdCreatePhoto.PerformClick()
+                                                                             End Sub)
 
         Assert.Equal(1L, Db.Value("select count(*) from t_doc_ext e join t_doc_bin b on b.docid = e.docid where e.categoryid = 1460 and e.wid = 15 and e.rkv_id = @p0", "100001-000-" & round))
         Assert.Equal("1", view.dgRundgang.Rows(0).DataBoundItem("bilder").ToString())
@@ -152,17 +111,9 @@ Public Class RoundTests
         Assert.IsAssignableFrom(Of Image)(view.dgRundgang.Rows(0).Cells("colImg1").Value)
         Assert.True(view.dgRundgang.Rows(0).Height > CType(view.dgRundgang.Rows(0).Cells("colImg1").Value, Image).Height)
 
-        OnDialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(f)
-                                                     Assert.Equal(1, CType(f.Controls.OfType(Of DataGridView).Single().DataSource, DataTable).Rows.Count)
-                                                     f.Close()
-                                                 End Sub, Sub() ClickCell(view, "dgRundgang_CellContentClick", view.dgRundgang, "colBilderUpload", 0))
-        Dim pictures As Integer
-        Dim errors = OnDialog(Of FWebCam)(Sub(f)
-                                              pictures = f.FlowLayoutPanel1.Controls.OfType(Of PictureBox).Count(Function(p) p.Image IsNot Nothing)
-                                              f.cmdClose.PerformClick()
-                                          End Sub, Sub() ClickCell(view, "dgRundgang_CellContentClick", view.dgRundgang, "colKamera", 0))
-        Assert.Equal(1, pictures)
-        Assert.Empty(errors)
+        Ui.Dialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub() Ui.ClickCell(view.dgRundgang, "colBilderUpload", 0), Sub(f) Assert.Single(Ui.Column(Ui.All(Of DataGridView)(f).Single(), "name")))
+        Dim cam = Ui.Dialog(Of FWebCam)(Sub() Ui.ClickCell(view.dgRundgang, "colKamera", 0), Sub(f) f.cmdClose.PerformClick())
+        Assert.Equal(1, cam.FlowLayoutPanel1.Controls.OfType(Of PictureBox).Count(Function(p) p.Image IsNot Nothing))
     End Sub
 
     <Fact>
@@ -172,13 +123,7 @@ Public Class RoundTests
         Dim round = AddRound(Now.Date)
         Dim brs = Ui.ShowMain()
         For Each item In {brs.cmnuRundgangmangelArt, brs.cmnuKlassifizierung}
-            OnDialog(Of FLookup)(Sub(f)
-                                     Dim editor = f.Controls.OfType(Of LookupBearbeiten).Single()
-                                     Dim bar = editor.Controls.OfType(Of FlowLayoutPanel).Single()
-                                     bar.Controls.OfType(Of TextBox).Single().Text = item.Name
-                                     bar.Controls.OfType(Of Button).Single().PerformClick()
-                                     f.Close()
-                                 End Sub, Sub() item.PerformClick())
+            Ui.Dialog(Of FLookup)(Sub() item.PerformClick(), Ui.AddLookupValue(item.Name))
         Next
 
         Dim defects = ShowDefects(ds, round)
@@ -202,15 +147,10 @@ Public Class RoundTests
         Finally
             PropertyService.Set("RKVView.Core.LookupPersonenAnzeige", "")
         End Try
-        OnDialog(Of FPersauswahl)(Sub(f)
-                                      Dim grid = f.Controls.OfType(Of DataGridView).Single()
-                                      Dim muster = grid.Rows.Cast(Of DataGridViewRow).Single(Function(r) r.DataBoundItem("pnr").ToString() = "0000002").Index
-                                      GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.Columns("colAuswahl").Index, muster)})
-                                      f.Controls.OfType(Of Control).SelectMany(Function(c) c.Controls.OfType(Of Button)).Single(Function(b) b.Text = "OK").PerformClick()
-                                  End Sub, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colPNR", 0))
+        Ui.Dialog(Of FPersauswahl)(Sub() Ui.ClickCell(defects.dgMangel, "colPNR", 0), Ui.Pick("pnr", "0000002"))
         Assert.Equal("MM", defects.dgMangel.Rows(0).Cells("colVerantwortlicherIdent").Value)
 
-        ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colRaum", 0)
+        Ui.ClickCell(defects.dgMangel, "colRaum", 0)
         Dim room = Application.OpenForms.OfType(Of StandortSelector).Single()
         room.Controls.OfType(Of FlowLayoutPanel).First().Controls.OfType(Of TextBox).Single().Text = "R 1.07"
         room.AcceptButton.PerformClick()
@@ -256,10 +196,10 @@ Public Class RoundTests
         CType(defects.dgMangel.EditingControl, ComboBox).SelectedIndex = 1
         defects.dgMangel.EndEdit()
         Assert.Equal("Muster Max", defects.dgMangel.Rows(0).Cells("colVerantwortlicher").FormattedValue)
-        ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES1", 0)
-        ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES1", 0)
+        Ui.ClickCell(defects.dgMangel, "colES1", 0)
+        Ui.ClickCell(defects.dgMangel, "colES1", 0)
         Assert.Equal(New Date(2025, 3, 31), row("behebungsfrist"))
-        ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colES2", 0)
+        Ui.ClickCell(defects.dgMangel, "colES2", 0)
         Save(defects)
 
         Dim id = CInt(row("autoid"))
@@ -268,7 +208,7 @@ Public Class RoundTests
         Assert.Equal("0000002", Db.Value("select behebungsverantwortlicher from t_brandschutzbuch_rundgangmangel").ToString())
         Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'Rundgang' and eventsenderid = @p0 and statusnum <= 30 and params::text like '%<Email1>max@example.org</Email1>%'", id.ToString()))
 
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colDelES1", 0))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(defects.dgMangel, "colDelES1", 0))
         Assert.Equal("|t", Db.Value("select concat(es1, '|', es2) from t_brandschutzbuch_rundgangmangel"))
         defects.Close()
     End Sub
@@ -281,25 +221,19 @@ Public Class RoundTests
         Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang, beschreibung, behoben) values (@p0, 'Tür verstellt', false)", round)
         Dim defects = ShowDefects(ds, round)
 
-        Ui.Answering({DialogResult.OK}, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colCreateAuftrag", 0))
+        Ui.Answering({DialogResult.OK}, Sub() Ui.ClickCell(defects.dgMangel, "colCreateAuftrag", 0))
         Dim order = Db.Value("select auftragid from atv_auftrag_zuw_typed where assign_type = 'Brandschutzrundgangmangel'")
         Assert.Equal(10, CInt(Db.Value("select statusnum from t_pm_evroot where id = @p0", order)))
 
         Dim row As DataRowView = defects.dgMangel.Rows(0).DataBoundItem
         row("behebungsverantwortlicher") = "0000001"
-        row("behoben") = True
-        ClickCell(defects, "dgMangel_CellClick", defects.dgMangel, "colBehoben", 0)
+        Ui.ClickCell(defects.dgMangel, "colBehoben", 0)
         Save(defects)
         Assert.Equal(200, CInt(Db.Value("select statusnum from t_pm_evroot where id = @p0", order)))
 
-        Dim key As String = Nothing
-        OnDialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub(f)
-                                                     key = f.Text
-                                                     f.Close()
-                                                 End Sub, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colDokumente", 0))
-        Assert.Equal("Dokumente - 100001-000-" & row("autoid").ToString(), key)
+        Assert.Equal("Dokumente - 100001-000-" & row("autoid").ToString(), Ui.Dialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub() Ui.ClickCell(defects.dgMangel, "colDokumente", 0)).Text)
 
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(defects, "dgMangel_CellContentClick", defects.dgMangel, "colDelete", 0))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(defects.dgMangel, "colDelete", 0))
         Assert.Equal(0, defects.dgMangel.Rows.Count)
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_rundgangmangel"))
         defects.Close()

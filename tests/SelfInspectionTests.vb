@@ -22,48 +22,11 @@ Public Class SelfInspectionTests
 
     ''' <summary>The self-inspections view as the logbook creates it for its "eigen" line, in a window wide enough for all months.</summary>
     Private Shared Function ShowSelfInspections(jahr As String) As ucEigenkontrolle
-        Dim uc As New ucEigenkontrolle(Ds(), 1, jahr, "100001", PlugInManager.Instance, "000") With {.Dock = DockStyle.Fill}
-        Dim f As New Form With {.Size = New Size(3000, 800)}
-        f.Controls.Add(uc)
-        f.Show()
-        Application.DoEvents()
-        Return uc
+        Return Ui.Shown(New ucEigenkontrolle(Ds(), 1, jahr, "100001", PlugInManager.Instance, "000"), 3000)
     End Function
 
     Private Shared Function Ds() As TORTERIODataSource
         Return XMLProject.ActiveProject.DefaultDataSource
-    End Function
-
-    ''' <summary>A click on a grid cell as the grid reports it: CellClick, CellMouseClick, CellContentClick.</summary>
-    Private Shared Sub ClickCell(dgv As DataGridView, column As String, row As Integer, Optional button As MouseButtons = MouseButtons.Left)
-        Dim col = dgv.Columns(column).Index
-        For Each raise In {"OnCellClick", "OnCellMouseClick", "OnCellContentClick"}
-            Dim args As Object = If(raise = "OnCellMouseClick", New DataGridViewCellMouseEventArgs(col, row, 1, 1, New MouseEventArgs(button, 1, 1, 1, 0)), New DataGridViewCellEventArgs(col, row))
-            GetType(DataGridView).GetMethod(raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {args})
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' Runs action and returns the first modal window of type T it opens, after handle did its part in it (handle
-    ''' must close it); without handle the window is closed (Cancel) after its Load.
-    ''' </summary>
-    Private Shared Function Opened(Of T As Form)(action As Action, Optional handle As Action(Of T) = Nothing) As T
-        Dim found As T = Nothing
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                   If found Is Nothing AndAlso f IsNot Nothing Then
-                                       found = f
-                                       If handle Is Nothing Then f.DialogResult = DialogResult.Cancel Else handle(f)
-                                   End If
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Dispose()
-        End Try
-        Return found
     End Function
 
     ''' <summary>Speichern as the user clicks it: leaving the grid commits the row being edited.</summary>
@@ -128,7 +91,7 @@ Public Class SelfInspectionTests
         Ui.ShowMain()
         Dim uc = ShowSelfInspections("2026")
 
-        Dim f = Opened(Of FAbgeschlossenVon)(Sub() ClickCell(uc.dgEigenkontrolleEingabe, "colZuweisungen", 1))
+        Dim f = Ui.Dialog(Of FAbgeschlossenVon)(Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colZuweisungen", 1))
 
         Assert.Equal({"Mai"}, Ui.Column(f.dgAbgeschlossen, "monat"))
         Assert.Equal("Administrator", f.dgAbgeschlossen.Rows(0).Cells("colBenutzer").Value)
@@ -151,7 +114,7 @@ Public Class SelfInspectionTests
 
         Assert.Equal({"Huber Anna"}, Ui.Column(f.dgStundenaufwand, "BeauftragterName"))
         Assert.Equal(2.5D, CDec(Db.Value("select aufwand from t_brandschutzbuch_stundenaufwand where monat = 'März' and brandjahr = '2026' and objid = '000'")))
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(f.dgStundenaufwand, "colDelete", 0))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(f.dgStundenaufwand, "colDelete", 0))
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_stundenaufwand"))
     End Sub
 
@@ -175,7 +138,7 @@ Public Class SelfInspectionTests
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() zuw.cmdSave.PerformClick())
 
         Assert.Equal(True, Db.Value("select apr from t_brandschutzbuch_eigenkontrollenvorlagenzuw where vorlagenid = 1 and eigenkontrollenid = 3"))
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(names.dgVorlagen, "colDelete", 0))
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(names.dgVorlagen, "colDelete", 0))
         Assert.Equal(1L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollenvorlagen"))
     End Sub
 
@@ -225,18 +188,9 @@ Public Class SelfInspectionTests
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (rkvid, jahr, eigenkontrolleid, pnr) values ('100001', '2026', 1, '0000003')")
         Ui.ShowMain()
         Dim uc = ShowSelfInspections("2026")
-        Dim pick = Sub(rows As Integer())
-                       Opened(Of FAuswahl)(Sub() ClickCell(uc.dgEigenkontrolleEingabe, "colPNR", 0),
-                                           Sub(f)
-                                               Dim grid = f.Controls.OfType(Of DataGridView).First()
-                                               For Each r In rows
-                                                   ClickCell(grid, "colAuswahl", r)
-                                               Next
-                                               f.Controls.OfType(Of Control).SelectMany(Function(c) c.Controls.OfType(Of Button)).First(Function(b) b.Text = "OK").PerformClick()
-                                           End Sub)
-                   End Sub
+        Dim pick = Sub(pnrs As String()) Ui.Dialog(Of FAuswahl)(Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colPNR", 0), Ui.Pick("pnr", pnrs))
 
-        pick({0})
+        pick({"0000002"})
         Assert.Equal("Huber Anna;", Ui.Column(uc.dgEigenkontrolleEingabe, "idents")(0))
         Assert.Equal("0000002", Db.Value("select string_agg(pnr, ',') from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = 1 and rkvid = '100001'"))
         pick({})
@@ -255,7 +209,7 @@ Public Class SelfInspectionTests
 
         Assert.Equal({"Feuerlöscher", "Notausgänge"}, Ui.Column(f.dgEigenkontrolle, "inhalt"))
         Assert.Equal({"1", "0"}, Ui.Column(f.dgEigenkontrolle, "terMar"))
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(f.dgEigenkontrolle, "colDelete", 0))
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(f.dgEigenkontrolle, "colDelete", 0))
         Assert.Equal(2L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolle"))
     End Sub
 
@@ -269,14 +223,14 @@ Public Class SelfInspectionTests
         Ui.ShowMain()
         Dim uc = ShowSelfInspections("2026")
 
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(uc.dgEigenkontrolleEingabe, "colMar", 0, MouseButtons.Right))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colMar", 0, MouseButtons.Right))
         Assert.Equal(New DateTime(2026, 3, 1), Db.Value("select erinnerungsdt from t_fm_termine where bereich = 'BrandschutzBuch' and terkategorie = 'Eigenkontrolle-März' and zuid = 1 and zuidtext = '100001'"))
         Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'Eigenkontrolle-März' and eventsenderid = '1' and statusnum <= 30"))
         Assert.Equal("Brandschutzbuch", Ui.Column(uc.dgEigenkontrolleEingabe, "BerMar")(0))
         Save(uc)
         Assert.Equal("true März Administrator", Db.Value("select e.mar || ' ' || d.monat || ' ' || u.name from t_brandschutzbuch_eigenkontrolle e join t_brandschutzbuch_eigenkontrolledatum d on d.eigenkontrolleid = e.autoid join ixuser u on u.id = d.chuid where e.autoid = 1"))
 
-        ClickCell(uc.dgEigenkontrolleEingabe, "colMar", 0, MouseButtons.Right)
+        Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colMar", 0, MouseButtons.Right)
         Save(uc)
         Assert.Equal(False, Db.Value("select mar from t_brandschutzbuch_eigenkontrolle where autoid = 1"))
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolledatum"))
@@ -297,8 +251,8 @@ Public Class SelfInspectionTests
             Dim current = MonthColumns(Now.Month - 1)
             lastYear.nupVon.Value = 1 ' the user shows January too; shown month cells are formatted (and locked)
             lastYear.dgEigenkontrolleEingabe.Refresh()
-            Dim seen = Ui.Answering({DialogResult.OK}, Sub() ClickCell(lastYear.dgEigenkontrolleEingabe, "colJan", 0, MouseButtons.Right))
-            ClickCell(thisYear.dgEigenkontrolleEingabe, current, 0, MouseButtons.Right)
+            Dim seen = Ui.Answering({DialogResult.OK}, Sub() Ui.ClickCell(lastYear.dgEigenkontrolleEingabe, "colJan", 0, MouseButtons.Right))
+            Ui.ClickCell(thisYear.dgEigenkontrolleEingabe, current, 0, MouseButtons.Right)
 
             Assert.Equal(If(allowed, 0, 1), seen.Count)
             Assert.Equal(allowed, True.Equals(lastYear.dgEigenkontrolleEingabe.Rows(0).Cells("colJan").Value))
@@ -312,7 +266,7 @@ Public Class SelfInspectionTests
         AddSelfInspections("2026")
         Ui.ShowMain()
         Dim uc = ShowSelfInspections("2026")
-        Dim protocol = Opened(Of FMangel)(Sub() ClickCell(uc.dgEigenkontrolleEingabe, "colMangel", 1))
+        Dim protocol = Ui.Dialog(Of FMangel)(Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colMangel", 1))
         Assert.Equal("Protokollauflistung Brandschutzbuch 2026", protocol.Text)
         Assert.Contains("Notausgänge", protocol.lbUeberschrift.Text)
 
@@ -329,7 +283,7 @@ Public Class SelfInspectionTests
         Assert.Equal("Mangel,ProtokollEintrag", Db.Value("select string_agg(terkategorie, ',' order by terkategorie) from t_fm_termine where zuid = 1 and zuidtext = '100001'"))
         Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'ProtokollEintrag' and eventsenderid = '1' and statusnum <= 30"))
 
-        Ui.Answering({DialogResult.OK}, Sub() ClickCell(f.dgMangel, "colCreateAuftrag", 0))
+        Ui.Answering({DialogResult.OK}, Sub() Ui.ClickCell(f.dgMangel, "colCreateAuftrag", 0))
         Dim order = "select statusnum from t_pm_evroot p join atv_auftrag_zuw_typed z on z.auftragid = p.id where z.assign_type = 'Brandschutzeigenkontrollmangel' and z.assign_value_int = 1"
         Assert.True(CInt(Db.Value(order)) <= 30)
         f.dgMangel.Rows(0).Cells("colBehoben").Value = True
@@ -337,7 +291,7 @@ Public Class SelfInspectionTests
         f.cmdSave.PerformClick()
         Assert.True(CInt(Db.Value(order)) > 30)
 
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() ClickCell(f.dgMangel, "colDelete", 0))
+        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(f.dgMangel, "colDelete", 0))
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollemangel"))
     End Sub
 
@@ -358,11 +312,11 @@ Public Class SelfInspectionTests
         f.cmdSave.PerformClick()
         Assert.Equal("Eigenkontrolle-Jänner,Eigenkontrolle-April,Eigenkontrolle-Juli,Eigenkontrolle-Oktober", Db.Value(months, 2))
         Assert.Equal(4, Db.Value("select kontrollejahr from t_brandschutzbuch_eigenkontrolle where autoid = 2"))
-        ClickCell(f.dgEigenkontrolle, "colTerminApr", 0)
+        Ui.ClickCell(f.dgEigenkontrolle, "colTerminApr", 0)
         f.cmdSave.PerformClick()
         Assert.Equal("Eigenkontrolle-Jänner,Eigenkontrolle-Juli,Eigenkontrolle-Oktober", Db.Value(months, 1))
 
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(f.dgEigenkontrolle, "colDelete", 1))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(f.dgEigenkontrolle, "colDelete", 1))
         Assert.Equal({"Feuerlöscher"}, Ui.Column(f.dgEigenkontrolle, "inhalt"))
         Assert.Null(Db.Value(months, 2))
 
@@ -385,7 +339,7 @@ Public Class SelfInspectionTests
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagen (vorlagenname) values ('Büro')")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagenzuw (vorlagenid, eigenkontrollenid, mar) values (1, 1, true)")
         Dim brs = Ui.ShowMain()
-        Dim listed = Opened(Of FEigenkontrollenCreateCopy)(Sub() brs.cmnEigenkontrollencreate.PerformClick())
+        Dim listed = Ui.Dialog(Of FEigenkontrollenCreateCopy)(Sub() brs.cmnEigenkontrollencreate.PerformClick())
         Assert.Equal({"100001-001", "100002", "100001-000", "100002-000"}, Ui.Column(listed.dgZuweisung, "liegid"))
 
         Dim f As New FEigenkontrollenCreateCopy(Ds())
@@ -399,26 +353,6 @@ Public Class SelfInspectionTests
         Assert.Equal(New DateTime(Now.Year, 3, 1), Db.Value("select erinnerungsdt from t_fm_termine where terkategorie = 'Eigenkontrolle-März' and zuidtext = '100002'"))
     End Sub
 
-    ''' <summary>Runs action and returns the texts of the message boxes it shows (each answered OK).</summary>
-    Private Shared Function Messages(action As Action) As List(Of String)
-        Dim texts As New List(Of String)
-        Dim field = GetType(Form).Assembly.GetType("System.Windows.Forms.MessageBox+MessageBoxForm").GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible AndAlso x.DialogResult = DialogResult.None).ToList()
-                                       texts.Add(If(field.DeclaringType.IsInstanceOfType(f), CStr(field.GetValue(f)), f.Text))
-                                       f.DialogResult = DialogResult.OK
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Dispose()
-        End Try
-        Return texts
-    End Function
-
     <Fact>
     Public Sub SessionKeyOpensTheLogbookAtTheSelfInspection()
         Db.Fresh()
@@ -427,7 +361,7 @@ Public Class SelfInspectionTests
         GetType(SessionService).GetField("SessionValueChangedEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, Nothing)
         Dim brs = Ui.ShowMain()
 
-        Dim shown = Messages(Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;2;" & Now.Year))
+        Dim shown = Ui.Answering({}, Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;2;" & Now.Year), texts:=True)
 
         Dim filtered = Now.AddMilliseconds(500) ' the filter box applies the text after its delay
         While Now < filtered
@@ -438,7 +372,7 @@ Public Class SelfInspectionTests
         Assert.Equal({"Notausgänge"}, Ui.Column(uc.dgEigenkontrolleEingabe, "inhalt"))
         Assert.True(uc.dgEigenkontrolleEingabe.Rows(0).Selected)
         Assert.DoesNotContain(shown, Function(t) t.Contains("navigiert"))
-        Assert.Contains(Messages(Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;99;" & Now.Year)), Function(t) t.EndsWith("Eigenkontrolle konnte nicht gefunden werden!"))
+        Assert.Contains(Ui.Answering({}, Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;99;" & Now.Year), texts:=True), Function(t) t.EndsWith("Eigenkontrolle konnte nicht gefunden werden!"))
     End Sub
 
 End Class

@@ -17,33 +17,6 @@ Public Class ViewsTests
         Return XMLProject.ActiveProject.DefaultDataSource
     End Function
 
-    ''' <summary>The view shown in a window, as the logbook shows it in its lower panel.</summary>
-    Private Shared Function Shown(Of T As Control)(view As T) As T
-        Dim f As New Form With {.Size = New Size(1300, 800)}
-        view.Dock = DockStyle.Fill
-        f.Controls.Add(view)
-        f.Show()
-        Application.DoEvents()
-        Return view
-    End Function
-
-    ''' <summary>A click on a grid cell as the grid reports it (CellClick, then CellContentClick).</summary>
-    Private Shared Sub ClickCell(dgv As DataGridView, column As String, row As Integer)
-        Dim args As New DataGridViewCellEventArgs(dgv.Columns(column).Index, row)
-        For Each raise In {"OnCellClick", "OnCellContentClick"}
-            GetType(DataGridView).GetMethod(raise, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dgv, {args})
-        Next
-    End Sub
-
-    Private Shared Sub DoubleClick(c As Control)
-        GetType(Control).GetMethod("OnMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(c, {New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0)})
-    End Sub
-
-    ''' <summary>The values of one column of a grid's bound rows (the new-row line left out).</summary>
-    Private Shared Function Column(dgv As DataGridView, name As String) As List(Of String)
-        Return dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).Select(Function(r) CType(r.DataBoundItem, DataRowView)(name).ToString()).ToList()
-    End Function
-
     ''' <summary>Persons, the officers of object 001, the logbook's "ie" line (with the page it shows) and two fire sections.</summary>
     Private Shared Function OfficersSheet(ds As TORTERIODataSource) As ucBrowser
         Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam) values ('0000101', 'HUB', 'Huber', 'Anna'), ('0000102', '', 'Maier', 'Karl'), ('0000103', '', 'Berger', 'Eva'), ('0000104', 'WOL', 'Wolf', 'Peter')")
@@ -51,7 +24,7 @@ Public Class ViewsTests
         Db.Exec("update t_brandschutz set bs_bswart = '0000103;', perserinnerung = '0000104;0000102;', bs_ordnung = true")
         Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, brandeintrag, link, sortierung) values ('100001', @p0, 1, '1', 'ie', 'Brandschutzbeauftragter', 'https://intranet/brandschutz/bsb.html', 1)", Jahr)
         Db.Exec("insert into t_brandschutzbuch_brandabschnitt (rkvid, brandabschnitt, pnrs) values ('100001', 'BA 2 Lager', '0000104;'), ('100001', 'BA 1 Büro', '0000101;0000104;')")
-        Return Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "0"))
+        Return Ui.Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "0"))
     End Function
 
     <Fact>
@@ -63,8 +36,8 @@ Public Class ViewsTests
         Assert.Equal("Berger Eva", uc.tbBSBWart.Text)
         Assert.Equal("WOL;Maier Karl", uc.tbPersErinnerung.Text)
         Assert.True(uc.chkOrdnung.Checked)
-        Assert.Equal({"BA 1 Büro", "BA 2 Lager"}, Column(uc.dgAbschnitte, "brandabschnitt"))
-        Assert.Equal("HUB;WOL", Column(uc.dgAbschnitte, "Idents")(0))
+        Assert.Equal({"BA 1 Büro", "BA 2 Lager"}, Ui.Column(uc.dgAbschnitte, "brandabschnitt"))
+        Assert.Equal("HUB;WOL", Ui.Column(uc.dgAbschnitte, "Idents")(0))
         Assert.Equal("https://intranet/brandschutz/bsb.html", uc.SplitContainer1.Panel2.Controls.OfType(Of CefSharpBrowserControls.CefSharpBrowserWinForms).Single().Address)
 
         uc.tbBSBStv.Tag = "0000103;"
@@ -75,8 +48,8 @@ Public Class ViewsTests
         Assert.Equal("0000103;", Db.Value("select brand_vertret from t_objekt where objid = '001'"))
         Assert.Equal({False, True}, {Db.Value("select bs_ordnung from t_brandschutz"), Db.Value("select bs_plan_aktuell from t_brandschutz")})
 
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(uc.dgAbschnitte, "colDelete", 1))
-        Assert.Equal({"BA 1 Büro"}, Column(uc.dgAbschnitte, "brandabschnitt"))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(uc.dgAbschnitte, "colDelete", 1))
+        Assert.Equal({"BA 1 Büro"}, Ui.Column(uc.dgAbschnitte, "brandabschnitt"))
     End Sub
 
     <Fact>
@@ -86,73 +59,34 @@ Public Class ViewsTests
         Db.Exec("insert into t_doc_ext (docid, categoryid, wid, rkv_id) values (9, 701, 100, '100001')")
         PropertyService.Set("RKVView.Brandschutzmanagement.BSB.ShowDocumentsBrowser", True)
         Try
-            Dim browser = Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "9")).SplitContainer1.Panel2.Controls.OfType(Of CefSharpBrowserControls.CefSharpBrowserWinForms).Single()
+            Dim browser = Ui.Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "9")).SplitContainer1.Panel2.Controls.OfType(Of CefSharpBrowserControls.CefSharpBrowserWinForms).Single()
             Assert.Equal("L:\Dokumente\bso.pdf", browser.Address)
 
             Db.Exec("insert into t_doc_bin (docid, data) values (9, @p0)", New Byte() {37, 80, 68, 70})
-            browser = Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "9")).SplitContainer1.Panel2.Controls.OfType(Of CefSharpBrowserControls.CefSharpBrowserWinForms).Single()
+            browser = Ui.Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "9")).SplitContainer1.Panel2.Controls.OfType(Of CefSharpBrowserControls.CefSharpBrowserWinForms).Single()
             Assert.Equal(IO.Path.Combine(PlugInManager.AppDataPath, "Dokumente", "9", "Brandschutzordnung.pdf"), browser.Address)
         Finally
             PropertyService.Set("RKVView.Brandschutzmanagement.BSB.ShowDocumentsBrowser", False)
         End Try
     End Sub
 
-    ''' <summary>Runs action; the first modal window of type T it opens is handed to handle, then closed if still open.</summary>
-    Private Shared Function Inside(Of T As Form)(action As Action, Optional handle As Action(Of T) = Nothing) As T
-        Dim found As T = Nothing
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim f = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                   If found IsNot Nothing OrElse f Is Nothing Then Return
-                                   found = f
-                                   timer.Stop()
-                                   If handle IsNot Nothing Then handle(f)
-                                   If f.Visible AndAlso f.DialogResult = DialogResult.None Then f.DialogResult = DialogResult.Cancel
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Dispose()
-        End Try
-        Return found
-    End Function
-
-    ''' <summary>The controls of type T inside c, at any depth.</summary>
-    Private Shared Function All(Of T As Control)(c As Control) As List(Of T)
-        Dim found = c.Controls.OfType(Of T).ToList()
-        For Each child As Control In c.Controls
-            found.AddRange(All(Of T)(child))
-        Next
-        Return found
-    End Function
-
-    ''' <summary>In the host's person picker: ticks the persons and confirms.</summary>
-    Private Shared Sub Pick(f As FPersauswahl, ParamArray pnrs() As String)
-        Dim grid = All(Of DataGridView)(f).Single()
-        For Each r As DataGridViewRow In grid.Rows
-            If pnrs.Contains(CType(r.DataBoundItem, DataRowView)("pnr").ToString()) Then ClickCell(grid, "colAuswahl", r.Index)
-        Next
-        All(Of Button)(f).Single(Function(b) b.Text = "OK").PerformClick()
-    End Sub
-
     <Fact>
     Public Sub OfficersSheetPicksPersonsAndAddsFireSections()
         Dim uc = OfficersSheet(Ds())
 
-        Inside(Of FPersauswahl)(Sub() uc.cmdIpaSelectBSBWart.PerformClick(), Sub(f) Pick(f, "0000101", "0000104"))
+        Ui.Dialog(Of FPersauswahl)(Sub() uc.cmdIpaSelectBSBWart.PerformClick(), Ui.Pick("pnr", "0000101", "0000104"))
         Assert.Equal("Berger Eva;HUB;WOL", uc.tbBSBWart.Text)
         Ui.Answering({DialogResult.OK}, Sub() uc.cmdSave.PerformClick())
         Assert.Equal(New String() {"0000101", "0000103", "0000104"}, Db.Value("select bs_bswart from t_brandschutz").ToString().Split({";"c}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(p) p))
 
-        Inside(Of FEintragAdd)(Sub() uc.cmdAddAbschnitt.PerformClick(), Sub(f)
-                                                                               All(Of TextBox)(f).Single().Text = "BA 3 Keller"
-                                                                               All(Of Button)(f).Single(Function(b) b.Text = "Hinzufügen").PerformClick()
+        Ui.Dialog(Of FEintragAdd)(Sub() uc.cmdAddAbschnitt.PerformClick(), Sub(f)
+                                                                               Ui.All(Of TextBox)(f).Single().Text = "BA 3 Keller"
+                                                                               Ui.All(Of Button)(f).Single(Function(b) b.Text = "Hinzufügen").PerformClick()
                                                                            End Sub)
-        Assert.Equal({"BA 1 Büro", "BA 2 Lager", "BA 3 Keller"}, Column(uc.dgAbschnitte, "brandabschnitt"))
+        Assert.Equal({"BA 1 Büro", "BA 2 Lager", "BA 3 Keller"}, Ui.Column(uc.dgAbschnitte, "brandabschnitt"))
         Assert.Equal("100001", Db.Value("select rkvid from t_brandschutzbuch_brandabschnitt where brandabschnitt = 'BA 3 Keller'"))
 
-        Inside(Of FPersauswahl)(Sub() ClickCell(uc.dgAbschnitte, "colPNR", 2), Sub(f) Pick(f, "0000102"))
+        Ui.Dialog(Of FPersauswahl)(Sub() Ui.ClickCell(uc.dgAbschnitte, "colPNR", 2), Ui.Pick("pnr", "0000102"))
         Assert.StartsWith("0000102", Db.Value("select pnrs from t_brandschutzbuch_brandabschnitt where brandabschnitt = 'BA 3 Keller'").ToString())
     End Sub
 
@@ -164,12 +98,12 @@ Public Class ViewsTests
         Dim f As New BrsPersonAnzeige(ds, PlugInManager.Instance, 1, ModeEnum.Bsb, "0000101;0000104;", "100001", "000", EnumVonModul.ucBrowser)
         f.Show()
         Application.DoEvents()
-        Assert.Equal({"Grundkurs"}, Column(f.dgBrandSchulung, "schulungsname"))
+        Assert.Equal({"Grundkurs"}, Ui.Column(f.dgBrandSchulung, "schulungsname"))
 
         f.cbPerName.SelectedValue = "0000104"
         f.tbSchulungsname.Text = "Aufbaukurs"
         f.cmdAdd.PerformClick()
-        Assert.Equal({"Huber Anna", "Wolf Peter"}, Column(f.dgBrandSchulung, "pername"))
+        Assert.Equal({"Huber Anna", "Wolf Peter"}, Ui.Column(f.dgBrandSchulung, "pername"))
 
         f.dgBrandSchulung.Focus()
         f.dgBrandSchulung.Rows(0).Cells("colSchulungsDT").Value = Now.Date
@@ -178,11 +112,11 @@ Public Class ViewsTests
         Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
         Assert.Equal(Now.Date, CDate(Db.Value("select schulungsdt from t_brandschutz_schulung where schulungsname = 'Grundkurs'")).Date)
 
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(f.dgBrandSchulung, "colDelete", 1))
-        Assert.Equal({"Grundkurs"}, Column(f.dgBrandSchulung, "schulungsname"))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(f.dgBrandSchulung, "colDelete", 1))
+        Assert.Equal({"Grundkurs"}, Ui.Column(f.dgBrandSchulung, "schulungsname"))
         Assert.Equal(2L, Db.Value("select count(*) from t_brandschutz_schulung"))
 
-        Dim docs = Inside(Of FDoc)(Sub() GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.lbDoc, {New LinkLabelLinkClickedEventArgs(f.lbDoc.Links(0))}))
+        Dim docs = Ui.Dialog(Of FDoc)(Sub() Ui.Raise(f.lbDoc, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(f.lbDoc.Links(0))))
         Assert.Equal("Dokumente - 100001-000", docs.Text)
         Assert.Equal(DocumentAssignType.BrandschutzPerson, docs.DocAssignType)
     End Sub
@@ -200,23 +134,24 @@ Public Class ViewsTests
         Db.Exec("insert into t_doc_bin (docid, data) values (7, @p0)", New Byte() {37, 80, 68, 70})
         Try
             PlugInManager.ThemeReportFilesPath = tree
-            Dim uc = Shown(New ucPlan(PlugInManager.Instance, "100001", Jahr, ds))
+            Dim uc = Ui.Shown(New ucPlan(PlugInManager.Instance, "100001", Jahr, ds))
+            Dim openPlan As Action = Sub() Ui.Raise(uc.ListView1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 1, 1, 0))
             Assert.Equal({"100001 EG", "100001 Lage", "Fluchtwegplan"}, uc.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
 
             uc.ListView1.Items(1).Selected = True
-            DoubleClick(uc.ListView1)
+            openPlan()
             Assert.Equal(IO.Path.Combine(tree, "100001 Hauptwerk/BRANDSCHUTZPLAENE/100001 Lage.dwf"), PlugInManager.Instance.OpenedDrawing)
             uc.ListView1.Items(1).Selected = False
             uc.ListView1.Items(2).Selected = True
-            Ui.Answering({DialogResult.OK}, Sub() DoubleClick(uc.ListView1))
+            Ui.Answering({DialogResult.OK}, openPlan)
             Assert.True(IO.File.Exists(IO.Path.Combine(PlugInManager.AppDataPath, "Dokumente", "7", "Fluchtwegplan.pdf")))
 
-            Dim add = Inside(Of FDoc)(Sub() uc.cmdAddPlan.PerformClick())
+            Dim add = Ui.Dialog(Of FDoc)(Sub() uc.cmdAddPlan.PerformClick())
             Assert.Equal({"pdf", "dwf"}, add.UseExtensions)
             Assert.Equal(3, uc.ListView1.Items.Count)
 
             PlugInManager.ThemeReportFilesPath = ""
-            uc = Shown(New ucPlan(PlugInManager.Instance, "100001", Jahr, ds))
+            uc = Ui.Shown(New ucPlan(PlugInManager.Instance, "100001", Jahr, ds))
             Assert.Equal({"Fluchtwegplan"}, uc.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Finally
             PlugInManager.ThemeReportFilesPath = ""
@@ -228,13 +163,13 @@ Public Class ViewsTests
     Private Shared Function ExternalInspections(ds As TORTERIODataSource) As ucExterneBrandschutz
         Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, terbeschreibung, zuid, zuidtext, datum1, erledigungsdt, intervall1, einheit1) " &
                 "values ('Brandschutz', 'BlitzschutzPruef', 'BlitzschutzPruef', 'Prüfung der Blitzschutzanlage', 1, '100001-000', '2024-03-01', '2025-03-01', 1, 7)")
-        Return Shown(New ucExterneBrandschutz(ds, 1, 1, "100001", PlugInManager.Instance, "Externe Überprüfungen"))
+        Return Ui.Shown(New ucExterneBrandschutz(ds, 1, 1, "100001", PlugInManager.Instance, "Externe Überprüfungen"))
     End Function
 
     <Fact>
     Public Sub ExternalInspectionDatesAreShownSavedAndGetDocuments()
         Dim uc = ExternalInspections(Ds())
-        Assert.Equal({"Blitzschutzanlage"}, Column(uc.dgExtern, "obergruppe"))
+        Assert.Equal({"Blitzschutzanlage"}, Ui.Column(uc.dgExtern, "obergruppe"))
         Assert.Equal("Jahr(e)", uc.dgExtern.Rows(0).Cells("colCmb").FormattedValue)
 
         uc.dgExtern.Focus()
@@ -246,7 +181,7 @@ Public Class ViewsTests
         Assert.Equal({New Date(2024, 3, 1), New Date(2026, 6, 30), New Date(2026, 6, 1)}, {Db.Value("select datum1 from t_fm_termine"), Db.Value("select erledigungsdt from t_fm_termine"), Db.Value("select erinnerungsdt from t_fm_termine")})
         Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'BlitzschutzPruef' and statusnum <= 30"))
 
-        Dim docs = Inside(Of FDoc)(Sub() ClickCell(uc.dgExtern, "colDokumente", 0))
+        Dim docs = Ui.Dialog(Of FDoc)(Sub() Ui.ClickCell(uc.dgExtern, "colDokumente", 0))
         Assert.Equal("Dokumente - 100001-000", docs.Text)
     End Sub
 
@@ -254,25 +189,25 @@ Public Class ViewsTests
     Public Sub NextInspectionIsComputedOnlyWhenSoSet()
         Dim uc = ExternalInspections(Ds())
         uc.dgExtern.Rows(0).Cells("colLetztePruefung").Value = New Date(2026, 1, 31)
-        Assert.Equal(New Date(2025, 3, 1), CDate(Column(uc.dgExtern, "naechste").Single()))
+        Assert.Equal(New Date(2025, 3, 1), CDate(Ui.Column(uc.dgExtern, "naechste").Single()))
 
         PropertyService.Set("RKVView.Brandschutz.AutomatischeDatumsberechnung", True)
         Try
             uc.dgExtern.Rows(0).Cells("colLetztePruefung").Value = New Date(2026, 1, 31)
-            Assert.Equal(New Date(2027, 1, 31), CDate(Column(uc.dgExtern, "naechste").Single()))
+            Assert.Equal(New Date(2027, 1, 31), CDate(Ui.Column(uc.dgExtern, "naechste").Single()))
             Dim unit = uc.dgExtern.Rows(0).Cells("colCmb")
             unit.Value = unit.ParseFormattedValue("Monat(e)", unit.InheritedStyle, Nothing, Nothing)
-            Assert.Equal(New Date(2026, 2, 28), CDate(Column(uc.dgExtern, "naechste").Single()))
+            Assert.Equal(New Date(2026, 2, 28), CDate(Ui.Column(uc.dgExtern, "naechste").Single()))
             uc.dgExtern.Rows(0).Cells("colCmb").Value = -1
             uc.dgExtern.Rows(0).Cells("colLetztePruefung").Value = New Date(2026, 5, 5)
-            Assert.Equal(New Date(2026, 2, 28), CDate(Column(uc.dgExtern, "naechste").Single()))
+            Assert.Equal(New Date(2026, 2, 28), CDate(Ui.Column(uc.dgExtern, "naechste").Single()))
         Finally
             PropertyService.Set("RKVView.Brandschutz.AutomatischeDatumsberechnung", False)
         End Try
     End Sub
 
     Private Shared Function NewDrill(ds As TORTERIODataSource, text As String, performed As Date) As ucUebung
-        Dim uc = Shown(New ucUebung(ds, 1, Jahr, PlugInManager.Instance, "100001"))
+        Dim uc = Ui.Shown(New ucUebung(ds, 1, Jahr, PlugInManager.Instance, "100001"))
         uc.tbBeschreibung.Text = text
         uc.DateTimePicker1.Value = performed
         uc.chkBrandschutz.Checked = True
@@ -288,22 +223,22 @@ Public Class ViewsTests
 
         Ui.Answering({DialogResult.Yes}, Sub() uc.cmdSave.PerformClick())
 
-        Assert.Equal({"Alarmübung Ost"}, Column(uc.dguebung, "beschreibung"))
-        Assert.Equal("Alarmübung" & vbNewLine, Column(uc.dguebung, "art")(0))
+        Assert.Equal({"Alarmübung Ost"}, Ui.Column(uc.dguebung, "beschreibung"))
+        Assert.Equal("Alarmübung" & vbNewLine, Ui.Column(uc.dguebung, "art")(0))
         Assert.Equal("Anzahl: 1", uc.lbAnzahl.Text)
-        Assert.Equal("1h 30min", Column(uc.dguebung, "dauer")(0))
+        Assert.Equal("1h 30min", Ui.Column(uc.dguebung, "dauer")(0))
 
         Dim id = Db.Value("select autoid from t_brandschutzbuch_uebung")
-        Dim docs = Inside(Of FDoc)(Sub() ClickCell(uc.dguebung, "colDokumente", 0))
+        Dim docs = Ui.Dialog(Of FDoc)(Sub() Ui.ClickCell(uc.dguebung, "colDokumente", 0))
         Assert.Equal("Dokumente - 100001-" & id, docs.Text)
         Assert.Equal({New Date(Now.Year, 1, 1), New Date(Now.Year, 12, 31)}, {docs.DokLaufzeit.DatumFrom, docs.DokLaufzeit.DatumTo})
 
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(uc.dguebung, "colInaktiv", 0))
-        Assert.Empty(Column(uc.dguebung, "beschreibung"))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(uc.dguebung, "colInaktiv", 0))
+        Assert.Empty(Ui.Column(uc.dguebung, "beschreibung"))
         uc.chkInaktiv.Checked = True
-        Assert.Equal({"Alarmübung Ost"}, Column(uc.dguebung, "beschreibung"))
+        Assert.Equal({"Alarmübung Ost"}, Ui.Column(uc.dguebung, "beschreibung"))
 
-        Ui.Answering({DialogResult.Yes}, Sub() ClickCell(uc.dguebung, "colDelete", 0))
+        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(uc.dguebung, "colDelete", 0))
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_uebung"))
     End Sub
 
@@ -312,7 +247,7 @@ Public Class ViewsTests
         Dim ds = ViewsTests.Ds()
         Dim uc = NewDrill(ds, "Räumung", Now.AddMonths(-2))
         Ui.Answering({DialogResult.Yes}, Sub() uc.cmdSave.PerformClick())
-        Assert.Equal({"Räumung"}, Column(uc.dguebung, "beschreibung"))
+        Assert.Equal({"Räumung"}, Ui.Column(uc.dguebung, "beschreibung"))
 
         Db.Exec("delete from t_security_policy where objectname = 'BrandschutzBuch2MonateZurueck'")
         Ui.ShowMain()
@@ -322,7 +257,7 @@ Public Class ViewsTests
         Dim seen = Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() uc.cmdSave.PerformClick())
 
         Assert.Equal(2, seen.Count)
-        Assert.Equal({"Räumung", "Unterweisung"}, Column(uc.dguebung, "beschreibung"))
+        Assert.Equal({"Räumung", "Unterweisung"}, Ui.Column(uc.dguebung, "beschreibung"))
     End Sub
 
 End Class
