@@ -236,7 +236,7 @@ Namespace TORTERIO
                 For Each c As DataColumn In dv.Table.Columns
                     If ExcludeColumns IsNot Nothing AndAlso ExcludeColumns.Contains(c.ColumnName, StringComparer.OrdinalIgnoreCase) Then Continue For
                     If c.DataType Is GetType(Byte()) Then Continue For
-                    ors.Add(String.Format("Convert([{0}], 'System.String') LIKE '%{1}%'", c.ColumnName.Replace("]", "\]"), EscapeLike(word)))
+                    ors.Add(String.Format("Convert([{0}], 'System.String') LIKE {1}", c.ColumnName.Replace("]", "\]"), TORTERIO.BLL.DialogParts.LikeText(word)))
                 Next
                 If ors.Count > 0 Then parts.Add("(" & String.Join(" OR ", ors) & ")")
             Next
@@ -250,18 +250,6 @@ Namespace TORTERIO
         Private Shared Function Combine(a As String, b As String, useOr As Boolean) As String
             If b = "" Then Return a
             Return "(" & a & ")" & If(useOr, " OR ", " AND ") & "(" & b & ")"
-        End Function
-
-        Private Shared Function EscapeLike(text As String) As String
-            Dim sb As New Text.StringBuilder
-            For Each ch As Char In text
-                Select Case ch
-                    Case "'"c : sb.Append("''")
-                    Case "*"c, "%"c, "["c, "]"c : sb.Append("[").Append(ch).Append("]")
-                    Case Else : sb.Append(ch)
-                End Select
-            Next
-            Return sb.ToString()
         End Function
     End Class
 
@@ -298,10 +286,8 @@ Namespace TORTERIO.RKVView.CommonUIControls.Tools
 
     ''' <summary>Binds data to the host's grids.</summary>
     Public Class DataGridViewServiceProvider
-        Private Shared ReadOnly m_Registered As New List(Of DataGridView)
-
+        ''' <summary>The host registers the grid for its own services (none here).</summary>
         Public Shared Sub Register(dgv As DataGridView)
-            If Not m_Registered.Contains(dgv) Then m_Registered.Add(dgv)
         End Sub
 
         Public Shared Sub Fill(dgv As DataGridView, data As Object)

@@ -91,7 +91,7 @@ Namespace TORTERIO.BLL
 
         Public Sub New(ds As TORTERIODataSource, title As String, icon As Icon, caption As String, data As DataTable, columns As dtSpalten, keyColumn As String)
             m_Data = data.Copy()
-            m_Data.Columns.Add("auswahl", GetType(Boolean)).DefaultValue = False
+            m_Data.Columns.Add("auswahl", GetType(Boolean))
             For Each r As DataRow In m_Data.Rows
                 r("auswahl") = False
             Next
@@ -269,8 +269,7 @@ Namespace TORTERIO.BLL
 
         ''' <summary>The values of one lookup (display_name, value_str).</summary>
         Public Shared Function GetLookupWerte(ds As TORTERIODataSource, bereich As String, subBereich As String, name As String) As DataTable
-            Return ds.RunQuery("select display_name, value_str from t_fm_lookup where bereich = @b and subbereich = @s and name = @n order by sortierung, display_name",
-                               ds.GetNewParameter("@b", bereich), ds.GetNewParameter("@s", subBereich), ds.GetNewParameter("@n", name))
+            Return FMCommon.GetLookup(ds, bereich, subBereich, name)
         End Function
     End Class
 
@@ -638,9 +637,6 @@ Namespace TORTERIO.BLL.Persons
 
         Private ReadOnly m_ds As TORTERIODataSource
         Private ReadOnly m_MaxCount As Integer
-
-        Public Sub New()
-        End Sub
 
         Public Sub New(pnrs As String, maxCount As Integer, ds As TORTERIODataSource, content As FormContent, Optional initialState As FormInitialState = FormInitialState.UseTagValues,
                        Optional actions As ExternalActions = ExternalActions.DisableAllExternalActions, Optional filter As Object = Nothing)

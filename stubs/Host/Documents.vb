@@ -48,11 +48,9 @@ Namespace TORTERIO.BLL.Documents
         Termine___Ereignisse
     End Enum
 
-    ''' <summary>A stored document: id, name, extension and a small picture of it.</summary>
+    ''' <summary>A stored document: id and a small picture of it.</summary>
     Public Class Document
         Public Property Id As Integer
-        Public Property Name As String
-        Public Property Extension As String
         Public Property Thumbnail As Byte()
     End Class
 
@@ -73,10 +71,10 @@ Namespace TORTERIO.BLL.Documents
 
         ''' <summary>The document with a PNG thumbnail (at most 100 x 100) of its image; Thumbnail stays Nothing when it is no image.</summary>
         Public Shared Function LoadDocumentThumbnail(docId As Integer, ds As TORTERIODataSource) As Document
-            Dim row As DataRow = ds.GetFirstRow("select doc.id, doc.name, doc.ext, bin.data from ixdoc doc left join t_doc_bin bin on bin.docid = doc.id where doc.id = @id",
+            Dim row As DataRow = ds.GetFirstRow("select doc.id, bin.data from ixdoc doc left join t_doc_bin bin on bin.docid = doc.id where doc.id = @id",
                                                 ds.GetNewParameter("@id", docId))
             If row Is Nothing Then Return Nothing
-            Dim doc As New Document With {.Id = CInt(row("id")), .Name = row("name").ToString(), .Extension = row("ext").ToString()}
+            Dim doc As New Document With {.Id = CInt(row("id"))}
             If row.IsNull("data") Then Return doc
             Try
                 Using img As Image = TORTERIO.BLL.FMCommon.ImageFromBuffer(CType(row("data"), Byte())),
@@ -191,19 +189,11 @@ Namespace TORTERIO.BLL
     Public Class Dokumentenlaufzeit
         Public Sub New(ds As TORTERIODataSource, active As Boolean, id As Integer, key As String, bereich As String, subBereich As String, jahr As Object, wholeYear As Boolean)
             Me.Active = active
-            Me.Id = id
-            Me.Key = key
-            Me.Bereich = bereich
-            Me.SubBereich = subBereich
             Me.Jahr = jahr
             Me.WholeYear = wholeYear
         End Sub
 
         Public ReadOnly Property Active As Boolean
-        Public ReadOnly Property Id As Integer
-        Public ReadOnly Property Key As String
-        Public ReadOnly Property Bereich As String
-        Public ReadOnly Property SubBereich As String
         Public ReadOnly Property Jahr As Object
         Public ReadOnly Property WholeYear As Boolean
         Public Property DatumFrom As DateTime?
@@ -234,8 +224,7 @@ Namespace TORTERIO.BLL.DRARALIO
         Private ReadOnly m_AllowWrite As Boolean
         Private ReadOnly m_Folder As String
         Private ReadOnly m_Add As New LinkLabel With {.Text = "Dokument hinzufügen", .AutoSize = True, .Margin = New Padding(4, 6, 0, 0)}
-        Private ReadOnly m_Grid As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
-            .AutoGenerateColumns = False, .RowHeadersVisible = False, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .BackgroundColor = SystemColors.Window}
+        Private ReadOnly m_Grid As DataGridView = BLL.DialogParts.NewGrid()
         Private ReadOnly m_Close As New Button With {.Text = "Schließen", .DialogResult = DialogResult.Cancel}
         Private m_Rows As DataTable
 
@@ -274,7 +263,6 @@ Namespace TORTERIO.BLL.DRARALIO
         Public Property UseExtensions As List(Of String)
         Public Property ShowAddLink As Boolean = True
         Public Property ShowEntfernenColumn As Boolean = True
-        Public ReadOnly Property ID As Guid = Guid.NewGuid()
 
         Protected Overrides Sub OnLoad(e As EventArgs)
             MyBase.OnLoad(e)
@@ -360,10 +348,9 @@ Namespace TORTERIO.BLL.DRARALIO
         Inherits UserControl
 
         Public Sub New(ds As TORTERIODataSource, pluginManager As TORTERIO.PlugInLib.PlugInManager, categoryId As Integer, wordId As Integer, key As String, description As String, fileName As String, documentName As String)
-            DocId = Documents.DocumentHelper.AddFile(ds, categoryId, wordId, key, fileName, documentName, description, DBNull.Value, DBNull.Value)
+            Documents.DocumentHelper.AddFile(ds, categoryId, wordId, key, fileName, documentName, description, DBNull.Value, DBNull.Value)
         End Sub
 
-        Public ReadOnly Property DocId As Integer
         Public Property DocServerPath As String
         Public Property DocServerVerifyPath As String
         Public Property DocServerTimeOut As Integer

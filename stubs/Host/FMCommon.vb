@@ -106,7 +106,7 @@ Namespace TORTERIO.BLL
         End Function
 
         Private Shared Function Person(ds As TORTERIODataSource, pnr As String) As DataRow
-            Return ds.GetFirstRow("select * from t_fms_person where pnr = @pnr", ds.GetNewParameter("@pnr", pnr.Trim().TrimEnd(";"c)))
+            Return FMPerson.GetPersonErweitertByPNR(ds, pnr.Trim().TrimEnd(";"c))
         End Function
 
         Public Shared Function GetEmailFromPNR(ds As TORTERIODataSource, pnr As String, onlyFirst As Boolean, defaultValue As String) As String
@@ -136,7 +136,7 @@ Namespace TORTERIO.BLL
 
         Public Shared Function GetMaxAutoIDFromTable(ds As TORTERIODataSource, table As String, column As String) As Integer
             Dim v As Object = ds.GetValue("select max(" & column & ") from " & table)
-            Return If(v Is Nothing OrElse v Is DBNull.Value, 0, CInt(v))
+            Return If(v Is Nothing, 0, CInt(v))
         End Function
 
         ''' <summary>Telephone directory data of an employee (klappe, hauptnrbez, email).</summary>

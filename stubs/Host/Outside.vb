@@ -4,10 +4,6 @@ Namespace System.Windows.Forms.Integration
 
     Public Class ChildChangedEventArgs
         Inherits EventArgs
-        Public Sub New(previousChild As Object)
-            Me.PreviousChild = previousChild
-        End Sub
-        Public ReadOnly Property PreviousChild As Object
     End Class
 
     ''' <summary>Stand-in for WindowsFormsIntegration's ElementHost (not in Mono): holds the WPF child, shows nothing of it.</summary>
@@ -23,9 +19,8 @@ Namespace System.Windows.Forms.Integration
                 Return m_Child
             End Get
             Set(value As Object)
-                Dim previous As Object = m_Child
                 m_Child = value
-                RaiseEvent ChildChanged(Me, New ChildChangedEventArgs(previous))
+                RaiseEvent ChildChanged(Me, New ChildChangedEventArgs())
             End Set
         End Property
     End Class
@@ -37,7 +32,6 @@ Namespace WebCam_Capture
     Public Class WebcamEventArgs
         Inherits EventArgs
         Public Property WebCamImage As Image
-        Public Property FrameNumber As ULong
     End Class
 
     Public Delegate Sub WebCamEventHandler(source As Object, e As WebcamEventArgs)
@@ -75,7 +69,7 @@ Namespace WebCam_Capture
                 g.Clear(Color.DimGray)
                 g.DrawString("Kamera " & Now.ToString("HH:mm:ss") & " #" & FrameNumber, SystemFonts.DefaultFont, Brushes.White, 5, 5)
             End Using
-            RaiseEvent ImageCaptured(Me, New WebcamEventArgs With {.WebCamImage = bmp, .FrameNumber = FrameNumber})
+            RaiseEvent ImageCaptured(Me, New WebcamEventArgs With {.WebCamImage = bmp})
         End Sub
     End Class
 

@@ -1,6 +1,5 @@
 ' Stand-in for the host's process engine client (T_PM_EVROOT). The process engine itself is a host server and is
 ' not rebuilt: a process is its row of T_PM_EVROOT, open while statusnum <= 30.
-Imports System.Data.Common
 Imports System.Xml
 Imports System.Xml.Serialization
 Imports TORTERIO.XMLStructure
@@ -18,10 +17,9 @@ Namespace TORTERIO.PM.Runtime.ClientInterface
 
         ''' <summary>Starts a process of the key with the parameters (Termin, BrandschutzbuchQuartal) as xml; returns its id.</summary>
         Public Shared Function CreateEvent(ds As TORTERIODataSource, bereich As String, subBereich As String, key As Object, parameters As Object, userId As Integer) As Integer
-            ds.ExcecuteNonQuery("insert into t_pm_evroot (bereich, subbereich, eventsenderid, params, statusnum, crdat, cruid) values (@bereich, @subbereich, @key, @params, @status, getdate(), @uid)",
+            Return CInt(ds.GetValue("insert into t_pm_evroot (bereich, subbereich, eventsenderid, params, statusnum, crdat, cruid) values (@bereich, @subbereich, @key, @params, @status, getdate(), @uid) returning id",
                                 ds.GetNewParameter("@bereich", bereich), ds.GetNewParameter("@subbereich", subBereich), ds.GetNewParameter("@key", CStr(key)),
-                                ds.GetNewParameter("@params", ToXml(parameters)), ds.GetNewParameter("@status", StatusOpen), ds.GetNewParameter("@uid", userId))
-            Return CInt(ds.GetValue("select max(id) from t_pm_evroot"))
+                                ds.GetNewParameter("@params", ToXml(parameters)), ds.GetNewParameter("@status", StatusOpen), ds.GetNewParameter("@uid", userId)))
         End Function
 
         ''' <summary>Aborts the open processes of the key, then starts a new one.</summary>

@@ -60,13 +60,7 @@ Namespace TORTERIO.PlugInLib
     Public Class PlugInInfo
         Inherits Attribute
         Public Sub New(name As String, hasUserInterface As Boolean, description As String, isService As Boolean, Optional iconName As String = "", Optional showInMenu As Boolean = True)
-            Me.Name = name
-            Me.HasUserInterface = hasUserInterface
-            Me.Description = description
         End Sub
-        Public ReadOnly Property Name As String
-        Public ReadOnly Property HasUserInterface As Boolean
-        Public ReadOnly Property Description As String
     End Class
 
     ''' <summary>Names the security objects a plug-in checks.</summary>
@@ -74,9 +68,7 @@ Namespace TORTERIO.PlugInLib
     Public Class SecurityInfoAttribute
         Inherits Attribute
         Public Sub New(ParamArray objectNames() As String)
-            Me.ObjectNames = objectNames
         End Sub
-        Public ReadOnly Property ObjectNames As String()
     End Class
 
     ''' <summary>Base control of a plug-in with a user interface; the host sets the container and the manager.</summary>
@@ -128,12 +120,9 @@ Namespace TORTERIO.PlugInLib
         Public Shared Property Instance As PlugInManager
         Public Shared Property ReportsPath As String = ""
         Public Shared Property AppDataPath As String = IO.Path.GetTempPath()
-        ''' <summary>What ShowHelp was last asked for (the host opens the help file there).</summary>
-        Public Shared Property LastHelpTopic As String
 
         Public Property SecurityProvider As Secure.Interface.ISecurityProvider
         Public ReadOnly Property SearchProviders As New Dictionary(Of String, Search.SearchProviderBase)
-        Public ReadOnly Property PlugIns As New List(Of IPlugIn)
         ''' <summary>Answers of QueryInformation by (key, queried); the host fills them from its tree.</summary>
         Public ReadOnly Property Information As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
         ''' <summary>The drawing last handed to the host's viewer.</summary>
@@ -161,7 +150,6 @@ Namespace TORTERIO.PlugInLib
                     created.Add(p)
                 End If
             Next
-            PlugIns.AddRange(created)
             Return created
         End Function
 
@@ -207,7 +195,6 @@ Namespace TORTERIO.PlugInLib
         End Sub
 
         Public Shared Sub ShowHelp(owner As Control, topic As String)
-            LastHelpTopic = topic
             MessageBox.Show(owner, "Hilfe: " & topic, "Hilfe")
         End Sub
     End Class

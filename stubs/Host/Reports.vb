@@ -6,16 +6,9 @@ Imports System.Text.RegularExpressions
 Namespace Microsoft.Reporting.WinForms
 
     Public Class ReportParameter
-        Public Sub New(name As String)
-            Me.Name = name
-        End Sub
         Public Sub New(name As String, value As String)
             Me.Name = name
             Values.Add(value)
-        End Sub
-        Public Sub New(name As String, values As String())
-            Me.Name = name
-            Me.Values.AddRange(values)
         End Sub
         Public Property Name As String
         Public ReadOnly Property Values As New List(Of String)
@@ -115,9 +108,6 @@ Namespace TORTERIO.BLL.DRARALIO
             Me.Group = group
             Me.Ids = ids
             Me.Connection = connection
-            Me.UserName = userName
-            Me.Style = style
-            Me.Ausgabe = ausgabe
             Text = "Berichte - " & group
             Size = New Size(900, 600)
             Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 32}
@@ -125,18 +115,13 @@ Namespace TORTERIO.BLL.DRARALIO
             AddHandler run.Click, Sub() RunReport()
             bar.Controls.Add(m_Reports)
             bar.Controls.Add(run)
-            For Each pair In {Tuple.Create("Anordnen", 0), Tuple.Create("Minimieren", 1), Tuple.Create("Wiederherstellen", 2)}
-                Dim b As New Button With {.Text = pair.Item1, .AutoSize = True}
-                Dim kind As Integer = pair.Item2
-                AddHandler b.Click, Sub()
-                                        Select Case kind
-                                            Case 0 : RaiseEvent ArrangeReportWindows(Me, EventArgs.Empty)
-                                            Case 1 : RaiseEvent MinimizeReportWindows(Me, EventArgs.Empty)
-                                            Case Else : RaiseEvent RestoreReportWindows(Me, EventArgs.Empty)
-                                        End Select
-                                    End Sub
-                bar.Controls.Add(b)
-            Next
+            Dim arrange As New Button With {.Text = "Anordnen", .AutoSize = True}
+            Dim minimize As New Button With {.Text = "Minimieren", .AutoSize = True}
+            Dim restore As New Button With {.Text = "Wiederherstellen", .AutoSize = True}
+            AddHandler arrange.Click, Sub() RaiseEvent ArrangeReportWindows(Me, EventArgs.Empty)
+            AddHandler minimize.Click, Sub() RaiseEvent MinimizeReportWindows(Me, EventArgs.Empty)
+            AddHandler restore.Click, Sub() RaiseEvent RestoreReportWindows(Me, EventArgs.Empty)
+            bar.Controls.AddRange({arrange, minimize, restore})
             Controls.Add(m_Tabs)
             Controls.Add(m_Info)
             Controls.Add(bar)
@@ -151,9 +136,6 @@ Namespace TORTERIO.BLL.DRARALIO
         Public ReadOnly Property Group As String
         Public ReadOnly Property Ids As Object
         Public ReadOnly Property Connection As System.Data.Common.DbConnection
-        Public ReadOnly Property UserName As String
-        Public ReadOnly Property Style As ReportWindowStyle
-        Public ReadOnly Property Ausgabe As EnumReportAusgabe
         Public Property Filter As FilterScope
         Public ReadOnly Property SQLParameters As New SQLParameterList
         Public ReadOnly Property ReportParameters As New List(Of Microsoft.Reporting.WinForms.ReportParameter)

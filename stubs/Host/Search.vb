@@ -53,7 +53,6 @@ Namespace TORTERIO.Search
         ''' <summary>A parameter compared with an SQL expression instead of a column.</summary>
         Public Sub New(name As String, caption As String, dataType As Type, compare As ISearchParameter.Dataxs, searchType As SearchTypeEnum, sqlExpression As String)
             Me.New(name, caption, dataType, compare, "", False, name)
-            Me.SearchType = searchType
             Me.SQLExpression = sqlExpression
         End Sub
 
@@ -81,7 +80,6 @@ Namespace TORTERIO.Search
         Public Property Compare As ISearchParameter.Dataxs
         Public Property Description As String
         Public Property Column As String
-        Public Property SearchType As SearchTypeEnum = SearchTypeEnum.Text
         Public Property SQLExpression As String
     End Class
 
@@ -122,11 +120,6 @@ Namespace TORTERIO.Search
         Public ReadOnly Property Parameters As List(Of ISearchParameter)
             Get
                 Return m_Parameters
-            End Get
-        End Property
-        Public ReadOnly Property ItemTitleColumn As String
-            Get
-                Return m_ItemTitleColumn
             End Get
         End Property
 

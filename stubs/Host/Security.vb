@@ -59,16 +59,18 @@ Namespace DRARALIOSecurity
         Public Function Policy(objectName As String, rkvId As String) As DRARALIOSecurityPolicy
             Dim dt As DataTable = m_ds.RunQuery("select rkv_id, allowread, allowwrite, grouplevel from t_security_policy where userid = @uid and objectname = @name",
                                                 m_ds.GetNewParameter("@uid", m_User.ID), m_ds.GetNewParameter("@name", objectName))
-            Dim general As DataRow = Nothing, dependent As DataRow = Nothing
+            Dim general As DataRow = Nothing, exact As DataRow = Nothing, [property] As DataRow = Nothing
             For Each r As DataRow In dt.Rows
                 Dim rowRkv As String = If(r.IsNull("rkv_id"), "", r("rkv_id").ToString())
                 If rowRkv = "" Then
                     general = r
-                ElseIf rkvId IsNot Nothing AndAlso (String.Equals(rowRkv, rkvId, StringComparison.OrdinalIgnoreCase) OrElse (rkvId.Length >= 6 AndAlso String.Equals(rowRkv, rkvId.Substring(0, 6), StringComparison.OrdinalIgnoreCase))) Then
-                    dependent = r
+                ElseIf String.Equals(rowRkv, rkvId, StringComparison.OrdinalIgnoreCase) Then
+                    exact = r
+                ElseIf rkvId IsNot Nothing AndAlso rkvId.Length >= 6 AndAlso String.Equals(rowRkv, rkvId.Substring(0, 6), StringComparison.OrdinalIgnoreCase) Then
+                    [property] = r
                 End If
             Next
-            Dim found As DataRow = If(dependent, general)
+            Dim found As DataRow = If(exact, If([property], general))
             If found Is Nothing Then Return New DRARALIOSecurityPolicy(False, False, 9999)
             Return New DRARALIOSecurityPolicy(CBool(found("allowread")), CBool(found("allowwrite")), CInt(found("grouplevel")))
         End Function

@@ -17,10 +17,6 @@ Namespace TORTERIO.BLL
         Public Property Intervall As String
         Public Property InterUnit As String
         Public Property ValueChangedAktivieren As Boolean
-
-        Protected Sub OnDokumenteClicked()
-            RaiseEvent DokumenteClicked(Me, New System.Windows.RoutedEventArgs())
-        End Sub
     End Class
 
 End Namespace

@@ -28,7 +28,7 @@ Namespace Start
                 RunScript(connectionString, Path.Combine(baseDir, "db", "seed.sql"))
             End If
 
-            Dim ds As TORTERIODataSource = Connect(settings("DataSource"), connectionString, CInt(settings("UserId")))
+            Connect(settings("DataSource"), connectionString, CInt(settings("UserId")))
             PlugInManager.ReportsPath = Path.Combine(baseDir, settings("ReportsPath"))
             PlugInManager.AppDataPath = Path.Combine(baseDir, settings("AppDataPath"))
             Directory.CreateDirectory(PlugInManager.AppDataPath)
@@ -78,7 +78,7 @@ Namespace Start
             Dim ds As New TORTERIODataSource(dataSourceName, connectionString)
             XMLProject.ActiveProject = New XMLProject()
             XMLProject.ActiveProject.AddDataSource(ds)
-            Dim provider As New DRARALIOSecurity.DRARALIOSecurityProvider(ds, userId)
+            Dim signIn As New DRARALIOSecurity.DRARALIOSecurityProvider(ds, userId) ' sets Instance
             Return ds
         End Function
 
