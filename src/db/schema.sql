@@ -200,7 +200,7 @@ create table t_brandschutz_schulung (
     schulungsdt    timestamp
 );
 
--- Logbook lines; rows with rkv_id 'DRARALIO_DEF' / 'LROOE_DEF' are the template (jahr NULL).
+-- Logbook lines; rows with rkv_id 'DRARALIO_DEF' are the template (jahr NULL).
 create table t_brandschutzbuch (
     autoid        serial primary key,
     rkv_id        citext,

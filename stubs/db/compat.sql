@@ -7,7 +7,7 @@
 --
 -- Apply after stubs/db/host.sql and src/db/schema.sql, with psql -v ON_ERROR_STOP=1, as a superuser (the
 -- int -> boolean assignment cast updates pg_cast). Function bodies that name tables are checked only when
--- called. Every object below names one caller in src/*.vb.
+-- called. Every object below names its callers in src/*.vb.
 
 set check_function_bodies = off;
 
@@ -51,19 +51,11 @@ create function isnull(boolean, integer) returns boolean
     language sql immutable parallel safe
     as $$ select coalesce($1, $2 <> 0) $$;
 
--- len(x): number of characters without trailing blanks. The text overload takes text, citext, literals and
--- untyped parameters; the polymorphic one any other scalar (SQL Server converts a number to its text
--- first, len(12345) = 5).
--- Caller (text): BRSMain.4.vb:175  len(zuidtext) > 0 ; FDatenHistorie.vb:164  len(eigendatum.monat)
--- Caller (any): none in src today (every len() argument is a citext column of schema.sql); kept so that
---               len() of a non-text column works (notes/dblayer.md: FDatenHistorie.vb:164 passes an int
---               when eigendatum.monat is an integer column).
+-- len(x): number of characters without trailing blanks, of text, citext, literals and untyped parameters.
+-- Callers: BRSMain.4.vb:175  len(zuidtext) > 0 ; FDatenHistorie.vb:164  len(eigendatum.monat)
 create function len(text) returns integer
     language sql immutable parallel safe
     as $$ select length(rtrim($1)) $$;
-create function len(anynonarray) returns integer
-    language sql immutable parallel safe
-    as $$ select length(rtrim($1::text)) $$;
 
 -- charindex(find, search, start): 1-based position of find in search from start (start < 1 counts as 1),
 -- 0 when absent; case-insensitive like the SQL Server default collation.
@@ -90,32 +82,15 @@ create function iif(boolean, anycompatible, anycompatible) returns anycompatible
     language sql immutable parallel safe
     as $$ select case when $1 then $2 else $3 end $$;
 
--- year(d) / month(d) for timestamp (datetime columns and getdate()), date and timestamptz. The date overload
--- also keeps a date argument from being resolved to the timestamptz overload (date casts implicitly to
--- both), the timestamptz one serves timestamptz values (Npgsql sends a UTC DateTime parameter as
--- timestamptz).
--- Callers: Dblayer.3.vb:188  Jahr < year(GETDATE()) ; Dblayer.vb:165  year(LaufzeitVon) (timestamp);
---          date columns of schema.sql (abgeschlossen, behebungsfrist, ...) and timestamptz have no direct
---          caller in src today.
+-- year(d) / month(d) for timestamp (datetime columns and getdate(); a date casts to it).
+-- Callers: Dblayer.3.vb:188  Jahr < year(GETDATE()) ; Dblayer.vb:165  year(LaufzeitVon)
 create function year(timestamp) returns integer
     language sql immutable parallel safe
-    as $$ select extract(year from $1)::integer $$;
-create function year(date) returns integer
-    language sql immutable parallel safe
-    as $$ select extract(year from $1)::integer $$;
-create function year(timestamptz) returns integer
-    language sql stable parallel safe
     as $$ select extract(year from $1)::integer $$;
 
 -- Callers: BRSMain.6.vb:411  Month(rund.RundgangWann) ; Brandschutz.vb:174  MONTH(GETDATE()) > 1
 create function month(timestamp) returns integer
     language sql immutable parallel safe
-    as $$ select extract(month from $1)::integer $$;
-create function month(date) returns integer
-    language sql immutable parallel safe
-    as $$ select extract(month from $1)::integer $$;
-create function month(timestamptz) returns integer
-    language sql stable parallel safe
     as $$ select extract(month from $1)::integer $$;
 
 -- left(date, n): SQL Server converts a date to text as 'yyyy-mm-dd' first.
@@ -234,34 +209,15 @@ $$;
 -- Catalog: sys.objects and object_id()
 -- ---------------------------------------------------------------------------------------------------------
 
--- sys.objects: the routines, tables and views of schemas public and dbo with SQL Server's type codes
--- ('P' procedure, 'FN' scalar function, 'TF' table-valued function, 'U' table, 'V' view).
+-- sys.objects: the routines of schemas public and dbo with SQL Server's type codes ('P' procedure, 'FN' function).
 -- Caller: Dblayer.8.vb:238  SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[spUpdate...]') AND type in (N'P', N'PC')
 create view sys.objects as
-    select p.oid::integer                  as object_id,
-           p.proname::text                 as name,
-           n.oid::integer                  as schema_id,
-           case when p.prokind = 'p' then 'P'
-                when p.prokind = 'a' then 'AF'
-                when p.proretset then 'TF'
-                else 'FN' end              as type,
-           case when p.prokind = 'p' then 'SQL_STORED_PROCEDURE'
-                when p.prokind = 'a' then 'AGGREGATE_FUNCTION'
-                when p.proretset then 'SQL_TABLE_VALUED_FUNCTION'
-                else 'SQL_SCALAR_FUNCTION' end as type_desc
+    select p.oid::integer                                      as object_id,
+           p.proname::text                                     as name,
+           case when p.prokind = 'p' then 'P' else 'FN' end    as type
       from pg_proc p
       join pg_namespace n on n.oid = p.pronamespace
-     where n.nspname in ('public', 'dbo')
-    union all
-    select c.oid::integer,
-           c.relname::text,
-           n.oid::integer,
-           case when c.relkind = 'v' then 'V' else 'U' end,
-           case when c.relkind = 'v' then 'VIEW' else 'USER_TABLE' end
-      from pg_class c
-      join pg_namespace n on n.oid = c.relnamespace
-     where n.nspname in ('public', 'dbo')
-       and c.relkind in ('r', 'p', 'v');
+     where n.nspname in ('public', 'dbo');
 
 -- object_id(name): the object_id of sys.objects for a name written as name, [name], dbo.name or [dbo].[name]
 -- (case-insensitive; the schema part is ignored, T-SQL's dbo covers both public and dbo here); NULL when
@@ -286,24 +242,13 @@ create function tsql_bool_eq_int(boolean, integer) returns boolean
     language sql immutable parallel safe as $$ select $1::integer = $2 $$;
 create function tsql_bool_ne_int(boolean, integer) returns boolean
     language sql immutable parallel safe as $$ select $1::integer <> $2 $$;
-create function tsql_int_eq_bool(integer, boolean) returns boolean
-    language sql immutable parallel safe as $$ select $1 = $2::integer $$;
-create function tsql_int_ne_bool(integer, boolean) returns boolean
-    language sql immutable parallel safe as $$ select $1 <> $2::integer $$;
 
 -- Caller: DBLayer.5.vb:30  T_Brandschutzbuch_Rundgangmangel.behoben=1 ; Dblayer.2.vb:164  InActive = 0
 create operator = (leftarg = boolean, rightarg = integer, function = tsql_bool_eq_int,
-                   commutator = =, negator = <>, restrict = eqsel, join = eqjoinsel);
+                   negator = <>, restrict = eqsel, join = eqjoinsel);
 -- Caller: Dblayer.3.vb:96  isnull(IsMangel,0) <> 0
 create operator <> (leftarg = boolean, rightarg = integer, function = tsql_bool_ne_int,
-                    commutator = <>, negator = =, restrict = neqsel, join = neqjoinsel);
--- Caller: Brandschutz.vb:150  "case when (...) then 1 else 0 end" compared with the Boolean search
---         parameter "offen" (searchparamoffen, Operand.Equal, Brandschutz.vb:258) - int = bool.
-create operator = (leftarg = integer, rightarg = boolean, function = tsql_int_eq_bool,
-                   commutator = =, negator = <>, restrict = eqsel, join = eqjoinsel);
--- No direct caller: negator of =(integer, boolean) above (NOT (case ... end = @offen)).
-create operator <> (leftarg = integer, rightarg = boolean, function = tsql_int_ne_bool,
-                    commutator = <>, negator = =, restrict = neqsel, join = neqjoinsel);
+                    negator = =, restrict = neqsel, join = neqjoinsel);
 
 -- int -> boolean as an ASSIGNMENT cast (it is explicit-only in PostgreSQL): INSERT/UPDATE may write 0/1
 -- into bit columns, as literals or as integer parameters.
@@ -335,53 +280,21 @@ create function tsql_num(text) returns numeric
     as $$ select case when $1 ~ '^\s*[-+]?[0-9]+(\.[0-9]*)?\s*$' then btrim($1)::numeric end $$;
 
 create function tsql_text_eq_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) =  $2 $$;
-create function tsql_text_ne_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) <> $2 $$;
 create function tsql_text_lt_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) <  $2 $$;
-create function tsql_text_gt_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) >  $2 $$;
-create function tsql_text_le_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) <= $2 $$;
 create function tsql_text_ge_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) >= $2 $$;
 create function tsql_int_eq_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 =  tsql_num($2) $$;
-create function tsql_int_ne_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 <> tsql_num($2) $$;
-create function tsql_int_lt_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 <  tsql_num($2) $$;
-create function tsql_int_gt_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 >  tsql_num($2) $$;
-create function tsql_int_le_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 <= tsql_num($2) $$;
-create function tsql_int_ge_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 >= tsql_num($2) $$;
 
 -- text = int. Callers: BRSMain.7.vb:311  bsb.Jahr=year(getdate()) ;
 --                     DBLayer.5.vb:25  substring(RKV_ID,12,5) = T_Brandschutzbuch_Rundgang.AutoID
 create operator = (leftarg = text, rightarg = integer, function = tsql_text_eq_int,
-                   commutator = =, negator = <>, restrict = eqsel, join = eqjoinsel);
--- text <> int. No direct caller: negator of text = int (NOT (Jahr = year(GETDATE())), Dblayer.3.vb:188).
-create operator <> (leftarg = text, rightarg = integer, function = tsql_text_ne_int,
-                    commutator = <>, negator = =, restrict = neqsel, join = neqjoinsel);
+                   commutator = =, restrict = eqsel, join = eqjoinsel);
 -- text < int. Caller: Dblayer.3.vb:188  Jahr < year(GETDATE())
 create operator < (leftarg = text, rightarg = integer, function = tsql_text_lt_int,
-                   commutator = >, negator = >=, restrict = scalarltsel, join = scalarltjoinsel);
--- text > int. No direct caller: commutator of int < text and negator of text <= int.
-create operator > (leftarg = text, rightarg = integer, function = tsql_text_gt_int,
-                   commutator = <, negator = <=, restrict = scalargtsel, join = scalargtjoinsel);
--- text <= int. No direct caller: negator of text > int and commutator of int >= text.
-create operator <= (leftarg = text, rightarg = integer, function = tsql_text_le_int,
-                    commutator = >=, negator = >, restrict = scalarlesel, join = scalarlejoinsel);
+                   negator = >=, restrict = scalarltsel, join = scalarltjoinsel);
 -- text >= int. Caller: BRSMain.4.vb:179  jahr >=2014
 create operator >= (leftarg = text, rightarg = integer, function = tsql_text_ge_int,
-                    commutator = <=, negator = <, restrict = scalargesel, join = scalargejoinsel);
+                    negator = <, restrict = scalargesel, join = scalargejoinsel);
 -- int = text. Callers: FDatenHistorie.vb:180  eigen.AutoID = track.primarykeyvalue ;
 --                     FDatenHistorie.vb:187  ixdoc.id = track.PrimaryKeyValue
 create operator = (leftarg = integer, rightarg = text, function = tsql_int_eq_text,
-                   commutator = =, negator = <>, restrict = eqsel, join = eqjoinsel);
--- int <> text. No direct caller: negator of int = text (and commutator of text <> int).
-create operator <> (leftarg = integer, rightarg = text, function = tsql_int_ne_text,
-                    commutator = <>, negator = =, restrict = neqsel, join = neqjoinsel);
--- int < text. No direct caller: commutator of text > int.
-create operator < (leftarg = integer, rightarg = text, function = tsql_int_lt_text,
-                   commutator = >, negator = >=, restrict = scalarltsel, join = scalarltjoinsel);
--- int > text. No direct caller: commutator of text < int (Dblayer.3.vb:188, when the planner swaps sides).
-create operator > (leftarg = integer, rightarg = text, function = tsql_int_gt_text,
-                   commutator = <, negator = <=, restrict = scalargtsel, join = scalargtjoinsel);
--- int <= text. No direct caller: commutator of text >= int (BRSMain.4.vb:179, when the planner swaps sides).
-create operator <= (leftarg = integer, rightarg = text, function = tsql_int_le_text,
-                    commutator = >=, negator = >, restrict = scalarlesel, join = scalarlejoinsel);
--- int >= text. No direct caller: commutator of text <= int.
-create operator >= (leftarg = integer, rightarg = text, function = tsql_int_ge_text,
-                    commutator = <=, negator = <, restrict = scalargesel, join = scalargejoinsel);
+                   commutator = =, restrict = eqsel, join = eqjoinsel);

@@ -64,11 +64,7 @@ create table t_fms_person (
 -- Telephone directory view of the employees. Read: HauptNrBez by Id = PNR (Dblayer.2.vb:218);
 -- hauptnrbez, klappe, email (Dblayer.7.vb:25-38 via FMCommon.GetMitarbeiterDaten).
 create view t_telvz_vwmitarbeitererw as
-    select p.pnr                                                 as id,
-           p.ident,
-           p.fnam,
-           p.vnam,
-           (rtrim(p.fnam::text) || ' ' || rtrim(p.vnam::text))::citext as name,
+    select p.pnr as id,
            p.email,
            p.hauptnrbez,
            p.klappe
@@ -216,13 +212,11 @@ create table t_pm_evroot (
     bereich        citext,
     subbereich     citext,
     eventsenderid  citext,
-    eventname      citext,
     params         xml,
     statusnum      integer,
     crdat          timestamp,
     cruid          integer,
-    chdat          timestamp,
-    chuid          integer
+    chdat          timestamp
 );
 
 -- Lookup values (FLookup, LookupBearbeiten, ComboLookupValues, FMCommon.GetLookup). Read: id, display_name,
@@ -261,8 +255,7 @@ create table atv_auftrag_zuw_typed (
     id                serial primary key,
     auftragid         integer,
     assign_type       citext,
-    assign_value_int  integer,
-    assign_value_str  citext
+    assign_value_int  integer
 );
 
 -- Document categories and their words (positions), created by the plug-in at start (FMDocuments.CreateCategory /

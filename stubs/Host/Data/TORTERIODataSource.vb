@@ -48,7 +48,7 @@ Namespace TORTERIO.XMLStructure
         End Property
 
         ''' <summary>The PostgreSQL connection underneath (opened if needed).</summary>
-        Public Function GetNpgsqlConnection() As NpgsqlConnection
+        Friend Function GetNpgsqlConnection() As NpgsqlConnection
             EnsureOpen()
             Return m_Conn
         End Function
@@ -166,7 +166,6 @@ Namespace TORTERIO.XMLStructure
         Friend Function PrepareCommand(sql As String, parameters As IEnumerable, Optional rewrite As Boolean = True) As NpgsqlCommand
             EnsureOpen()
             Dim cmd As New NpgsqlCommand(If(rewrite, TSqlRewrite.Rewrite(sql), sql), m_Conn)
-            If Environment.GetEnvironmentVariable("I4TRACE") IsNot Nothing Then IO.File.AppendAllText("/tmp/i4/trace.sql", cmd.CommandText & vbLf & String.Join(",", parameters.Cast(Of Object).Where(Function(x) x IsNot Nothing).Select(Function(x) DirectCast(x, IDataParameter).ParameterName & "=" & Convert.ToString(DirectCast(x, IDataParameter).Value))) & vbLf & "-----" & vbLf)
             If m_Root IsNot Nothing Then cmd.Transaction = m_Root
             If parameters IsNot Nothing Then
                 For Each p In parameters
@@ -257,46 +256,13 @@ Namespace TORTERIO.XMLStructure
 
         ''' <summary>An adapter whose Fill runs the command (T-SQL, rewritten when it runs).</summary>
         Public Function GetDataAdapter(command As IDbCommand) As DbDataAdapter
-            If TypeOf command Is TSqlCommand Then Return New TSqlDataAdapter(DirectCast(command, TSqlCommand))
-            Dim cmd = DirectCast(m_Wrapper.CreateCommand(), TSqlCommand)
-            If command IsNot Nothing Then
-                cmd.CommandText = command.CommandText
-                For Each p In command.Parameters
-                    cmd.Parameters.Add(MakeParameter(DirectCast(p, IDataParameter).ParameterName, DirectCast(p, IDataParameter).Value))
-                Next
-            End If
-            Return New TSqlDataAdapter(cmd)
+            Return New TSqlDataAdapter(DirectCast(command, TSqlCommand))
         End Function
 
-        ''' <summary>
-        ''' Runs a routine of the compatibility layer: "call" for a procedure, "select" for a function. The
-        ''' parameters go by name when the routine has arguments of those names, otherwise in the given order.
-        ''' </summary>
+        ''' <summary>Calls a procedure of the compatibility layer, the parameters going by name.</summary>
         Public Sub ExcecuteProcedure(name As String, parameters() As DbParameter)
-            Dim routineName = name.Trim().Trim("["c, "]"c)
-            Dim schemaName As String = Nothing
-            Dim dot = routineName.LastIndexOf("."c)
-            If dot >= 0 Then
-                schemaName = routineName.Substring(0, dot).Trim("["c, "]"c)
-                routineName = routineName.Substring(dot + 1).Trim("["c, "]"c)
-            End If
-            Dim lookup = "select n.nspname, p.proname, p.prokind::text as prokind, coalesce(array_to_string(p.proargnames, ','), '') as argnames " &
-                         "from pg_proc p join pg_namespace n on n.oid = p.pronamespace " &
-                         "where lower(p.proname) = lower(@name) and (@schema::text is null or lower(n.nspname) = lower(@schema::text)) " &
-                         "order by (n.nspname = any (current_schemas(false))) desc, n.nspname"
-            Dim info As DataTable
-            Using cmd = PrepareCommand(lookup, {MakeParameter("name", routineName), New NpgsqlParameter("schema", NpgsqlDbType.Text) With {.Value = If(schemaName, CObj(DBNull.Value))}}, rewrite:=False)
-                info = FillTable(cmd)
-            End Using
-            If info.Rows.Count = 0 Then Throw New InvalidOperationException("Could not find stored procedure '" & name & "'.")
-            Dim row = info.Rows(0)
-            Dim argNames As New HashSet(Of String)(CStr(row("argnames")).Split(","c), StringComparer.OrdinalIgnoreCase)
-            Dim given = If(parameters, New DbParameter() {})
-            Dim byName = given.Length > 0 AndAlso given.All(Function(p) argNames.Contains(NormalizeName(p.ParameterName)))
-            Dim args = given.Select(Function(p) If(byName, """" & NormalizeName(p.ParameterName) & """ => ", "") & "@" & NormalizeName(p.ParameterName))
-            Dim target = """" & CStr(row("nspname")).Replace("""", """""") & """.""" & CStr(row("proname")).Replace("""", """""") & """"
-            Dim sql = If(CStr(row("prokind")) = "p", "call ", "select ") & target & "(" & String.Join(", ", args) & ")"
-            Using cmd = PrepareCommand(sql, given, rewrite:=False)
+            Dim args = parameters.Select(Function(p) NormalizeName(p.ParameterName) & " => @" & NormalizeName(p.ParameterName))
+            Using cmd = PrepareCommand("call " & name & "(" & String.Join(", ", args) & ")", parameters, rewrite:=False)
                 RunStatement(Function() cmd.ExecuteNonQuery())
             End Using
         End Sub
@@ -314,12 +280,6 @@ Namespace TORTERIO.XMLStructure
         Friend Sub New(ds As TORTERIODataSource)
             m_ds = ds
         End Sub
-
-        Public ReadOnly Property DataSourceObject As TORTERIODataSource
-            Get
-                Return m_ds
-            End Get
-        End Property
 
         Public Overrides Property ConnectionString As String
             Get

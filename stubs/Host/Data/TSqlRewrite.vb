@@ -5,7 +5,7 @@
 '
 ' The text is cut into tokens (words, [names], 'literals', @parameters, comments, punctuation) and nested
 ' by parentheses; each rule works on that tree, so text inside '...' literals and comments is never touched.
-' Rules, in the order they run:
+' Rules, in the order they run (13 runs after 7):
 '   1. declare @t as table (...) / insert into @t select ... batch  -> with t(cols) as (...) select ...
 '   2. (select X [as [text()]] from ... [order by o] for xml path(''))  -> (select string_agg(X, '' order by o) from ...)
 '   3. stuff(X, 1, 0, '')  -> X
@@ -227,22 +227,12 @@ Namespace TORTERIO.XMLStructure
             Next
         End Sub
 
-        Private ReadOnly PgReserved As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
-            "all", "analyse", "analyze", "and", "any", "array", "as", "asc", "asymmetric", "both", "case", "cast",
-            "check", "collate", "column", "constraint", "create", "current_catalog", "current_date", "current_role",
-            "current_time", "current_timestamp", "current_user", "default", "deferrable", "desc", "distinct", "do",
-            "else", "end", "except", "false", "fetch", "for", "foreign", "from", "grant", "group", "having", "in",
-            "initially", "intersect", "into", "lateral", "leading", "limit", "localtime", "localtimestamp", "not",
-            "null", "offset", "on", "only", "or", "order", "placing", "primary", "references", "returning", "select",
-            "session_user", "some", "symmetric", "table", "then", "to", "trailing", "true", "union", "unique", "user",
-            "using", "variadic", "when", "where", "window", "with"}
-
         ''' <summary>
         ''' A bracketed T-SQL name as PostgreSQL reads it: a plain name stays unquoted (so it folds to lower case
         ''' like every other name in the plug-in's SQL); a name with a hyphen, a space, an umlaut or another
-        ''' character is quoted as written; a plain name that PostgreSQL reserves is quoted in lower case.
+        ''' character is quoted as written.
         ''' </summary>
-        Public Function PgIdentifier(name As String) As String
+        Private Function PgIdentifier(name As String) As String
             Dim plain = name.Length > 0 AndAlso (IsAsciiLetter(name(0)) OrElse name(0) = "_"c)
             If plain Then
                 For Each ch In name
@@ -252,8 +242,7 @@ Namespace TORTERIO.XMLStructure
                     End If
                 Next
             End If
-            If plain AndAlso Not PgReserved.Contains(name) Then Return name
-            If plain Then Return """" & name.ToLowerInvariant() & """"
+            If plain Then Return name
             Return """" & name.Replace("""", """""") & """"
         End Function
 
@@ -385,36 +374,18 @@ Namespace TORTERIO.XMLStructure
 #Region "Types"
 
         ''' <summary>A T-SQL type name as PostgreSQL spells it.</summary>
-        Public Function MapType(tsqlType As String) As String
+        Private Function MapType(tsqlType As String) As String
             Dim t = tsqlType.Trim()
             Dim baseName = t
             Dim p = t.IndexOf("("c)
             If p >= 0 Then baseName = t.Substring(0, p)
             baseName = baseName.Trim().Trim("["c, "]"c).ToLowerInvariant()
             Select Case baseName
-                Case "nvarchar", "varchar", "nchar", "char", "ntext", "text", "sysname"
+                Case "nvarchar", "varchar"
                     Return "text"
-                Case "datetime", "datetime2", "smalldatetime"
-                    Return "timestamp"
-                Case "datetimeoffset"
-                    Return "timestamptz"
-                Case "date", "time", "xml", "bigint", "smallint", "real"
-                    Return baseName
-                Case "int", "integer"
-                    Return "integer"
-                Case "tinyint"
-                    Return "smallint"
                 Case "bit"
                     Return "boolean"
-                Case "float"
-                    Return "double precision"
-                Case "money", "smallmoney"
-                    Return "numeric(19,4)"
-                Case "decimal", "numeric"
-                    Return t.ToLowerInvariant()
-                Case "uniqueidentifier"
-                    Return "uuid"
-                Case "varbinary", "binary", "image"
+                Case "varbinary"
                     Return "bytea"
                 Case Else
                     Return t
@@ -692,8 +663,6 @@ Namespace TORTERIO.XMLStructure
                     replacement = Seq("to_char", G(expr, ", '" & pattern & "'"))
                 ElseIf pattern IsNot Nothing AndAlso pgType = "date" AndAlso IsLiteralOrParam(expr) Then
                     replacement = Seq("to_date", G(expr, ", '" & pattern & "'"))
-                ElseIf pattern IsNot Nothing AndAlso pgType = "timestamp" AndAlso IsLiteralOrParam(expr) Then
-                    replacement = Seq("cast", G("to_timestamp", G(expr, ", '" & pattern & "'"), " as timestamp"))
                 Else
                     ' No style, a style on a value that is already of the right kind, or a style not handled.
                     replacement = Seq("cast", G(expr, " as " & pgType))
@@ -770,7 +739,7 @@ Namespace TORTERIO.XMLStructure
                     Dim j = If(op >= 0, NextSig(nodes, op + 1), -1)
                     If j >= 0 AndAlso {"=", "<>", "<", "<=", ">", ">="}.Any(Function(o) nodes(op).IsPunct(o)) AndAlso nodes(j).Kind = TokKind.Str Then
                         Dim v = StringValue(nodes(j).Text).Trim()
-                        Dim number As Integer
+                        Dim number As Integer = 0
                         If v = "" OrElse Integer.TryParse(v, number) Then nodes(j) = New Node(TokKind.Num, number.ToString())
                     End If
                 End If
