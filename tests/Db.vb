@@ -32,38 +32,49 @@ Public NotInheritable Class Db
             End Using
         End Using
         Start.Program.RunScript(ConnectionString, Path.Combine(Scripts, "seed.sql"))
+        If m_ds IsNot Nothing Then m_ds.CloseConnection() ' the last test's connection goes back to the pool (the server allows only so many)
         m_ds = Start.Program.Connect("Brandschutz", ConnectionString, 1)
         Return m_ds
     End Function
 
+    ''' <summary>A command on a new open connection, with @p0, @p1, … bound to the values.</summary>
+    Private Shared Function Command(sql As String, values() As Object) As NpgsqlCommand
+        Dim conn As New NpgsqlConnection(ConnectionString)
+        conn.Open()
+        Dim cmd As New NpgsqlCommand(sql, conn)
+        For i As Integer = 0 To values.Length - 1
+            cmd.Parameters.AddWithValue("p" & i, If(values(i), DBNull.Value))
+        Next
+        Return cmd
+    End Function
+
     ''' <summary>Runs SQL with @p0, @p1, … bound to the values.</summary>
     Public Shared Sub Exec(sql As String, ParamArray values() As Object)
-        Using conn As New NpgsqlConnection(ConnectionString)
-            conn.Open()
-            Using cmd As New NpgsqlCommand(sql, conn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("p" & i, If(values(i), DBNull.Value))
-                Next
-                cmd.ExecuteNonQuery()
-            End Using
+        Using cmd = Command(sql, values), conn = cmd.Connection
+            cmd.ExecuteNonQuery()
         End Using
     End Sub
 
     ''' <summary>The first column of the first row (Nothing when there is none).</summary>
     Public Shared Function Value(sql As String, ParamArray values() As Object) As Object
-        Using conn As New NpgsqlConnection(ConnectionString)
-            conn.Open()
-            Using cmd As New NpgsqlCommand(sql, conn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("p" & i, If(values(i), DBNull.Value))
-                Next
-                Dim v As Object = cmd.ExecuteScalar()
-                Return If(v Is DBNull.Value, Nothing, v)
-            End Using
+        Using cmd = Command(sql, values), conn = cmd.Connection
+            Dim v As Object = cmd.ExecuteScalar()
+            Return If(v Is DBNull.Value, Nothing, v)
         End Using
     End Function
 
-    ''' <summary>A property with one object and the fire-safety entries of the property ("000") and of the object.</summary>
+    ''' <summary>The rows, each as its values joined by "|" (null as "").</summary>
+    Public Shared Function Rows(sql As String, ParamArray values() As Object) As List(Of String)
+        Dim result As New List(Of String)
+        Using cmd = Command(sql, values), conn = cmd.Connection, r = cmd.ExecuteReader()
+            While r.Read()
+                result.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) r.GetValue(i).ToString())))
+            End While
+        End Using
+        Return result
+    End Function
+
+    ''' <summary>A property with one object ("001", "Gebäude A"); its fire-safety entries are not made here.</summary>
     Public Shared Sub AddProperty(liegId As String, Optional name As String = "Hauptwerk", Optional objektTyp As String = "Büro")
         Exec("insert into t_liegenschaft (liegid, wirtschaftskoerper, objekttyp, strasse, hausnr, plz, ort, eigentuemer) values (@p0, @p1, @p2, 'Ringstraße', '1', '1010', 'Wien', 'Bund')", liegId, name, objektTyp)
         Exec("insert into t_objekt (liegid, objid, bez) values (@p0, '001', 'Gebäude A')", liegId)

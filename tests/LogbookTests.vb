@@ -9,35 +9,10 @@ Public Class LogbookTests
         dg.FindForm().BindingContext(dg.DataSource).EndCurrentEdit()
     End Sub
 
-    Private Shared Function Rows(sql As String, ParamArray values() As Object) As List(Of String)
-        Dim result As New List(Of String)
-        Using conn As New Npgsql.NpgsqlConnection(Db.ConnectionString)
-            conn.Open()
-            Using cmd As New Npgsql.NpgsqlCommand(sql, conn)
-                For i As Integer = 0 To values.Length - 1
-                    cmd.Parameters.AddWithValue("p" & i, values(i))
-                Next
-                Using r = cmd.ExecuteReader()
-                    While r.Read()
-                        result.Add(String.Join("|", Enumerable.Range(0, r.FieldCount).Select(Function(i) r.GetValue(i).ToString())))
-                    End While
-                End Using
-            End Using
-        End Using
-        Return result
-    End Function
-
     Private Shared Sub AddTemplate()
         Db.Exec("insert into t_brandschutzbuch (rkv_id, brandnr, brandtyp, docanzahl, brandeintrag, link, sortierung) values " &
                 "('DRARALIO_DEF', '1', 'doc', 3, 'Pläne', '', 100), ('DRARALIO_DEF', '2', 'eigen', 0, 'Eigenkontrollen', '', 200)")
     End Sub
-
-    ''' <summary>The main list with the property's entry; its "Brandschutzbuch" cell clicked; the modal windows get the steps.</summary>
-    Private Shared Function OpenLogbook(ParamArray steps As Object()) As ucBrandschutzbuch
-        Dim brs = Ui.ShowMain()
-        Ui.Answering(steps, Sub() Ui.ClickCell(brs.dgBrand, brs.colBrandschutzbuch.Name, 0), exact:=True)
-        Return brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
-    End Function
 
     ''' <summary>FBSBAnlegen answered with one of its choices.</summary>
     Private Shared Function Choose(choice As Func(Of FBSBAnlegen, RadioButton)) As Action(Of Form)
@@ -58,7 +33,7 @@ Public Class LogbookTests
 
     ''' <summary>The quarters of this year's logbook of 100001 whose supervisor's sign-off process is open.</summary>
     Private Shared Function OpenQuarters() As List(Of String)
-        Return Rows("select right(eventsenderid, 1) from t_pm_evroot where bereich = 'Brandschutzbuch' and subbereich = 'VorgesetzterQuartal' and eventsenderid like @p0 and statusnum <= 30 order by 1", "100001;" & Now.Year & ";%")
+        Return Db.Rows("select right(eventsenderid, 1) from t_pm_evroot where bereich = 'Brandschutzbuch' and subbereich = 'VorgesetzterQuartal' and eventsenderid like @p0 and statusnum <= 30 order by 1", "100001;" & Now.Year & ";%")
     End Function
 
     Private Shared ReadOnly ThisYear As String = Now.Year.ToString()
@@ -69,25 +44,14 @@ Public Class LogbookTests
     ' ---------------------------------------------------------------------------------------------------------
 
     <Fact>
-    Public Sub YearComparedWithAnEmptyOrQuotedYearReadsItAsANumber()
-        Dim ds = Db.Fresh()
-        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandnr, sortierung) values ('100001', '2026', '1', 1)")
-
-        Dim none As DataTable = Nothing
-        Assert.Empty(Ui.Answering({DialogResult.OK}, Sub() none = Dblayer.GetBrandschutzbuecher(ds, "100001", "")))
-        Assert.Equal(0, none.Rows.Count)
-        Assert.Equal(1, Dblayer.GetBrandschutzbuecher(ds, "100001", "2026").Rows.Count)
-    End Sub
-
-    <Fact>
     Public Sub YearWithoutLogbookOffersANewOneMadeFromTheTemplate()
         Setup()
         Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, brandeintrag, sortierung) values ('100001', @p0, 41, '1', 'doc', 'Pläne', 100)", LastYear)
 
-        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
+        Dim uc = Ui.OpenLogbook(Ui.ShowMain(), 0, Choose(Function(f) f.radBSBNeu))
 
         Assert.Equal({"Pläne", "Eigenkontrollen", "Begehung"}, Ui.Column(uc.dgBrandbuch, "brandeintrag"))
-        Assert.Equal({"42"}, Rows("select distinct brandbuch from t_brandschutzbuch where rkv_id = '100001' and jahr = @p0", ThisYear))
+        Assert.Equal({"42"}, Db.Rows("select distinct brandbuch from t_brandschutzbuch where rkv_id = '100001' and jahr = @p0", ThisYear))
         Assert.Equal({"1", "2", "3", "4"}, OpenQuarters)
         Assert.True(uc.cmdDelete.Visible)
 
@@ -122,16 +86,16 @@ Public Class LogbookTests
                                           k.cmdCopy.PerformClick()
                                       End Sub
 
-        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBCopy), copy, DialogResult.OK)
+        Dim uc = Ui.OpenLogbook(Ui.ShowMain(), 0, Choose(Function(f) f.radBSBCopy), copy, DialogResult.OK)
 
         Assert.Equal(LastYear & "-" & ThisYear, years)
         Assert.Equal({"Pläne", "Eigenkontrollen", "Begehung"}, Ui.Column(uc.dgBrandbuch, "brandeintrag"))
-        Assert.Equal({"8"}, Rows("select distinct brandbuch from t_brandschutzbuch where jahr = @p0", ThisYear))
-        Assert.Equal({"8|Türen frei|2"}, Rows("select brandbuchid, inhalt, kontrollejahr from t_brandschutzbuch_eigenkontrolle where jahr = @p0", ThisYear))
+        Assert.Equal({"8"}, Db.Rows("select distinct brandbuch from t_brandschutzbuch where jahr = @p0", ThisYear))
+        Assert.Equal({"8|Türen frei|2"}, Db.Rows("select brandbuchid, inhalt, kontrollejahr from t_brandschutzbuch_eigenkontrolle where jahr = @p0", ThisYear))
         Dim newId As Integer = CInt(Db.Value("select autoid from t_brandschutzbuch_eigenkontrolle where jahr = @p0", ThisYear))
-        Assert.Equal({"Eigenkontrolle-Juni", "Eigenkontrolle-März"}, Rows("select terkategorie from t_fm_termine where tername = 'Brandschutzbuch' and zuid = @p0 order by 1", newId))
-        Assert.Equal({"0000001"}, Rows("select pnr from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = @p0", newId))
-        Assert.Equal({"Keil|" & ThisYear}, Rows("select bemerkung, jahr from t_brandschutzbuch_eigenkontrollemangel where eigenkontrolleid = @p0", newId))
+        Assert.Equal({"Eigenkontrolle-Juni", "Eigenkontrolle-März"}, Db.Rows("select terkategorie from t_fm_termine where tername = 'Brandschutzbuch' and zuid = @p0 order by 1", newId))
+        Assert.Equal({"0000001"}, Db.Rows("select pnr from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = @p0", newId))
+        Assert.Equal({"Keil|" & ThisYear}, Db.Rows("select bemerkung, jahr from t_brandschutzbuch_eigenkontrollemangel where eigenkontrolleid = @p0", newId))
     End Sub
 
     <Fact>
@@ -139,7 +103,7 @@ Public Class LogbookTests
         Setup()
         AddLastYearsLogbook()
         Db.AddProperty("100002", "Lager")
-        Dim uc = OpenLogbook(Choose(Function(f) f.radWeiter))
+        Dim uc = Ui.OpenLogbook(Ui.ShowMain(), 0, Choose(Function(f) f.radWeiter))
         Assert.True(uc.cmdAddBrandbuch.Visible)
         uc.cbjahr.SelectedValue = LastYear
         Dim pick As Action(Of Form) = Sub(f)
@@ -156,16 +120,16 @@ Public Class LogbookTests
 
         Ui.Answering({copy, pick, DialogResult.OK}, Sub() uc.cmdCopy.PerformClick(), exact:=True)
 
-        Assert.Equal({"100002|8|3"}, Rows("select rkv_id, brandbuch, count(*) from t_brandschutzbuch where jahr = @p0 group by rkv_id, brandbuch", ThisYear))
-        Assert.Equal({"100002|Türen frei|0000001"}, Rows("select e.rkv_id, e.inhalt, p.pnr from t_brandschutzbuch_eigenkontrolle e join t_brandschutzbuch_eigenkontrolleperson p on p.eigenkontrolleid = e.autoid where e.jahr = @p0", ThisYear))
-        Assert.Empty(Rows("select * from t_brandschutzbuch_eigenkontrollemangel where jahr = @p0", ThisYear))
+        Assert.Equal({"100002|8|3"}, Db.Rows("select rkv_id, brandbuch, count(*) from t_brandschutzbuch where jahr = @p0 group by rkv_id, brandbuch", ThisYear))
+        Assert.Equal({"100002|Türen frei|0000001"}, Db.Rows("select e.rkv_id, e.inhalt, p.pnr from t_brandschutzbuch_eigenkontrolle e join t_brandschutzbuch_eigenkontrolleperson p on p.eigenkontrolleid = e.autoid where e.jahr = @p0", ThisYear))
+        Assert.Empty(Db.Rows("select * from t_brandschutzbuch_eigenkontrollemangel where jahr = @p0", ThisYear))
     End Sub
 
     <Fact>
     Public Sub DeleteRemovesTheYearsLogbookWithWhatItHolds()
         Setup()
         AddLastYearsLogbook()
-        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
+        Dim uc = Ui.OpenLogbook(Ui.ShowMain(), 0, Choose(Function(f) f.radBSBNeu))
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (autoid, rkv_id, jahr, obergrpid, inhalt) values (20, '100001', @p0, 1, 'Löscher')", ThisYear)
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolledatum (eigenkontrolleid, monat) values (20, 'Jänner'), (1, 'Jänner')")
         Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('BrandschutzBuch', 'Brandschutzbuch', 'Eigenkontrolle-Mai', 20, '100001')")
@@ -179,14 +143,14 @@ Public Class LogbookTests
 
         Assert.Empty(Ui.Column(uc.dgBrandbuch, "brandeintrag"))
         For Each t In {"t_brandschutzbuch", "t_brandschutzbuch_eigenkontrolle", "t_brandschutzbuch_rundgang"}
-            Assert.Equal({"100001|" & LastYear}, Rows("select distinct rkv_id, jahr from " & t & " where jahr is not null"))
+            Assert.Equal({"100001|" & LastYear}, Db.Rows("select distinct rkv_id, jahr from " & t & " where jahr is not null"))
         Next
-        Assert.Equal({"1"}, Rows("select eigenkontrolleid from t_brandschutzbuch_eigenkontrolledatum"))
-        Assert.Equal({"1", "1"}, Rows("select zuid from t_fm_termine"))
-        Assert.Equal({"1", "1"}, Rows("select eigenkontrolleid from t_brandschutzbuch_eigenkontrollemangel"))
-        Assert.Equal({LastYear}, Rows("select jahr from t_brandschutzbuch_eigenkontrolleperson"))
-        Assert.Equal({"31"}, Rows("select refidrundgang from t_brandschutzbuch_rundgangmangel"))
-        Assert.Empty(Rows("select * from t_brandschutzbuch_rundgangmangeluebernahme"))
+        Assert.Equal({"1"}, Db.Rows("select eigenkontrolleid from t_brandschutzbuch_eigenkontrolledatum"))
+        Assert.Equal({"1", "1"}, Db.Rows("select zuid from t_fm_termine"))
+        Assert.Equal({"1", "1"}, Db.Rows("select eigenkontrolleid from t_brandschutzbuch_eigenkontrollemangel"))
+        Assert.Equal({LastYear}, Db.Rows("select jahr from t_brandschutzbuch_eigenkontrolleperson"))
+        Assert.Equal({"31"}, Db.Rows("select refidrundgang from t_brandschutzbuch_rundgangmangel"))
+        Assert.Empty(Db.Rows("select * from t_brandschutzbuch_rundgangmangeluebernahme"))
         Assert.Empty(OpenQuarters)
     End Sub
 
@@ -210,7 +174,9 @@ Public Class LogbookTests
         Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick(), exact:=True)
         Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(f.dgDefinitionen, "colDelete", 0), exact:=True)
 
-        Assert.Equal({"DRARALIO_DEF|3|Löschanlagen|2|200"}, Rows("select rkv_id, brandnr, brandeintrag, docanzahl, sortierung from t_brandschutzbuch"))
+        Assert.Equal({"DRARALIO_DEF|3|Löschanlagen|2|200"}, Db.Rows("select rkv_id, brandnr, brandeintrag, docanzahl, sortierung from t_brandschutzbuch"))
+        Dim docs = Ui.Dialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub() Ui.ClickCell(f.dgDefinitionen, "colDokument", 0))
+        Assert.Equal("Dokumente - Brandschutzbuchdef-" & Db.Value("select autoid from t_brandschutzbuch").ToString(), docs.Text)
         f.Close()
     End Sub
 
@@ -237,10 +203,10 @@ Public Class LogbookTests
                    End Function
 
         Ui.Answering({push(False), DialogResult.OK}, Sub() Ui.ClickCell(f.dgDefinitionen, "colImg", 0), exact:=True)
-        Assert.Equal({"100001|Alt|", "100002|Pläne neu|5", "100002|Alt|"}, Rows("select rkv_id, brandeintrag, docanzahl from t_brandschutzbuch where brandnr = '1' and rkv_id <> 'DRARALIO_DEF' order by brandbuch"))
+        Assert.Equal({"100001|Alt|", "100002|Pläne neu|5", "100002|Alt|"}, Db.Rows("select rkv_id, brandeintrag, docanzahl from t_brandschutzbuch where brandnr = '1' and rkv_id <> 'DRARALIO_DEF' order by brandbuch"))
 
         Ui.Answering({push(True), DialogResult.OK}, Sub() Ui.ClickCell(f.dgDefinitionen, "colImg", 1), exact:=True)
-        Assert.Equal({"100001|1", "100002|2", "100002|3"}, Rows("select rkv_id, brandbuch from t_brandschutzbuch where brandnr = '2' and rkv_id <> 'DRARALIO_DEF' order by brandbuch"))
+        Assert.Equal({"100001|1", "100002|2", "100002|3"}, Db.Rows("select rkv_id, brandbuch from t_brandschutzbuch where brandnr = '2' and rkv_id <> 'DRARALIO_DEF' order by brandbuch"))
         f.Close()
     End Sub
 
@@ -273,7 +239,7 @@ Public Class LogbookTests
         Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick(), exact:=True)
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(f.dgObergruppen, "colDelete", 1 - i), exact:=True)
 
-        Assert.Equal({"TRVB|Fluchtwege|5"}, Rows("select n.norm, g.obergruppenname, g.sortierung from t_brandschutzbuch_eigenkontrolleobergruppen g join t_brandschutzbuch_eigenkontrollenormen n on n.autoid = g.normrefid"))
+        Assert.Equal({"TRVB|Fluchtwege|5"}, Db.Rows("select n.norm, g.obergruppenname, g.sortierung from t_brandschutzbuch_eigenkontrolleobergruppen g join t_brandschutzbuch_eigenkontrollenormen n on n.autoid = g.normrefid"))
         Assert.Equal(2L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollenormen"))
         f.Close()
     End Sub
@@ -295,7 +261,7 @@ Public Class LogbookTests
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(norms.dgNorm, "colDelete", 0))
 
         Assert.Equal(4, refused.Count)
-        Assert.Equal({"TRVB"}, Rows("select norm from t_brandschutzbuch_eigenkontrollenormen"))
+        Assert.Equal({"TRVB"}, Db.Rows("select norm from t_brandschutzbuch_eigenkontrollenormen"))
         Assert.Equal(1L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolleobergruppen"))
         groups.Close()
         norms.Close()
@@ -308,7 +274,7 @@ Public Class LogbookTests
     <Fact>
     Public Sub SupervisorSignsAQuarterNotesARemarkAndDeletesASignOff()
         Setup()
-        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
+        Dim uc = Ui.OpenLogbook(Ui.ShowMain(), 0, Choose(Function(f) f.radBSBNeu))
         Dim offered As New List(Of String)
         Dim sign As Action(Of Form) = Sub(f)
                                           Dim v = CType(f, FVorgesetzter)
@@ -326,7 +292,7 @@ Public Class LogbookTests
         Ui.Answering({sign, DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.Yes, DialogResult.OK}, Sub() uc.cmdVorgesetzter.PerformClick(), exact:=True)
 
         Assert.Equal({"Quartal 1", "Quartal 4"}, offered)
-        Assert.Equal({"Quartal 2|geprüft|1|Administrator"}, Rows("select v.quartal, v.anmerkung, v.unterscheidung, u.name from t_brandschutzbuch_eigenkontrollevorgesetzter v join ixuser u on u.id = v.cruid"))
+        Assert.Equal({"Quartal 2|geprüft|1|Administrator"}, Db.Rows("select v.quartal, v.anmerkung, v.unterscheidung, u.name from t_brandschutzbuch_eigenkontrollevorgesetzter v join ixuser u on u.id = v.cruid"))
         Assert.Equal("Quittierte Quartale (Vorgesetzter): Quartal 2", uc.lbVorgesetzter.Text)
         Assert.Equal({"1", "3", "4"}, OpenQuarters)
     End Sub
@@ -341,7 +307,7 @@ Public Class LogbookTests
         Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandbuch, brandnr, brandtyp, docanzahl, brandeintrag, link, sortierung) select '100001', @p0, 1, brandnr, brandtyp, docanzahl, brandeintrag, link, sortierung from t_brandschutzbuch", ThisYear)
         Db.Exec("insert into ixdoc (id, name, ext, rkvid) values (5, 'Fluchtplan', 'pdf', '100001-Buch-1'), (6, 'Alt', 'pdf', '100001-Buch-1')")
         Db.Exec("insert into t_doc_ext (docid, categoryid, wid, rkv_id, laufzeitbis) values (5, 701, 120, '100001-Buch-1', null), (6, 701, 120, '100001-Buch-1', '2001-12-31')")
-        Dim uc = OpenLogbook()
+        Dim uc = Ui.OpenLogbook(Ui.ShowMain(), 0)
         Assert.Equal("1", uc.dgBrandbuch.Rows(0).DataBoundItem("cntDokumente").ToString())
         Dim shown As String = ""
         Ui.Dialog(Of TORTERIO.BLL.DRARALIO.FDoc)(Sub() Ui.ClickCell(uc.dgBrandbuch, "colDokument", 0), Sub(f) shown = f.Text & ": " & String.Join(",", Ui.Column(Ui.All(Of DataGridView)(f).Single(), "name")))
@@ -351,10 +317,10 @@ Public Class LogbookTests
     <Fact>
     Public Sub ResponsiblePersonsAreKeptInTheirLookup()
         Setup()
-        Dim uc = OpenLogbook(Choose(Function(f) f.radBSBNeu))
+        Dim uc = Ui.OpenLogbook(Ui.ShowMain(), 0, Choose(Function(f) f.radBSBNeu))
         Ui.Answering({Ui.AddLookupValue("Haustechnik")}, Sub() uc.cmnuVerantwortlicher.PerformClick(), exact:=True)
 
-        Assert.Equal({"Brandschutz|Rundgangmangel|Behebungsverantwortlicher|Haustechnik"}, Rows("select bereich, subbereich, name, value_str from t_fm_lookup"))
+        Assert.Equal({"Brandschutz|Rundgangmangel|Behebungsverantwortlicher|Haustechnik"}, Db.Rows("select bereich, subbereich, name, value_str from t_fm_lookup"))
     End Sub
 
 End Class

@@ -13,6 +13,12 @@ Public Class MainListTests
 
         Assert.Equal({"000", "001"}, Ui.Column(brs.dgBrand, "objekt_id"))
         Assert.Equal("2 (1)", brs.dgBrand.Rows(0).DataBoundItem("MangelCnt").ToString())
+
+        Dim ticked = Function() brs.dgBrand.Rows.Cast(Of DataGridViewRow).Select(Function(r) True.Equals(r.Cells(brs.colSelect.Name).Value))
+        Ui.Raise(brs.cmnuSelect, "OnItemClicked", New ToolStripItemClickedEventArgs(brs.mnuSelectAll))
+        Assert.Equal({True, True}, ticked())
+        Ui.Raise(brs.cmnuSelect, "OnItemClicked", New ToolStripItemClickedEventArgs(brs.mnuDeselectAll))
+        Assert.Equal({False, False}, ticked())
     End Sub
 
     <Fact>
@@ -24,12 +30,17 @@ Public Class MainListTests
         Dim brs = Ui.ShowMain()
 
         brs.cmbLiegID.Text = "100002"
-        brs.cmdRefreshFilter.PerformClick()
-        Assert.Equal({"100002", "100002"}, Ui.Column(brs.dgBrand, "liegid"))
-
         brs.chkFilLiegID.Checked = True
         brs.cmdRefreshFilter.PerformClick()
         Assert.Equal({"100001"}, Ui.Column(brs.dgBrand, "liegid"))
+
+        brs.chkFilLiegID.Checked = False
+        Ui.Raise(brs.cmbLiegID, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+        Assert.Equal({"100002", "100002"}, Ui.Column(brs.dgBrand, "liegid"))
+
+        Ui.All(Of TextBox)(brs.DataGridFilterBox1).Single().Text = "001"
+        Ui.Wait(500) ' the filter box applies the text after its delay
+        Assert.Equal({"001"}, Ui.Column(brs.dgBrand, "objekt_id"))
     End Sub
 
     <Fact>
@@ -58,6 +69,7 @@ Public Class MainListTests
     Public Sub SavedColumnLayoutIsAppliedAgain()
         Db.Fresh()
         Dim brs = Ui.ShowMain()
+        Dim designed = brs.colWirtschaftskoerper.DisplayIndex
         brs.colWirtschaftskoerper.Width = 222
         brs.colWirtschaftskoerper.DisplayIndex = 6
         Dim shownAt = brs.colWirtschaftskoerper.DisplayIndex
@@ -67,7 +79,7 @@ Public Class MainListTests
 
         Assert.Equal(222, again.colWirtschaftskoerper.Width)
         Assert.Equal(shownAt, again.colWirtschaftskoerper.DisplayIndex)
-        Assert.NotEqual(shownAt, New BRSMain().colWirtschaftskoerper.DisplayIndex)
+        Assert.NotEqual(designed, shownAt)
     End Sub
 
 End Class

@@ -1,23 +1,12 @@
 ' V7 hot-work permits (ucFreigabescheinUebersicht, ucFreigabeschein) and V8 the event log (ucVeranstaltungsbuch,
 ' VB_Verwaltung, FVBEingabe, ucVeranstaltungsbuchDetail), created as the logbook creates them.
-Imports GarlaRen
 
 Public Class PermitEventLogTests
 
 #Region "helpers"
-    ''' <summary>The host's plug-in manager with its security provider, as the start makes it.</summary>
-    Private Shared Function Manager() As TORTERIO.PlugInLib.PlugInManager
-        Return New TORTERIO.PlugInLib.PlugInManager With {.SecurityProvider = DRARALIOSecurity.DRARALIOSecurityProvider.Instance}
-    End Function
-
     Private Shared Sub Persons()
         Db.Exec("insert into t_fms_person (pnr, ident, fnam, vnam, hauptnrbez, klappe) values ('0000002', 'ABerger', 'Berger', 'Anna', '+43 1 555', '4711'), ('0000003', 'KHuber', 'Huber', 'Karl', '+43 1 555', '4712'), ('0000004', 'EMaier', 'Maier', 'Eva', '', '')")
     End Sub
-
-    ''' <summary>The rows of a query as PostgreSQL writes records, "(a,b)|(c,d)", sorted.</summary>
-    Private Shared Function Rows(sql As String) As String
-        Return CStr(Db.Value("select string_agg(r::text, '|' order by r::text) from (" & sql & ") r"))
-    End Function
 
     ''' <summary>Leaving a grid: the edit of its current row is committed to the data.</summary>
     Private Shared Sub Leave(dgv As DataGridView)
@@ -33,7 +22,7 @@ Public Class PermitEventLogTests
     <Fact>
     Public Sub PermitListShowsActivePermitsOpensDocumentsAndDeletes()
         Dim ds = Db.Fresh()
-        Manager()
+        Ui.ShowMain()
         Persons()
         Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, inactive, crdat) values (7, '0000002;', 'Halle 1', 'Dach', false, now()), (7, '0000003', 'Halle 2', 'Keller', true, now()), (8, '', 'Andere', 'x', false, now())")
         Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
@@ -45,13 +34,13 @@ Public Class PermitEventLogTests
 
         Assert.Equal({"Dokumente - Freigabeschein-7-1"}, Ui.Answering({DialogResult.Cancel}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colDokumenteHinzufuegen", 0)))
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colDelete", 0))
-        Assert.Equal("(t,1)", Rows("select inactive, chuid from t_brandschutzbuch_freigabeschein where autoid = 1"))
+        Assert.Equal({"True|1"}, Db.Rows("select inactive, chuid from t_brandschutzbuch_freigabeschein where autoid = 1"))
     End Sub
 
     <Fact>
     Public Sub NewPermitIsSavedAndReadBackWithTheFireWatchTime()
         Dim ds = Db.Fresh()
-        Manager()
+        Ui.ShowMain()
         Persons()
         Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
         Assert.Empty(Ui.Answering({}, Sub() list.cmdAddFreigabeschein.PerformClick()))
@@ -73,8 +62,8 @@ Public Class PermitEventLogTests
         Assert.Contains("4712", ed.tbTelefonnummer.Text)
 
         Ui.Answering({DialogResult.Yes}, Sub() ed.bSpeichern.PerformClick())
-        Assert.Equal("(1,7,0000002;,""Halle 1"",Dach,6,Bohren,""2026-12-15 00:00:00"",""2026-12-15 08:30:00"",3,3,2,0000003;,3)",
-                     Rows("select autoid, freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, art, taetigkeit, startdatum, startdatumvon, brandrisiko, brandsicherheitswachegruppe, brandsicherheitswachezeit, freigabename, nachkontrolledauer from t_brandschutzbuch_freigabeschein"))
+        Assert.Equal({"1|7|0000002;|Halle 1|Dach|6|Bohren|2026-12-15 00:00:00|2026-12-15 08:30:00|3|3|2|0000003;|3"},
+                     Db.Rows("select autoid, freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, art, taetigkeit, startdatum::text, startdatumvon::text, brandrisiko, brandsicherheitswachegruppe, brandsicherheitswachezeit, freigabename, nachkontrolledauer from t_brandschutzbuch_freigabeschein"))
         ed.bSchliessen.PerformClick()
         Assert.Equal({"ABerger"}, Ui.Column(list.dgFreigabescheine, "AuftraggeberName"))
 
@@ -88,7 +77,7 @@ Public Class PermitEventLogTests
     <Fact>
     Public Sub IncompletePermitIsRefusedAndClosingAsksToSave()
         Dim ds = Db.Fresh()
-        Manager()
+        Ui.ShowMain()
         Persons()
         Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
         Assert.Empty(Ui.Answering({}, Sub() list.cmdAddFreigabeschein.PerformClick()))
@@ -108,7 +97,7 @@ Public Class PermitEventLogTests
     <Fact>
     Public Sub CopyKeepsMeasuresAndGroupsButNotFollowUpChecks()
         Dim ds = Db.Fresh()
-        Manager()
+        Ui.ShowMain()
         Db.Exec("insert into t_fm_lookup (id, bereich, subbereich, name, display_name, value_str) values (5, 'Brandschutzbuch', 'Freigabeschein', 'Massnahmen', 'Feuerlöscher', 'Feuerlöscher')")
         Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, art, brandrisiko, brandsicherheitswachegruppe, brandsicherheitswachezeit, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, '0000002', 'Halle 1', 'Dach', 2, 1, 3, 2, '12;', false, 4, false)")
         Db.Exec("insert into t_brandschutzbuch_freigabeschein_massnahmen (freigabescheinid, lookupid, inactive) values (1, 5, false)")
@@ -122,15 +111,15 @@ Public Class PermitEventLogTests
         ed.tbArbeitsort.Text = "Halle 3"
         Ui.Answering({DialogResult.Yes}, Sub() ed.bSpeichern.PerformClick())
 
-        Assert.Equal("(2,""Halle 3"",2,3,2,12;)", Rows("select autoid, arbeitsort, art, brandsicherheitswachegruppe, brandsicherheitswachezeit, melderbedienungsgruppen from t_brandschutzbuch_freigabeschein where autoid = 2"))
-        Assert.Equal("(1,5)|(2,5)", Rows("select freigabescheinid, lookupid from t_brandschutzbuch_freigabeschein_massnahmen"))
-        Assert.Equal("(1)", Rows("select freigabescheinid from t_brandschutzbuch_freigabeschein_nachkontrolle"))
+        Assert.Equal({"2|Halle 3|2|3|2|12;"}, Db.Rows("select autoid, arbeitsort, art, brandsicherheitswachegruppe, brandsicherheitswachezeit, melderbedienungsgruppen from t_brandschutzbuch_freigabeschein where autoid = 2"))
+        Assert.Equal({"1|5", "2|5"}, Db.Rows("select freigabescheinid, lookupid from t_brandschutzbuch_freigabeschein_massnahmen order by 1"))
+        Assert.Equal({"1"}, Db.Rows("select freigabescheinid from t_brandschutzbuch_freigabeschein_nachkontrolle"))
     End Sub
 
     <Fact>
     Public Sub FollowUpChecksMeasuresAndDetectorGroupsAreAddedAndDeleted()
         Dim ds = Db.Fresh()
-        Manager()
+        Ui.ShowMain()
         Persons()
         Db.Exec("insert into t_fm_lookup (id, bereich, subbereich, name, display_name, value_str) values (5, 'Brandschutzbuch', 'Freigabeschein', 'Massnahmen', 'Feuerlöscher', 'Feuerlöscher')")
         Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, arbeitsbereich, auftraggeber, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, 'Halle 1', 'Dach', '0000002', '12;7;', false, 2, false), (9, 'x', 'y', 'z', '30;', false, 2, false)")
@@ -144,9 +133,9 @@ Public Class PermitEventLogTests
         ed.dgNachkontrolle.Rows(0).DataBoundItem("Kommentar") = "keine Glutnester"
         Leave(ed.dgNachkontrolle)
         Ui.Answering({DialogResult.Yes}, Sub() ed.bSpeichern.PerformClick())
-        Assert.Equal("(0000003,""keine Glutnester"",f)", Rows("select pnr, kommentar, inactive from t_brandschutzbuch_freigabeschein_nachkontrolle"))
+        Assert.Equal({"0000003|keine Glutnester|False"}, Db.Rows("select pnr, kommentar, inactive from t_brandschutzbuch_freigabeschein_nachkontrolle"))
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(ed.dgNachkontrolle, "colDelete", 0))
-        Assert.Equal("(t)", Rows("select inactive from t_brandschutzbuch_freigabeschein_nachkontrolle"))
+        Assert.Equal({"True"}, Db.Rows("select inactive from t_brandschutzbuch_freigabeschein_nachkontrolle"))
 
         ' Measures: the lookup edited in its window, one added from it, deleted.
         Ui.Answering({Ui.AddLookupValue("Brandwache")}, Sub() Ui.Raise(ed.pbMassnahmen, "OnClick"))
@@ -156,7 +145,7 @@ Public Class PermitEventLogTests
         ed.cmsMassnahmeAdd.PerformClick()
         Assert.Equal({"Brandwache"}, Ui.Column(ed.dgMassnahmen, "DISPLAY_NAME"))
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(ed.dgMassnahmen, "colDelete", 0))
-        Assert.Equal("(t)", Rows("select inactive from t_brandschutzbuch_freigabeschein_massnahmen"))
+        Assert.Equal({"True"}, Db.Rows("select inactive from t_brandschutzbuch_freigabeschein_massnahmen"))
 
         ' Detector groups: the combo offers the groups of all permits; one chosen, one typed, one deleted, saved.
         Assert.Equal({"12", "30", "7"}, ed.cmsMelderComboBox.Items.Cast(Of Object).Select(Function(o) o.ToString()))
@@ -179,10 +168,10 @@ Public Class PermitEventLogTests
     <Fact>
     Public Sub EventLogDatesAreAddedOpenedAndDeleted()
         Dim ds = Db.Fresh()
-        Dim vb = Ui.Shown(New ucVeranstaltungsbuch(ds, "100001", "2026", Manager(), Policy()))
+        Dim vb = Ui.Shown(New ucVeranstaltungsbuch(ds, "100001", "2026", Ui.ShowMain().PlugInManager, Policy()))
         vb.dtp1.Value = #12/15/2026#
         Ui.Answering({DialogResult.Yes}, Sub() vb.cmdAddDatum.PerformClick())
-        Assert.Equal("(2026-12-15,2026,100001)", Rows("select datum, jahr, rkvid from t_brandschutzbuch_vb_datum"))
+        Assert.Equal({"2026-12-15|2026|100001"}, Db.Rows("select datum::text, jahr, rkvid from t_brandschutzbuch_vb_datum"))
         Assert.Equal({"1"}, Ui.Column(vb.dgDaten, "autoid"))
 
         Assert.Equal({"Veranstaltungsbuch Eingabe"}, Ui.Answering({DialogResult.Cancel}, Sub() Ui.ClickCell(vb.dgDaten, "colDatum", 0)))
@@ -195,7 +184,7 @@ Public Class PermitEventLogTests
     <Fact>
     Public Sub PersonPoolsOfTemplatesPhysiciansAndLawyersAreSaved()
         Dim ds = Db.Fresh()
-        Manager()
+        Ui.ShowMain()
         Persons()
         Dim pool = Ui.Shown(New VB_Verwaltung(ds, EnumVorlagenArt.MitarbeiterPool))
         pool.tbVorlageAdd.Text = "Frühdienst"
@@ -214,7 +203,7 @@ Public Class PermitEventLogTests
         Dim doctors = Ui.Shown(New VB_Verwaltung(ds, EnumVorlagenArt.Arzt))
         Ui.Answering({Ui.Pick("pnr", "0000004")}, Sub() doctors.AddPNR.PerformClick())
         doctors.cmdSave.PerformClick()
-        Assert.Equal("(PNR_Arzt,0000004)", Rows("select vorlagenname, pnr from t_brandschutzbuch_vb_vorlagen"))
+        Assert.Equal({"PNR_Arzt|0000004"}, Db.Rows("select vorlagenname, pnr from t_brandschutzbuch_vb_vorlagen"))
     End Sub
 
     <Fact>
@@ -223,7 +212,7 @@ Public Class PermitEventLogTests
         Persons()
         Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid) values ('2026-12-15', '2026', '100001')")
         Db.Exec("insert into t_brandschutzbuch_vb_vorlagen (vorlagenname, pnr) values ('Spätdienst', '0000003;0000004'), ('PNR_Arzt', '0000004')")
-        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, Ui.ShowMain().PlugInManager, Policy()))
         Assert.Equal("Datum: 15.12.2026", f.lbUeberschrift.Text)
         Assert.Equal({"Spätdienst"}, f.cmbVorlage.Items.Cast(Of DataRowView).Select(Function(r) r("vorlagenname").ToString()))
 
@@ -232,7 +221,7 @@ Public Class PermitEventLogTests
         row("von") = "18:00" : row("bis") = "23:00" : row("krank") = True : row("kranktext") = "Grippe"
         Leave(f.dgPersonen)
         Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
-        Assert.Equal("(0000002,18:00,23:00,t,Grippe,f)", Rows("select pnr, von, bis, krank, kranktext, urlaub from t_brandschutzbuch_vb_personen"))
+        Assert.Equal({"0000002|18:00|23:00|True|Grippe|False"}, Db.Rows("select pnr, von, bis, krank, kranktext, urlaub from t_brandschutzbuch_vb_personen"))
 
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() f.cmdUebernahme.PerformClick())
         Assert.Equal({"EMaier", "KHuber"}, Ui.Column(f.dgPersonen, "ident"))
@@ -243,17 +232,18 @@ Public Class PermitEventLogTests
         Dim ds = Db.Fresh()
         Db.Exec("insert into ixuser (id, name, pnr) values (2, 'Kollegin', '0000003')")
         Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid, quittiert, quittiertvon) values ('2026-12-15', '2026', '100001', null, null), ('2026-12-16', '2026', '100001', true, 2)")
-        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        Dim manager = Ui.ShowMain().PlugInManager
+        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, manager, Policy()))
         Assert.True(f.AddPNR.Enabled AndAlso f.cmdUebernahme.Enabled AndAlso Not f.chkAbgezeichnet.Enabled)
 
         Ui.Answering({DialogResult.OK}, Sub() f.chkQuittierung.Checked = True)
-        Assert.Equal("(t,1)", Rows("select quittiert, quittiertvon from t_brandschutzbuch_vb_datum where autoid = 1"))
+        Assert.Equal({"True|1"}, Db.Rows("select quittiert, quittiertvon from t_brandschutzbuch_vb_datum where autoid = 1"))
         Assert.Equal("Administrator", f.lbQuittiert.Text)
         Assert.False(f.AddPNR.Enabled OrElse f.cmdSave.Enabled OrElse f.cmdAddVeranstaltung.Enabled)
         Ui.Answering({DialogResult.OK}, Sub() f.chkAbgezeichnet.Checked = True)
-        Assert.Equal("(t,1)", Rows("select abgezeichnet, abgezeichnetvon from t_brandschutzbuch_vb_datum where autoid = 1"))
+        Assert.Equal({"True|1"}, Db.Rows("select abgezeichnet, abgezeichnetvon from t_brandschutzbuch_vb_datum where autoid = 1"))
 
-        Dim other = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 2, Manager(), Policy()))
+        Dim other = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 2, manager, Policy()))
         Assert.Equal("Kollegin", other.lbQuittiert.Text)
         Assert.True(other.chkQuittierung.Checked)
         Assert.False(other.AddPNR.Enabled OrElse other.cmdSave.Enabled OrElse other.cmdUebernahme.Enabled)
@@ -267,7 +257,7 @@ Public Class PermitEventLogTests
         Db.Exec("insert into t_brandschutzbuch_vb_datum (datum, jahr, rkvid) values ('2026-12-15', '2026', '100001')")
         Db.Exec("insert into t_brandschutzbuch_vb_personen (datumrefid, pnr) values (1, '0000002'), (1, '0000003')")
         Db.Exec("insert into t_brandschutzbuch_vb_vorlagen (vorlagenname, pnr) values ('PNR_Arzt', '0000004')")
-        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, Manager(), Policy()))
+        Dim f = Ui.Shown(New FVBEingabe(ds, "2026", "100001", 1, Ui.ShowMain().PlugInManager, Policy()))
         f.tbVeranstaltung.Text = "Abendvorstellung"
         f.cmdAddVeranstaltung.PerformClick()
         Application.DoEvents()
@@ -279,7 +269,7 @@ Public Class PermitEventLogTests
         d.cmbArzt.SelectedValue = "0000004"
         d.tbBesucher.Text = "350"
         Ui.Answering({DialogResult.OK}, Sub() d.cmdSave.PerformClick())
-        Assert.Equal("(Abendvorstellung,Theater,19:30,22:00,0000003,0000004,350)", Rows("select beschreibung, art, beginn, ende, pers1, meddienst, besucher from t_brandschutzbuch_vb_abnahmen"))
+        Assert.Equal({"Abendvorstellung|Theater|19:30|22:00|0000003|0000004|350"}, Db.Rows("select beschreibung, art, beginn, ende, pers1, meddienst, besucher from t_brandschutzbuch_vb_abnahmen"))
 
         Application.DoEvents()
         d = CType(f.TabControl1.TabPages(0).Controls(0), ucVeranstaltungsbuchDetail)

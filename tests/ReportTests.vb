@@ -174,8 +174,7 @@ Public Class ReportTests
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, inhalt, apr, okt) values ('100001', @p0, 'Feuerlöscher', true, false), ('100001', @p0, 'Notausgang', false, true), ('100001', @p0, 'Rampe', false, false)", ThisYear)
         Db.Exec("update t_brandschutzbuch_eigenkontrolle set " & String.Join(", ", "jan feb mar apr mai jun jul aug sep okt nov dez".Split(" "c).Select(Function(m) m & " = coalesce(" & m & ", false)")))
         Db.Exec("insert into t_fm_termine (bereich, tername, terkategorie, zuid, zuidtext) values ('Brandschutzbuch', 'Brandschutzbuch', 'Eigenkontrolle-Mai', 2, '100001')")
-        Ui.Answering({}, Sub() Ui.ClickCell(brs.dgBrand, brs.colBrandschutzbuch.Name, row), exact:=True)
-        Return brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
+        Return Ui.OpenLogbook(brs, row)
     End Function
 
     Private Shared ReadOnly ThisYear As String = Now.Year.ToString()

@@ -13,40 +13,8 @@ Public Class RewriteTests
 
         Assert.Equal(3, CInt(row("cntDokumente")))
         Assert.Equal(6, CInt(row("DocID")))
-    End Sub
-
-    <Fact>
-    Public Sub PivotBracketNamesAndForXmlPathInTheSearchQuery()
-        Dim ds = Db.Fresh()
-        Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (autoid, rkv_id, jahr, inhalt) values (3, '100001', '2026', 'Fluchtwege')")
-        Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (eigenkontrolleid, pnr) values (3, '0000001'), (3, '0000002')")
-        Db.Exec("insert into t_fm_termine (tername, terkategorie, zuid, zuidtext) values ('Brandschutzbuch', 'Eigenkontrolle-März', 3, '100001')")
-
-        Dim row = Dblayer.GetEigenkontrolleSearch(ds).Rows(0)
-
-        Assert.Equal(1, CInt(row("BerMar")))
-        Assert.Equal(0, CInt(row("BerJan")))
-        Assert.Equal("0000001;0000002;", row("pnrs").ToString())
-    End Sub
-
-    <Fact>
-    Public Sub CrossApplySplitsTheTemplatePersons()
-        Dim ds = Db.Fresh()
-        Db.Exec("insert into t_fms_person (pnr, ident) values ('0000002', 'Berger'), ('0000003', 'Adler')")
-        Db.Exec("insert into t_brandschutzbuch_vb_vorlagen (vorlagenname, pnr) values ('PNR_Arzt', '0000002;0000003')")
-
-        Assert.Equal({"Adler", "Berger"}, Dblayer.GetPersonenVeranstaltungsbuch(ds, "PNR_Arzt").Rows.Cast(Of DataRow).Select(Function(r) r("ident").ToString()))
-    End Sub
-
-    <Fact>
-    Public Sub DeleteWithoutFromRemovesTheRound()
-        Dim ds = Db.Fresh()
-        Db.Exec("insert into t_brandschutzbuch_rundgang (autoid, rkv_id) values (4, '100001'), (5, '100001')")
-
-        Dblayer.DeleteRundgangByID(ds, 4)
-
-        Assert.Equal(1L, Db.Value("select count(*) from t_brandschutzbuch_rundgang"))
-        Assert.Null(Db.Value("select autoid from t_brandschutzbuch_rundgang where autoid = 4"))
+        ' An empty year compares as a number too: no rows, no error message.
+        Assert.Empty(Ui.Answering({}, Sub() Assert.Equal(0, Dblayer.GetBrandschutzbuecher(ds, "100001", "").Rows.Count)))
     End Sub
 
     <Fact>

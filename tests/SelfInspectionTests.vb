@@ -21,12 +21,8 @@ Public Class SelfInspectionTests
     End Sub
 
     ''' <summary>The self-inspections view as the logbook creates it for its "eigen" line, in a window wide enough for all months.</summary>
-    Private Shared Function ShowSelfInspections(jahr As String) As ucEigenkontrolle
-        Return Ui.Shown(New ucEigenkontrolle(Ds(), 1, jahr, "100001", PlugInManager.Instance, "000"), 3000)
-    End Function
-
-    Private Shared Function Ds() As TORTERIODataSource
-        Return XMLProject.ActiveProject.DefaultDataSource
+    Private Shared Function ShowSelfInspections(ds As TORTERIODataSource, jahr As String) As ucEigenkontrolle
+        Return Ui.Shown(New ucEigenkontrolle(ds, 1, jahr, "100001", PlugInManager.Instance, "000"), 3000)
     End Function
 
     ''' <summary>Speichern as the user clicks it: leaving the grid commits the row being edited.</summary>
@@ -37,14 +33,14 @@ Public Class SelfInspectionTests
 
     <Fact>
     Public Sub GridShowsDueAndDoneMonths()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         AddDueMonth(1, "Jänner")
         AddDueMonth(1, "Dezember")
         Db.Exec("update t_brandschutzbuch_eigenkontrolle set jan = true where autoid = 1")
         Ui.ShowMain()
 
-        Dim uc = ShowSelfInspections("2026")
+        Dim uc = ShowSelfInspections(ds, "2026")
 
         Dim row = CType(uc.dgEigenkontrolleEingabe.Rows(0).DataBoundItem, DataRowView)
         Assert.Equal({"Feuerlöscher", "Notausgänge"}, Ui.Column(uc.dgEigenkontrolleEingabe, "inhalt"))
@@ -85,11 +81,11 @@ Public Class SelfInspectionTests
 
     <Fact>
     Public Sub ClosedByListsTheTickedMonthsOfASelfInspection()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolledatum (eigenkontrolleid, monat, chuid, chdat) values (2, 'Mai', 1, '2026-05-20 10:00'), (1, 'Juni', 1, now())")
         Ui.ShowMain()
-        Dim uc = ShowSelfInspections("2026")
+        Dim uc = ShowSelfInspections(ds, "2026")
 
         Dim f = Ui.Dialog(Of FAbgeschlossenVon)(Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colZuweisungen", 1))
 
@@ -99,12 +95,12 @@ Public Class SelfInspectionTests
 
     <Fact>
     Public Sub HoursAreAddedListedAndDeleted()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Db.Exec("insert into t_fms_person (pnr, ident) values ('0000002', 'Huber Anna')")
         Db.Exec("update t_brandschutz set bs_bswart = '0000002;'")
         Ui.ShowMain()
-        Dim f As New FStundenaufwand(Ds(), 1, "2026", "100001", "000")
+        Dim f As New FStundenaufwand(ds, 1, "2026", "100001", "000")
         f.Show()
 
         f.cbBeauftragter.SelectedValue = "0000002"
@@ -120,17 +116,17 @@ Public Class SelfInspectionTests
 
     <Fact>
     Public Sub TemplatesAreNamedAndGetTheirItemsAndMonths()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, obergrpid, inhalt, zielsetzung) values ('Vorlage', '', 1, 'Brandschutztüren', 'Schließen')")
         Ui.ShowMain()
-        Dim names As New FAddVorlageEigenkontrolle(Ds())
+        Dim names As New FAddVorlageEigenkontrolle(ds)
         names.Show()
         names.tbVorlage.Text = "Büro"
         Ui.Answering({DialogResult.OK}, Sub() names.cmdAdd.PerformClick())
         Assert.Equal({"Büro"}, Ui.Column(names.dgVorlagen, "vorlagenname"))
 
-        Dim zuw As New FEigenkontrolleVorlagenZuw(Ds(), 1)
+        Dim zuw As New FEigenkontrolleVorlagenZuw(ds, 1)
         zuw.Show()
         Assert.Equal({"Brandschutztüren"}, Ui.Column(zuw.dgEigenkontrollen, "inhalt"))
         zuw.dgEigenkontrollen.Rows(0).Cells("colCHK").Value = True
@@ -144,12 +140,12 @@ Public Class SelfInspectionTests
 
     <Fact>
     Public Sub ItemsAreAddedToTheLogbookAndAsTemplates()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Db.Exec("update t_security_policy set grouplevel = 500 where objectname = 'BrandschutzbuchEigenkontrolleMitPersonenzuweisung'")
         Ui.ShowMain()
         For Each kind In {FEigenkontrolledef.VorlageOrEigenkontrolle.Eigenkontrolle, FEigenkontrolledef.VorlageOrEigenkontrolle.Vorlage}
-            Dim f As New FEigenkontrollenBearbeiten(Ds(), "100001", 1, "2026", kind)
+            Dim f As New FEigenkontrollenBearbeiten(ds, "100001", 1, "2026", kind)
             f.Show()
             f.cbObergruppen.SelectedValue = 1
             f.tbInhalt.Text = "Rauchmelder " & kind.ToString()
@@ -165,13 +161,13 @@ Public Class SelfInspectionTests
 
     <Fact>
     Public Sub AutomaticAssignmentGivesTheSectionsOnlyPersonToUnassignedItems()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Db.Exec("insert into t_fms_person (pnr, ident) values ('0000002', 'Huber Anna'), ('0000003', 'Maier Max')")
         Db.Exec("insert into t_brandschutzbuch_brandabschnitt (rkvid, brandabschnitt, pnrs) values ('100001', 'BA 1', '0000002;')")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (rkvid, jahr, eigenkontrolleid, pnr) values ('100001', '2026', 2, '0000003')")
         Ui.ShowMain()
-        Dim uc = ShowSelfInspections("2026")
+        Dim uc = ShowSelfInspections(ds, "2026")
 
         Ui.Answering({DialogResult.Yes}, Sub() uc.cmdAutomZuweisung.PerformClick())
 
@@ -181,30 +177,30 @@ Public Class SelfInspectionTests
 
     <Fact>
     Public Sub PersonsAreAssignedThroughThePicker()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Db.Exec("insert into t_fms_person (pnr, ident) values ('0000002', 'Huber Anna'), ('0000003', 'Maier Max')")
         Db.Exec("insert into t_brandschutzbuch_brandabschnitt (rkvid, brandabschnitt, pnrs) values ('100001', 'BA 1', '0000002;'), ('100001', 'BA 2', '0000003;')")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolleperson (rkvid, jahr, eigenkontrolleid, pnr) values ('100001', '2026', 1, '0000003')")
         Ui.ShowMain()
-        Dim uc = ShowSelfInspections("2026")
+        Dim uc = ShowSelfInspections(ds, "2026")
         Dim pick = Sub(pnrs As String()) Ui.Dialog(Of FAuswahl)(Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colPNR", 0), Ui.Pick("pnr", pnrs))
 
-        pick({"0000002"})
-        Assert.Equal("Huber Anna;", Ui.Column(uc.dgEigenkontrolleEingabe, "idents")(0))
-        Assert.Equal("0000002", Db.Value("select string_agg(pnr, ',') from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = 1 and rkvid = '100001'"))
+        pick({"0000002", "0000003"})
+        Assert.Equal("Huber Anna;Maier Max;", Ui.Column(uc.dgEigenkontrolleEingabe, "idents")(0))
+        Assert.Equal({"0000002", "0000003"}, Db.Rows("select pnr from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = 1 and rkvid = '100001' order by 1"))
         pick({})
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolleperson"))
     End Sub
 
     <Fact>
     Public Sub DefinitionsShowTheMonthsAndKeepItemsWithDoneMonths()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         AddDueMonth(1, "März")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolledatum (eigenkontrolleid, monat, chuid, chdat) values (1, 'März', 1, now())")
         Ui.ShowMain()
-        Dim f As New FEigenkontrolledef(Ds(), 1, "2026", "100001")
+        Dim f As New FEigenkontrolledef(ds, 1, "2026", "100001")
         f.Show()
 
         Assert.Equal({"Feuerlöscher", "Notausgänge"}, Ui.Column(f.dgEigenkontrolle, "inhalt"))
@@ -218,10 +214,10 @@ Public Class SelfInspectionTests
 
     <Fact>
     Public Sub TickingAMonthWithoutDateCreatesTheDateAndSavingRecordsTheMonth()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Ui.ShowMain()
-        Dim uc = ShowSelfInspections("2026")
+        Dim uc = ShowSelfInspections(ds, "2026")
 
         Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colMar", 0, MouseButtons.Right))
         Assert.Equal(New DateTime(2026, 3, 1), Db.Value("select erinnerungsdt from t_fm_termine where bereich = 'BrandschutzBuch' and terkategorie = 'Eigenkontrolle-März' and zuid = 1 and zuidtext = '100001'"))
@@ -239,71 +235,73 @@ Public Class SelfInspectionTests
     <Fact>
     Public Sub MonthsOlderThanTwoMonthsAreLockedUnlessThePolicyAllowsThem()
         For Each allowed In {False, True}
-            Db.Fresh()
+            Dim ds = Db.Fresh()
             If Not allowed Then Db.Exec("delete from t_security_policy where objectname = 'BrandschutzBuch2MonateZurueck'")
             AddSelfInspections((Now.Year - 1).ToString)
-            Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, brandbuchid, jahr, obergrpid, inhalt) values ('100001', 1, @p0, 1, 'Brandmelder')", Now.Year.ToString)
             AddDueMonth(1, "Jänner")
-            AddDueMonth(3, Months(Now.Month - 1))
             Ui.ShowMain()
-            Dim lastYear = ShowSelfInspections((Now.Year - 1).ToString)
-            Dim thisYear = ShowSelfInspections(Now.Year.ToString)
-            Dim current = MonthColumns(Now.Month - 1)
+            Dim lastYear = ShowSelfInspections(ds, (Now.Year - 1).ToString)
             lastYear.nupVon.Value = 1 ' the user shows January too; shown month cells are formatted (and locked)
             lastYear.dgEigenkontrolleEingabe.Refresh()
             Dim seen = Ui.Answering({DialogResult.OK}, Sub() Ui.ClickCell(lastYear.dgEigenkontrolleEingabe, "colJan", 0, MouseButtons.Right))
-            Ui.ClickCell(thisYear.dgEigenkontrolleEingabe, current, 0, MouseButtons.Right)
 
             Assert.Equal(If(allowed, 0, 1), seen.Count)
             Assert.Equal(allowed, True.Equals(lastYear.dgEigenkontrolleEingabe.Rows(0).Cells("colJan").Value))
-            Assert.True(CBool(thisYear.dgEigenkontrolleEingabe.Rows(0).Cells(current).Value))
+            If Not allowed Then ' the lock takes only the old months: this month stays open
+                Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, brandbuchid, jahr, obergrpid, inhalt) values ('100001', 1, @p0, 1, 'Brandmelder')", Now.Year.ToString)
+                AddDueMonth(3, Months(Now.Month - 1))
+                Dim thisYear = ShowSelfInspections(ds, Now.Year.ToString)
+                Dim current = MonthColumns(Now.Month - 1)
+                Ui.ClickCell(thisYear.dgEigenkontrolleEingabe, current, 0, MouseButtons.Right)
+                Assert.True(CBool(thisYear.dgEigenkontrolleEingabe.Rows(0).Cells(current).Value))
+            End If
         Next
     End Sub
 
     <Fact>
     Public Sub ProtocolEntriesGetRemindersAndWorkOrdersAndCanBeDeleted()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Ui.ShowMain()
-        Dim uc = ShowSelfInspections("2026")
-        Dim protocol = Ui.Dialog(Of FMangel)(Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colMangel", 1))
+        Dim uc = ShowSelfInspections(ds, "2026")
+        Dim order = "select statusnum from t_pm_evroot p join atv_auftrag_zuw_typed z on z.auftragid = p.id where z.assign_type = 'Brandschutzeigenkontrollmangel' and z.assign_value_int = 1"
+
+        Dim protocol = Ui.Dialog(Of FMangel)(Sub() Ui.ClickCell(uc.dgEigenkontrolleEingabe, "colMangel", 1),
+                                             Sub(f)
+                                                 f.cbBemerkung.Text = "Tür verstellt"
+                                                 f.cmdAdd.PerformClick()
+                                                 f.dgMangel.Rows(0).Cells("colChk").Value = True
+                                                 f.dgMangel.Rows(0).Cells("colErinnerungsDatum").Value = New Date(2027, 1, 10)
+                                                 f.BindingContext(f.dgMangel.DataSource).EndCurrentEdit()
+                                                 Ui.Answering({DialogResult.No}, Sub() f.cmdSave.PerformClick())
+                                                 Assert.Equal("2 2026 Tür verstellt true 2027-01-10", Db.Value("select eigenkontrolleid || ' ' || jahr || ' ' || bemerkung || ' ' || ismangel || ' ' || erinnerungsdatum from t_brandschutzbuch_eigenkontrollemangel where autoid = 1"))
+                                                 Assert.Equal({"Mangel", "ProtokollEintrag"}, Db.Rows("select terkategorie from t_fm_termine where zuid = 1 and zuidtext = '100001' order by 1"))
+                                                 Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'ProtokollEintrag' and eventsenderid = '1' and statusnum <= 30"))
+
+                                                 Ui.Answering({DialogResult.OK}, Sub() Ui.ClickCell(f.dgMangel, "colCreateAuftrag", 0))
+                                                 Assert.True(CInt(Db.Value(order)) <= 30)
+                                                 f.dgMangel.Rows(0).Cells("colBehoben").Value = True
+                                                 f.BindingContext(f.dgMangel.DataSource).EndCurrentEdit()
+                                                 f.cmdSave.PerformClick()
+                                                 Assert.True(CInt(Db.Value(order)) > 30)
+
+                                                 Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(f.dgMangel, "colDelete", 0))
+                                             End Sub)
+
         Assert.Equal("Protokollauflistung Brandschutzbuch 2026", protocol.Text)
         Assert.Contains("Notausgänge", protocol.lbUeberschrift.Text)
-
-        Dim f As New FMangel(Ds(), "100001", 2, "2026", "Notausgänge", PlugInManager.Instance)
-        f.Show()
-        f.cbBemerkung.Text = "Tür verstellt"
-        f.cmdAdd.PerformClick()
-        f.dgMangel.Rows(0).Cells("colChk").Value = True
-        f.dgMangel.Rows(0).Cells("colErinnerungsDatum").Value = New Date(2027, 1, 10)
-        f.BindingContext(f.dgMangel.DataSource).EndCurrentEdit()
-        Ui.Answering({DialogResult.No}, Sub() f.cmdSave.PerformClick())
-
-        Assert.Equal("2 2026 Tür verstellt true 2027-01-10", Db.Value("select eigenkontrolleid || ' ' || jahr || ' ' || bemerkung || ' ' || ismangel || ' ' || erinnerungsdatum from t_brandschutzbuch_eigenkontrollemangel where autoid = 1"))
-        Assert.Equal("Mangel,ProtokollEintrag", Db.Value("select string_agg(terkategorie, ',' order by terkategorie) from t_fm_termine where zuid = 1 and zuidtext = '100001'"))
-        Assert.Equal(1L, Db.Value("select count(*) from t_pm_evroot where subbereich = 'ProtokollEintrag' and eventsenderid = '1' and statusnum <= 30"))
-
-        Ui.Answering({DialogResult.OK}, Sub() Ui.ClickCell(f.dgMangel, "colCreateAuftrag", 0))
-        Dim order = "select statusnum from t_pm_evroot p join atv_auftrag_zuw_typed z on z.auftragid = p.id where z.assign_type = 'Brandschutzeigenkontrollmangel' and z.assign_value_int = 1"
-        Assert.True(CInt(Db.Value(order)) <= 30)
-        f.dgMangel.Rows(0).Cells("colBehoben").Value = True
-        f.BindingContext(f.dgMangel.DataSource).EndCurrentEdit()
-        f.cmdSave.PerformClick()
-        Assert.True(CInt(Db.Value(order)) > 30)
-
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(f.dgMangel, "colDelete", 0))
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrollemangel"))
     End Sub
 
     <Fact>
     Public Sub DefinitionMonthsPresetsDeleteAndTemplateTakeOver()
-        Db.Fresh()
+        Dim ds = Db.Fresh()
         AddSelfInspections("2026")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (rkv_id, jahr, obergrpid, inhalt, zielsetzung, sortierung, kontrollejahr) values ('Vorlage', '', 1, 'Brandschutztüren', 'Schließen', 3, 0)")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagen (vorlagenname) values ('Büro')")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagenzuw (vorlagenid, eigenkontrollenid, jun, dez) values (1, 3, true, true)")
         Ui.ShowMain()
-        Dim f As New FEigenkontrolledef(Ds(), 1, "2026", "100001")
+        Dim f As New FEigenkontrolledef(ds, 1, "2026", "100001")
         f.Show()
         Dim months = "select string_agg(terkategorie, ',' order by erinnerungsdt) from t_fm_termine where zuid = @p0 and zuidtext = '100001' and tername = 'BrandschutzBuch'"
 
@@ -320,7 +318,7 @@ Public Class SelfInspectionTests
         Assert.Equal({"Feuerlöscher"}, Ui.Column(f.dgEigenkontrolle, "inhalt"))
         Assert.Null(Db.Value(months, 2))
 
-        Dim take As New FVorlagen(Ds(), "100001", "2026", 1, 1)
+        Dim take As New FVorlagen(ds, "100001", "2026", 1, 1)
         take.Show()
         Ui.Answering({DialogResult.Yes}, Sub() take.cmdUebernehmen.PerformClick())
         Assert.Equal("100001 2026 1 2", Db.Value("select rkv_id || ' ' || jahr || ' ' || brandbuchid || ' ' || kontrollejahr from t_brandschutzbuch_eigenkontrolle where autoid = 4"))
@@ -339,15 +337,17 @@ Public Class SelfInspectionTests
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagen (vorlagenname) values ('Büro')")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollenvorlagenzuw (vorlagenid, eigenkontrollenid, mar) values (1, 1, true)")
         Dim brs = Ui.ShowMain()
-        Dim listed = Ui.Dialog(Of FEigenkontrollenCreateCopy)(Sub() brs.cmnEigenkontrollencreate.PerformClick())
-        Assert.Equal({"100001-001", "100002", "100001-000", "100002-000"}, Ui.Column(listed.dgZuweisung, "liegid"))
+        Dim listed As List(Of String) = Nothing
 
-        Dim f As New FEigenkontrollenCreateCopy(Ds())
-        f.Show()
-        f.dgZuweisung.Rows(1).Cells("colCHK").Value = True
-        Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() f.cmdSave.PerformClick())
+        Ui.Dialog(Of FEigenkontrollenCreateCopy)(Sub() brs.cmnEigenkontrollencreate.PerformClick(),
+                                                Sub(f)
+                                                    listed = Ui.Column(f.dgZuweisung, "liegid")
+                                                    f.dgZuweisung.Rows(1).Cells("colCHK").Value = True
+                                                    Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() f.cmdSave.PerformClick(), exact:=True)
+                                                End Sub)
 
-        Assert.Equal("100002 " & Now.Year & " Eigenkontrollen", Db.Value("select string_agg(rkv_id || ' ' || jahr || ' ' || brandeintrag, ',') from t_brandschutzbuch where rkv_id <> 'DRARALIO_DEF'"))
+        Assert.Equal({"100001-001", "100002", "100001-000", "100002-000"}, listed)
+        Assert.Equal({"100002|" & Now.Year & "|Eigenkontrollen"}, Db.Rows("select rkv_id, jahr, brandeintrag from t_brandschutzbuch where rkv_id <> 'DRARALIO_DEF'"))
         Dim brandbuch = Db.Value("select brandbuch from t_brandschutzbuch where rkv_id = '100002'")
         Assert.Equal("Brandschutztüren 1", Db.Value("select inhalt || ' ' || kontrollejahr from t_brandschutzbuch_eigenkontrolle where rkv_id = '100002' and jahr = @p0 and brandbuchid = @p1", Now.Year.ToString, brandbuch))
         Assert.Equal(New DateTime(Now.Year, 3, 1), Db.Value("select erinnerungsdt from t_fm_termine where terkategorie = 'Eigenkontrolle-März' and zuidtext = '100002'"))
@@ -363,10 +363,7 @@ Public Class SelfInspectionTests
 
         Dim shown = Ui.Answering({}, Sub() SessionService.Set("Test", "Brand_ShowEigenkontrolle", "100001-000;2;" & Now.Year), texts:=True)
 
-        Dim filtered = Now.AddMilliseconds(500) ' the filter box applies the text after its delay
-        While Now < filtered
-            Application.DoEvents()
-        End While
+        Ui.Wait(500) ' the filter box applies the text after its delay
         Dim book = brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
         Dim uc = book.m_ucEigenkontrolle
         Assert.Equal({"Notausgänge"}, Ui.Column(uc.dgEigenkontrolleEingabe, "inhalt"))

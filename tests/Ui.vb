@@ -23,6 +23,20 @@ Public NotInheritable Class Ui
         Return brs
     End Function
 
+    ''' <summary>The logbook opened by a click on the "Brandschutzbuch" cell of a main-list row; the modal windows get the steps (as in Answering, exact).</summary>
+    Public Shared Function OpenLogbook(brs As BRSMain, row As Integer, ParamArray steps As Object()) As ucBrandschutzbuch
+        Answering(steps, Sub() ClickCell(brs.dgBrand, brs.colBrandschutzbuch.Name, row), exact:=True)
+        Return brs.panMain.Controls.OfType(Of ucBrandschutzbuch)().Single()
+    End Function
+
+    ''' <summary>Lets the window messages run for a while (a filter box applies typed text after its delay).</summary>
+    Public Shared Sub Wait(milliseconds As Integer)
+        Dim until = Now.AddMilliseconds(milliseconds)
+        While Now < until
+            Application.DoEvents()
+        End While
+    End Sub
+
     ''' <summary>The control shown, docked in a window of its own (a form: itself), as the logbook's panel holds it; no modal window may open.</summary>
     Public Shared Function Shown(Of T As Control)(c As T, Optional width As Integer = 1300) As T
         Dim f = TryCast(c, Form)

@@ -10,11 +10,11 @@ Public Class ViewsTests
 
     ''' <summary>Property 100001 with its entry "000" (made as the plug-in makes one) and the main list shown.</summary>
     Private Shared Function Ds() As TORTERIODataSource
-        Db.Fresh()
+        Dim source = Db.Fresh()
         Db.AddProperty("100001")
         Db.Exec(Dblayer.GetSQLBrandschutzeintrag(Nothing, "100001", "000"))
         Ui.ShowMain()
-        Return XMLProject.ActiveProject.DefaultDataSource
+        Return source
     End Function
 
     ''' <summary>Persons, the officers of object 001, the logbook's "ie" line (with the page it shows) and two fire sections.</summary>
@@ -79,10 +79,7 @@ Public Class ViewsTests
         Ui.Answering({DialogResult.OK}, Sub() uc.cmdSave.PerformClick())
         Assert.Equal(New String() {"0000101", "0000103", "0000104"}, Db.Value("select bs_bswart from t_brandschutz").ToString().Split({";"c}, StringSplitOptions.RemoveEmptyEntries).OrderBy(Function(p) p))
 
-        Ui.Dialog(Of FEintragAdd)(Sub() uc.cmdAddAbschnitt.PerformClick(), Sub(f)
-                                                                               Ui.All(Of TextBox)(f).Single().Text = "BA 3 Keller"
-                                                                               Ui.All(Of Button)(f).Single(Function(b) b.Text = "Hinzufügen").PerformClick()
-                                                                           End Sub)
+        Ui.Dialog(Of FEintragAdd)(Sub() uc.cmdAddAbschnitt.PerformClick(), Ui.AddLookupValue("BA 3 Keller"))
         Assert.Equal({"BA 1 Büro", "BA 2 Lager", "BA 3 Keller"}, Ui.Column(uc.dgAbschnitte, "brandabschnitt"))
         Assert.Equal("100001", Db.Value("select rkvid from t_brandschutzbuch_brandabschnitt where brandabschnitt = 'BA 3 Keller'"))
 
@@ -92,33 +89,33 @@ Public Class ViewsTests
 
     <Fact>
     Public Sub TrainingRecordsOfARoleAreAddedChangedSavedAndDeleted()
-        Dim ds = ViewsTests.Ds()
-        OfficersSheet(ds)
+        Dim uc = OfficersSheet(Ds())
         Db.Exec("insert into t_brandschutz_schulung (brs_autoid, pnr, schulungsname, objecttype, schulungsdt) values (1, '0000101', 'Grundkurs', '1', '2021-05-05'), (1, '0000102', 'Stellvertreterkurs', '2', '2020-01-01')")
-        Dim f As New BrsPersonAnzeige(ds, PlugInManager.Instance, 1, ModeEnum.Bsb, "0000101;0000104;", "100001", "000", EnumVonModul.ucBrowser)
-        f.Show()
-        Application.DoEvents()
-        Assert.Equal({"Grundkurs"}, Ui.Column(f.dgBrandSchulung, "schulungsname"))
+        Ui.Dialog(Of FPersauswahl)(Sub() uc.cmdIpaSelectBSB.PerformClick(), Ui.Pick("pnr", "0000104"))
 
-        f.cbPerName.SelectedValue = "0000104"
-        f.tbSchulungsname.Text = "Aufbaukurs"
-        f.cmdAdd.PerformClick()
-        Assert.Equal({"Huber Anna", "Wolf Peter"}, Ui.Column(f.dgBrandSchulung, "pername"))
+        Ui.Dialog(Of BrsPersonAnzeige)(Sub() uc.cmdSchulungBSB.PerformClick(),
+                                      Sub(f)
+                                          Assert.Equal({"Grundkurs"}, Ui.Column(f.dgBrandSchulung, "schulungsname"))
+                                          f.cbPerName.SelectedValue = "0000104"
+                                          f.tbSchulungsname.Text = "Aufbaukurs"
+                                          f.cmdAdd.PerformClick()
+                                          Assert.Equal({"Huber Anna", "Wolf Peter"}, Ui.Column(f.dgBrandSchulung, "pername"))
 
-        f.dgBrandSchulung.Focus()
-        f.dgBrandSchulung.Rows(0).Cells("colSchulungsDT").Value = Now.Date
-        Assert.True(f.cmdSave.Enabled)
-        f.cmdSave.Focus()
-        Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
-        Assert.Equal(Now.Date, CDate(Db.Value("select schulungsdt from t_brandschutz_schulung where schulungsname = 'Grundkurs'")).Date)
+                                          f.dgBrandSchulung.Focus()
+                                          f.dgBrandSchulung.Rows(0).Cells("colSchulungsDT").Value = Now.Date
+                                          Assert.True(f.cmdSave.Enabled)
+                                          f.cmdSave.Focus()
+                                          Ui.Answering({DialogResult.OK}, Sub() f.cmdSave.PerformClick())
+                                          Assert.Equal(Now.Date, CDate(Db.Value("select schulungsdt from t_brandschutz_schulung where schulungsname = 'Grundkurs'")).Date)
 
-        Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(f.dgBrandSchulung, "colDelete", 1))
-        Assert.Equal({"Grundkurs"}, Ui.Column(f.dgBrandSchulung, "schulungsname"))
-        Assert.Equal(2L, Db.Value("select count(*) from t_brandschutz_schulung"))
+                                          Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(f.dgBrandSchulung, "colDelete", 1))
+                                          Assert.Equal({"Grundkurs"}, Ui.Column(f.dgBrandSchulung, "schulungsname"))
+                                          Assert.Equal(2L, Db.Value("select count(*) from t_brandschutz_schulung"))
 
-        Dim docs = Ui.Dialog(Of FDoc)(Sub() Ui.Raise(f.lbDoc, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(f.lbDoc.Links(0))))
-        Assert.Equal("Dokumente - 100001-000", docs.Text)
-        Assert.Equal(DocumentAssignType.BrandschutzPerson, docs.DocAssignType)
+                                          Dim docs = Ui.Dialog(Of FDoc)(Sub() Ui.Raise(f.lbDoc, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(f.lbDoc.Links(0))))
+                                          Assert.Equal("Dokumente - 100001-000", docs.Text)
+                                          Assert.Equal(DocumentAssignType.BrandschutzPerson, docs.DocAssignType)
+                                      End Sub)
     End Sub
 
     <Fact>
