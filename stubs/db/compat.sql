@@ -140,23 +140,16 @@ create function dbo.pnrstonames(pnrs text, separator text, outseparator text, un
     $$;
 
 -- dbo.ResolvePNRs(pnrs, separator): the PNR list made canonical: entries trimmed, empty entries and repeats
--- dropped (first occurrence kept, case-insensitive), an entry that is no PNR but a person's IDENT replaced
--- by that person's PNR; joined by separator. NULL list -> NULL, empty list -> ''.
+-- dropped (first occurrence kept, case-insensitive); joined by separator. NULL list -> NULL, empty list -> ''.
 -- Caller: BRSMain.7.vb:322  dbo.ResolvePNRs(BS_BSB_gesondert, ';')
 create function dbo.resolvepnrs(pnrs text, separator text) returns text
     language sql stable parallel safe
     as $$
     select case when pnrs is null then null else
-           coalesce((select string_agg(r.pnr::text, separator order by r.n)
-                       from (select distinct on (r0.pnr) r0.pnr, r0.n
-                               from (select coalesce((select p.pnr from t_fms_person p
-                                                       where p.ident = s.entry
-                                                         and not exists (select 1 from t_fms_person q where q.pnr = s.entry)
-                                                       order by p.pnr limit 1),
-                                                     s.entry) as pnr,
-                                            s.n
-                                       from tsql_split(pnrs, separator) s) r0
-                              order by r0.pnr, r0.n) r), '')
+           coalesce((select string_agg(r.entry::text, separator order by r.n)
+                       from (select distinct on (s.entry) s.entry, s.n
+                               from tsql_split(pnrs, separator) s
+                              order by s.entry, s.n) r), '')
            end
     $$;
 

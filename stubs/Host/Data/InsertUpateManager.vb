@@ -41,7 +41,7 @@ Namespace TORTERIO.BLL
                 values.Add("@d" & i)
                 parameters.Add(m_ds.GetNewParameter("@d" & i, m_Data(i).Value))
             Next
-            Dim sql = "insert into " & BracketTable(m_Table) & " (" & String.Join(", ", columns) & ") values (" & String.Join(", ", values) & ")"
+            Dim sql = "insert into " & Bracket(m_Table) & " (" & String.Join(", ", columns) & ") values (" & String.Join(", ", values) & ")"
             Return m_ds.ExcecuteNonQuery(sql, parameters.ToArray())
         End Function
 
@@ -54,7 +54,7 @@ Namespace TORTERIO.BLL
                 sets.Add(Bracket(m_Data(i).Key) & " = @d" & i)
                 parameters.Add(m_ds.GetNewParameter("@d" & i, m_Data(i).Value))
             Next
-            Dim sql = "update " & BracketTable(m_Table) & " set " & String.Join(", ", sets)
+            Dim sql = "update " & Bracket(m_Table) & " set " & String.Join(", ", sets)
             If m_Where.Count > 0 Then
                 Dim conditions As New List(Of String)
                 For i = 0 To m_Where.Count - 1
@@ -85,12 +85,6 @@ Namespace TORTERIO.BLL
         ''' <summary>[name] in T-SQL; the rewrite turns it into the PostgreSQL name.</summary>
         Private Shared Function Bracket(name As String) As String
             Return "[" & name.Replace("]", "]]") & "]"
-        End Function
-
-        ''' <summary>"dbo.T_X" or "[dbo].[T_X]" -> [dbo].[T_X].</summary>
-        Private Shared Function BracketTable(table As String) As String
-            Dim parts = table.Split("."c).Select(Function(p) Bracket(p.Trim().Trim("["c, "]"c)))
-            Return String.Join(".", parts)
         End Function
 
     End Class

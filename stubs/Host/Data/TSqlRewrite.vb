@@ -118,36 +118,12 @@ Namespace TORTERIO.XMLStructure
                     i = If(e < 0, n, e + 2)
                     cur.Add(New Node(TokKind.Comment, sql.Substring(start, i - start)))
                 ElseIf c = "'"c OrElse ((c = "N"c OrElse c = "n"c) AndAlso i + 1 < n AndAlso sql(i + 1) = "'"c) Then
-                    i = If(c = "'"c, i + 1, i + 2)
-                    While i < n
-                        If sql(i) = "'"c Then
-                            If i + 1 < n AndAlso sql(i + 1) = "'"c Then
-                                i += 2
-                                Continue While
-                            End If
-                            i += 1
-                            Exit While
-                        End If
-                        i += 1
-                    End While
+                    i = ScanQuoted(sql, If(c = "'"c, i + 1, i + 2), "'"c)
                     cur.Add(New Node(TokKind.Str, sql.Substring(start, i - start)))
                 ElseIf c = "["c OrElse c = """"c Then
                     Dim closing = If(c = "["c, "]"c, """"c)
                     Dim name As New StringBuilder
-                    i += 1
-                    While i < n
-                        If sql(i) = closing Then
-                            If i + 1 < n AndAlso sql(i + 1) = closing Then
-                                name.Append(closing)
-                                i += 2
-                                Continue While
-                            End If
-                            i += 1
-                            Exit While
-                        End If
-                        name.Append(sql(i))
-                        i += 1
-                    End While
+                    i = ScanQuoted(sql, i + 1, closing, name)
                     Dim q As New Node(TokKind.QIdent, sql.Substring(start, i - start))
                     q.Name = name.ToString()
                     cur.Add(q)
@@ -244,6 +220,22 @@ Namespace TORTERIO.XMLStructure
             End If
             If plain Then Return name
             Return """" & name.Replace("""", """""") & """"
+        End Function
+
+        ''' <summary>
+        ''' Scans a quoted text from just after its opening character to just after its closing one (a doubled closing
+        ''' character stands for itself), collecting the text into text when given; returns the position after it.
+        ''' </summary>
+        Private Function ScanQuoted(sql As String, i As Integer, closing As Char, Optional text As StringBuilder = Nothing) As Integer
+            While i < sql.Length
+                If sql(i) = closing Then
+                    If i + 1 >= sql.Length OrElse sql(i + 1) <> closing Then Return i + 1
+                    i += 1
+                End If
+                text?.Append(sql(i))
+                i += 1
+            End While
+            Return i
         End Function
 
         Private Function IsAsciiLetter(c As Char) As Boolean
