@@ -1,26 +1,14 @@
 ' Opens the plug-in as the start does (the plug-in manager creates the classes marked PlugInInfo, a main window holds
 ' BRSMain), answers the modal windows a job opens and raises the events of controls as the controls do.
 Imports System.Reflection
-Imports TORTERIO.PlugInLib
 
 Public NotInheritable Class Ui
     ''' <summary>BRSMain created by the plug-in manager and shown in a main window (its Load fills the list).</summary>
     Public Shared Function ShowMain() As BRSMain
-        Dim main As New Form With {.Size = New Size(1400, 900)}
-        Dim menu As New MenuStrip
-        main.Controls.Add(menu)
-        Dim manager As New PlugInManager With {.SecurityProvider = DRARALIOSecurity.DRARALIOSecurityProvider.Instance}
-        Dim brs As BRSMain = Nothing
-        For Each plugIn As IPlugIn In manager.LoadPlugIns(GetType(BRSMain).Assembly.Location)
-            plugIn.ContainerForm = main
-            plugIn.ContainerFormMenu = menu
-            If TypeOf plugIn Is BRSMain Then brs = CType(plugIn, BRSMain)
-        Next
-        brs.Dock = DockStyle.Fill
-        main.Controls.Add(brs)
+        Dim main As Form = Start.Program.OpenPlugIns(GetType(BRSMain).Assembly.Location)
         main.Show()
         Application.DoEvents()
-        Return brs
+        Return main.Controls.OfType(Of BRSMain).Single()
     End Function
 
     ''' <summary>The logbook opened by a click on the "Brandschutzbuch" cell of a main-list row; the modal windows get the steps (as in Answering, exact).</summary>

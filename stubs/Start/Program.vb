@@ -39,22 +39,7 @@ Namespace Start
                 TORTERIO.PropertyService.Set(key, settings(key))
             Next
 
-            Dim main As New Form With {.Text = "Brandschutz", .Size = New Size(1400, 900), .StartPosition = FormStartPosition.CenterScreen}
-            Dim menu As New MenuStrip
-            main.Controls.Add(menu)
-            main.MainMenuStrip = menu
-
-            Dim manager As New PlugInManager With {.SecurityProvider = DRARALIOSecurity.DRARALIOSecurityProvider.Instance}
-            For Each plugIn As IPlugIn In manager.LoadPlugIns(Path.Combine(baseDir, "Brandschutz.dll"))
-                plugIn.ContainerForm = main
-                plugIn.ContainerFormMenu = menu
-                If TypeOf plugIn Is Control Then
-                    Dim view As Control = CType(plugIn, Control)
-                    view.Dock = DockStyle.Fill
-                    main.Controls.Add(view)
-                    view.BringToFront()
-                End If
-            Next
+            Dim main As Form = OpenPlugIns(Path.Combine(baseDir, "Brandschutz.dll"))
             ' The host's own menu (the plug-in may hide the menu it is given) with the global search over the search
             ' providers the plug-ins registered.
             Dim hostMenu As New MenuStrip
@@ -72,6 +57,29 @@ Namespace Start
                                    End Sub
             Application.Run(main)
         End Sub
+
+        ''' <summary>
+        ''' A main window with a menu, and the plug-ins of the assembly created by the plug-in manager in it: each gets
+        ''' the window and its menu, a plug-in with a user interface fills the window.
+        ''' </summary>
+        Public Function OpenPlugIns(assemblyFile As String) As Form
+            Dim main As New Form With {.Text = "Brandschutz", .Size = New Size(1400, 900), .StartPosition = FormStartPosition.CenterScreen}
+            Dim menu As New MenuStrip
+            main.Controls.Add(menu)
+            main.MainMenuStrip = menu
+            Dim manager As New PlugInManager With {.SecurityProvider = DRARALIOSecurity.DRARALIOSecurityProvider.Instance}
+            For Each plugIn As IPlugIn In manager.LoadPlugIns(assemblyFile)
+                plugIn.ContainerForm = main
+                plugIn.ContainerFormMenu = menu
+                If TypeOf plugIn Is Control Then
+                    Dim view As Control = CType(plugIn, Control)
+                    view.Dock = DockStyle.Fill
+                    main.Controls.Add(view)
+                    view.BringToFront()
+                End If
+            Next
+            Return main
+        End Function
 
         ''' <summary>Registers the data source under its name with a new active project and signs the user in.</summary>
         Public Function Connect(dataSourceName As String, connectionString As String, userId As Integer) As TORTERIODataSource
