@@ -111,9 +111,9 @@ Public Class ucBrowser
 
                 LoadObjectData(dr("liegid").ToString, dr("objekt_id").ToString)
                 ' As for the officers, Tag keeps the stored PNR list and Text the resolved names.
-                tbBSBAuftrag.Tag = dr("BS_BSB_gesondert")
-                tbBSBWart.Tag = dr("BS_BsWart")
-                tbPersErinnerung.Tag = dr("persErinnerung")
+                tbBSBAuftrag.Tag = dr("BS_BSB_gesondert").ToString
+                tbBSBWart.Tag = dr("BS_BsWart").ToString
+                tbPersErinnerung.Tag = dr("persErinnerung").ToString
 
                 tbBSBAuftrag.Text = FMPerson.PNRs2Names(m_ds, dr("BS_BSB_gesondert").ToString, ";")
                 tbBSBWart.Text = FMPerson.PNRs2Names(m_ds, dr("BS_BsWart").ToString, ";")

@@ -115,16 +115,16 @@ Partial Public Class ucEdit
             ' Lagerung setzen
             CbLagerung.SelectedValue = DR("BS_Lagerungsart")
             ' BSB gesondert setzen
-            txtBsbGesondert.Tag = DR("BS_BSB_gesondert")
+            txtBsbGesondert.Tag = DR("BS_BSB_gesondert").ToString
             ' The Tag keeps the raw PNR list and must be read before the row value is replaced by
             ' display names. The person dialogs are given these Tags, not the names.
             DR("BS_BSB_gesondert") = FMPerson.PNRs2Names(m_DataSource, DR("BS_BSB_gesondert").ToString, ";")
             ' BSW setzen
-            txtBsw.Tag = DR("BS_BsWart")
+            txtBsw.Tag = DR("BS_BsWart").ToString
             DR("BS_BsWart") = FMPerson.PNRs2Names(m_DataSource, DR("BS_BsWart").ToString, ";")
 
             ' personliche erinnerung setzen
-            tbPersErinnerung.Tag = DR("persErinnerung")
+            tbPersErinnerung.Tag = DR("persErinnerung").ToString
             DR("PersErinnerung") = FMPerson.PNRs2Names(m_DataSource, DR("persErinnerung").ToString, ";")
 
             ' This uses the IDs stored on the record, not m_LiegID and m_ObjID from the

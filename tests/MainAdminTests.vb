@@ -168,7 +168,7 @@ Public Class MainAdminTests
     Public Sub HistoryIsFilteredByUserAndPeriodAndExportedToExcel()
         Db.Fresh()
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (autoid, inhalt) values (7, 'Löscher prüfen')")
-        Db.Exec("insert into t_brandschutzbuch_uebung (autoid, beschreibung) values (3, 'Räumung')")
+        Db.Exec("insert into t_brandschutzbuch_uebung (autoid, beschreibung) values (3, 'Räumung'); delete from t_fm_changetracking") ' the history below stands instead
         Db.Exec("insert into t_fm_changetracking (username, tablename, primarykeyvalue, type, fieldname, newvalue, updatedate) values " &
                 "('mmuster@Max Muster', 'T_Brandschutzbuch_Eigenkontrolle', '7', 'U', 'Inhalt', 'Löscher prüfen', now() - interval '2 days'), " &
                 "('mmuster@Max Muster', 'T_Brandschutzbuch_Uebung', '3', 'I', 'Beschreibung', 'Räumung', now() - interval '40 days'), " &

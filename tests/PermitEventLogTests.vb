@@ -75,6 +75,26 @@ Public Class PermitEventLogTests
     End Sub
 
     <Fact>
+    Public Sub ChangingOnlyTheRiskOrTheStartDateOfASavedPermitCanBeSaved()
+        Dim ds = Db.Fresh()
+        Ui.ShowMain()
+        Persons()
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, auftraggeber, arbeitsort, arbeitsbereich, brandrisiko, startdatum, kontrollorgan, nachkontrolledauer, inactive) values (7, '0000002;', 'Halle 1', 'Dach', 1, '2026-12-15', false, 2, false)")
+        Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
+        Assert.Empty(Ui.Answering({}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colEdit", 0)))
+        Dim ed = Editor(list)
+        Assert.False(ed.bSpeichern.Enabled)
+
+        ed.rbHohesRisiko.Checked = True
+        Assert.True(ed.bSpeichern.Enabled)
+        Ui.Answering({DialogResult.Yes}, Sub() ed.bSpeichern.PerformClick())
+        Assert.Equal(3, Db.Value("select brandrisiko from t_brandschutzbuch_freigabeschein"))
+
+        ed.dtpBeginnDatum.Value = #12/16/2026#
+        Assert.True(ed.bSpeichern.Enabled)
+    End Sub
+
+    <Fact>
     Public Sub IncompletePermitIsRefusedAndClosingAsksToSave()
         Dim ds = Db.Fresh()
         Ui.ShowMain()

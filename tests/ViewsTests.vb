@@ -119,6 +119,16 @@ Public Class ViewsTests
     End Sub
 
     <Fact>
+    Public Sub TrainingOfTheSeparateOrderOfficerAndTheWardenOpensOnANewEntry()
+        Dim ds = ViewsTests.Ds()
+        Db.Exec("insert into t_brandschutzbuch (rkv_id, jahr, brandtyp, link) values ('100001', @p0, 'ie', '')", Jahr)
+        Dim uc = Ui.Shown(New ucBrowser(ds, 1, "100001", "000", PlugInManager.Instance, "0"))
+        For Each button In {uc.cmdSchulungAuftrag, uc.cmdSchulungBSBWart}
+            Assert.Contains("Es sind noch keine Personen zugeordnet!", Ui.Answering({}, Sub() button.PerformClick(), texts:=True))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub PlansComeFromThePlanFolderAndFiledDocuments()
         Dim ds = ViewsTests.Ds()
         Dim tree = IO.Path.Combine(IO.Path.GetTempPath(), "themenberichte_" & Guid.NewGuid().ToString("N"))
@@ -237,6 +247,24 @@ Public Class ViewsTests
 
         Ui.Answering({DialogResult.Yes}, Sub() Ui.ClickCell(uc.dguebung, "colDelete", 0))
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_uebung"))
+    End Sub
+
+    <Fact>
+    Public Sub DrillRecordedShowsInTheHistoryWithItsUser()
+        Dim uc = NewDrill(Ds(), "Räumung", Now)
+        Ui.Answering({DialogResult.Yes}, Sub() uc.cmdSave.PerformClick())
+        Db.Exec("update t_brandschutzbuch_uebung set beschreibung = 'Räumung Ost'") ' by no signed-in user
+        Dim rows As List(Of String) = Nothing
+
+        Ui.Dialog(Of FDatenHistorie)(Sub() Ui.ShowMain().cmnuHistorie.PerformClick(),
+                                    Sub(f)
+                                        f.cmbBenutzer.SelectedValue = "1"
+                                        f.cmdReload.PerformClick()
+                                        rows = f.dgDaten.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", {"type", "fieldname", "newvalue", "benutzername", "eintrag"}.Select(Function(c) r.DataBoundItem(c).ToString()))).ToList()
+                                    End Sub)
+
+        Assert.Contains("I|beschreibung|Räumung| Administrator|Räumung Ost", rows)
+        Assert.DoesNotContain(rows, Function(r) r.Contains("|Räumung Ost|"))
     End Sub
 
     <Fact>

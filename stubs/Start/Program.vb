@@ -13,7 +13,7 @@ Namespace Start
     Public Module Program
 
         ''' <summary>The schema files, applied in this order to a new database.</summary>
-        Public ReadOnly SchemaFiles As String() = {"host.sql", "schema.sql", "compat.sql"}
+        Public ReadOnly SchemaFiles As String() = {"schema.sql", "host.sql", "compat.sql"}
 
         <STAThread>
         Public Sub Main(args As String())
@@ -81,9 +81,12 @@ Namespace Start
             Return main
         End Function
 
-        ''' <summary>Registers the data source under its name with a new active project and signs the user in.</summary>
+        ''' <summary>
+        ''' Registers the data source under its name with a new active project and signs the user in. Its connections carry
+        ''' the user's id (setting fm.userid), by which the database's change tracking names the user.
+        ''' </summary>
         Public Function Connect(dataSourceName As String, connectionString As String, userId As Integer) As TORTERIODataSource
-            Dim ds As New TORTERIODataSource(dataSourceName, connectionString)
+            Dim ds As New TORTERIODataSource(dataSourceName, New NpgsqlConnectionStringBuilder(connectionString) With {.Options = "-c fm.userid=" & userId}.ConnectionString)
             XMLProject.ActiveProject = New XMLProject()
             XMLProject.ActiveProject.AddDataSource(ds)
             Dim signIn As New DRARALIOSecurity.DRARALIOSecurityProvider(ds, userId) ' sets Instance

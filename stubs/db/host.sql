@@ -3,7 +3,7 @@
 -- plus what the host stand-in classes (documents, dates, processes, lookups, sign-in) need to work.
 -- The plug-in's own tables (T_Brandschutz*, T_Brandschutzbuch*) are in src/db/schema.sql.
 --
--- Apply order on an empty database (psql -v ON_ERROR_STOP=1): this file, src/db/schema.sql, stubs/db/compat.sql.
+-- Apply order on an empty database (psql -v ON_ERROR_STOP=1): src/db/schema.sql, this file, stubs/db/compat.sql.
 -- Conventions: unquoted identifiers (fold to lower case); every text column citext (SQL Server compares
 -- case-insensitively); bit -> boolean; identity keys -> serial primary key; datetime -> timestamp.
 --
@@ -246,6 +246,37 @@ create table t_fm_changetracking (
     newvalue         citext,
     updatedate       timestamp
 );
+
+-- The host's change tracking, done by its database: a row per column that an insert sets, an update changes or a
+-- delete removes, in the tables the history window names. The user is "<id>@<first name> <family name>" of the
+-- ixuser whose id the connection's setting fm.userid holds (the start sets it when it signs the user in). The
+-- trigger's argument names the table's key column.
+create function fm_track_change() returns trigger language plpgsql as $$
+declare
+    o jsonb := case when tg_op <> 'INSERT' then to_jsonb(old) end;
+    n jsonb := case when tg_op <> 'DELETE' then to_jsonb(new) end;
+    u text := (select concat(ixuser.id, '@', p.vnam, ' ', p.fnam) from ixuser left join t_fms_person p on p.pnr = ixuser.pnr
+                where ixuser.id::text = current_setting('fm.userid', true));
+begin
+    insert into t_fm_changetracking (username, tablename, primarykeyvalue, type, fieldname, oldvalue, newvalue, updatedate)
+    select u, tg_table_name, coalesce(n, o) ->> tg_argv[0], left(tg_op, 1), k, o ->> k, n ->> k, localtimestamp
+      from jsonb_object_keys(coalesce(n, o)) k
+     where o ->> k is distinct from n ->> k;
+    return null;
+end $$;
+
+do $$
+declare t text;
+begin
+    foreach t in array array['t_brandschutzbuch', 't_brandschutzbuch_eigenkontrolle', 't_brandschutzbuch_eigenkontrolledatum',
+                             't_brandschutzbuch_eigenkontrollemangel', 't_brandschutzbuch_eigenkontrollenvorlagen',
+                             't_brandschutzbuch_eigenkontrollenvorlagenzuw', 't_brandschutzbuch_eigenkontrollevorgesetzter',
+                             't_brandschutzbuch_rundgang', 't_brandschutzbuch_rundgangmangel',
+                             't_brandschutzbuch_rundgangmangeluebernahme', 't_brandschutzbuch_uebung'] loop
+        execute format('create trigger track after insert or update or delete on %I for each row execute function fm_track_change(''autoid'')', t);
+    end loop;
+end $$;
+create trigger track after insert or update or delete on ixdoc for each row execute function fm_track_change('id');
 
 -- Work orders assigned to records (a view in the host; a table here). Read: auftragid, assign_value_int
 -- (the record's id), assign_type ('Brandschutzeigenkontrollmangel', 'Brandschutzrundgangmangel')
