@@ -17,13 +17,14 @@ Partial Public Class BRSMain
 #End Region
 
     Private Sub cmnuIMSNormImport_Click(sender As System.Object, e As System.EventArgs) Handles cmnuIMSNormImport.Click
+        Dim xlApp As Object = Nothing
         Try
             ' The import reads this fixed path. If the file is missing, the handler does
             ' nothing and shows no message.
             Dim fname As String = "C:\temp\Kontrollpläne.xls"
 
             If IO.File.Exists(fname) = True Then
-                Dim xlApp As Object = CreateObject("Excel.Application")
+                xlApp = CreateObject("Excel.Application")
                 xlApp.Visible = True '(false für verstecken der offenen excel app)
                 xlApp.Workbooks.Open(fname)
 
@@ -49,13 +50,13 @@ Partial Public Class BRSMain
                     ' An empty cell in column A ends the current sheet. The import moves to
                     ' the next worksheet and starts again at row 5 (currCel), with sortierung
                     ' reset to 10.
-                    If eventArray(erster, 1) = Nothing Then
+                    If erster > eventArray.GetUpperBound(0) OrElse eventArray(erster, 1) = Nothing Then
                         erster = currCel
                         aktObergruppe = aktObergruppe + 1
 
                         ' Only worksheets 1 to 6 are imported. The loop stops as soon as the
-                        ' next sheet would be the seventh.
-                        If aktObergruppe = 7 Then
+                        ' next sheet would be the seventh or does not exist.
+                        If aktObergruppe = 7 OrElse aktObergruppe > xlApp.Worksheets.Count Then
                             Exit For
                         End If
 
@@ -66,6 +67,7 @@ Partial Public Class BRSMain
 
                         eventArray = xlSheet.UsedRange.Value2
                         eventArray = xlSheet.Range("A1:C40").Value2
+                        If eventArray(erster, 1) = Nothing Then Continue For
 
                     End If
 
@@ -108,6 +110,9 @@ Partial Public Class BRSMain
 
         Catch e1 As System.Exception
             TORTERIO.LogHandler.ShowError(GetType(BRSMain), "Fehler beim Import der Normen " & e1.Message, e1)
+            If xlApp IsNot Nothing Then xlApp.Quit()
+        Finally
+            If xlApp IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
         End Try
     End Sub
 
@@ -212,11 +217,11 @@ Partial Public Class BRSMain
                     ElseIf row("terkategorie").ToString.Contains("Dezember") Then
                         monthNumber = "12"
                     End If
+                    If monthNumber = "" Then Continue For
 
                     ' The reminder date is built as year, two-digit month, day "01", then
                     ' "000000". For example, Jahr 2015 in a March category gives
-                    ' "20150301000000". If no month name matches, monthNumber stays empty and
-                    ' the string is two characters shorter.
+                    ' "20150301000000". Rows whose category names no month are skipped.
                     Dim term As New TORTERIO.BLL.PM.Parameters.Termin(String.Empty, PMBereich, ProvidedNameBrandschutzbuch, CType(row("terkategorie"), String), CType(row("zuid"), Integer), CType(row("zuidtext"), String), row("jahr").ToString & monthNumber & "01000000")
                     term.Beschreibung = "Erinnerung an " & row("inhalt").ToString
                     term.Tag = "Brandschutzeigenkontrolle - " & row("Obergruppenname").ToString
