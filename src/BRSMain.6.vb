@@ -561,7 +561,8 @@ Partial Public Class BRSMain
                                 fileBild.Dispose()
                                 Dim ms As New System.IO.MemoryStream()
                                 newBildMaengelUebersicht.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
-                                Dim bytes As Byte() = New Byte(CInt(ms.Length)) {}
+                                newBildMaengelUebersicht.Dispose()
+                                Dim bytes As Byte() = New Byte(CInt(ms.Length) - 1) {}
                                 ' Save leaves the stream position at the end, so it is reset
                                 ' before reading the bytes back.
                                 ms.Position = 0
@@ -595,7 +596,8 @@ Partial Public Class BRSMain
                                 fileBild.Dispose()
                                 Dim ms As New System.IO.MemoryStream()
                                 newBildMaengelUebersicht.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
-                                Dim bytes As Byte() = New Byte(CInt(ms.Length)) {}
+                                newBildMaengelUebersicht.Dispose()
+                                Dim bytes As Byte() = New Byte(CInt(ms.Length) - 1) {}
                                 ms.Position = 0
                                 ms.Read(bytes, 0, bytes.Length)
                                 ms.Dispose()
