@@ -83,7 +83,7 @@ Partial Public Class BRSMain
             Dim _zeitstring As String = ""
             ' Rounds are tied to properties by the first six characters of rkv_id, which must
             ' equal a liegid from the list above.
-            _sql = "select sum(dauer*60+dauermin) as gesmin from t_brandschutzbuch_rundgang where jahr='" & Me.cmnuCmbJahr.SelectedItem.ToString.Replace("'", "''") & "' and left(rkv_id,6) in (" & _selliegids & ") "
+            _sql = "select sum(dauer*60+dauermin) as gesmin from t_brandschutzbuch_rundgang where jahr='" & Me.cmnuCmbJahr.SelectedItem.ToString.Replace("'", "''") & "' and left(rkv_id,6) in (" & If(_selliegids = "", "NULL", _selliegids) & ") "
             Dim _dt1 As DataTable = m_datasource.RunQuery(_sql)
             If _dt1.Rows.Count > 0 AndAlso Not IsDBNull(_dt1.Rows(0).Item("gesmin")) Then
                 _zeitstring = TORTERIO.BLL.FMCommon.minToTime(CSng(_dt1.Rows(0).Item("gesmin")), True)
@@ -236,13 +236,20 @@ Partial Public Class BRSMain
 
     End Sub
 
+    ''' <summary>
+    ''' The plug-in's icon for its dialogs, made once: Icon.FromHandle does not own the handle that
+    ''' GetHicon makes, so one handle made per dialog would never be freed.
+    ''' </summary>
+    Friend Shared ReadOnly DialogIcon As Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+
     Private Sub cmnuHistorie_Click(sender As Object, e As EventArgs) Handles cmnuHistorie.Click
         ' The history window shares this plug-in's data source and is shown modally over the
         ' parent.
-        Dim _histfr As New FDatenHistorie(Me.m_datasource)
-        _histfr.StartPosition = FormStartPosition.CenterParent
-        _histfr.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
-        _histfr.ShowDialog()
+        Using _histfr As New FDatenHistorie(Me.m_datasource)
+            _histfr.StartPosition = FormStartPosition.CenterParent
+            _histfr.Icon = DialogIcon
+            _histfr.ShowDialog()
+        End Using
     End Sub
 
     Private Sub cmnQuartal1_Click(sender As Object, e As EventArgs) Handles cmnQuartal1.Click

@@ -126,6 +126,10 @@ Public Class ReportTests
         brs.cmnuAlleRundgangmaengel.PerformClick()
         Assert.Equal("Alle Mängel (Rundgang)", Report().SelectedReport)
         Assert.Empty(Report().SQLParameters)
+        ' An officer the list still offers but who is assigned to no object: the report opens without rounds.
+        Db.Exec("update t_objekt set brand_beauf = '0001'")
+        Assert.Empty(Ui.Answering({}, Sub() brs.cmnuPrintMitarbeiter.PerformClick()))
+        Assert.Equal({"Gesamtübersicht Brandschutzbuch Mitarbeiter", "", ""}, {Report().SelectedReport, Sql(Report(), "@Lids"), Par(Report(), "RundgangZeitInStunden")})
     End Sub
 
     <Fact>
