@@ -265,9 +265,9 @@ Partial Public Class BRSMain
                 BrsBrandschutzbuchEnde(Nothing, New EventArgs)
                 Application.DoEvents()
                 ' Splits the object id by position and skips the separator at index 6. For
-                ' example, "170038-001" gives rkvid "170038" and objid "001". An id of 6 to 8
+                ' example, "170038-001" gives rkvid "170038" and objid "001". An id of 6 to 9
                 ' characters keeps objid "000", so it matches the property-level grid row.
-                If Objekt_ID.Length >= 9 Then
+                If Objekt_ID.Length >= 10 Then
                     rkvid = Objekt_ID.Substring(0, 6)
                     objid = Objekt_ID.Substring(7, 3)
                 ElseIf Objekt_ID.Length >= 6 Then
@@ -502,6 +502,7 @@ Partial Public Class BRSMain
 
         For Each row As DataGridViewRow In dgBrand.Rows
             watcount = row.Cells("colMangelCnt").Value.ToString()
+            mangelCount = 0
             startIndex = watcount.IndexOf("(")
             endIndex = watcount.IndexOf(")")
             If startIndex >= 0 AndAlso endIndex >= 0 AndAlso startIndex < endIndex Then
