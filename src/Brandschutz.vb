@@ -315,14 +315,14 @@ Public Class BrandschutzSearchProvider
 
                     End If
                     ' With the assignment policy above 100 and not 9999, only rows whose pnrs
-                    ' text contains the current user's PNR remain. The test is a substring
-                    ' match on the whole text. A DBNull pnrs becomes an empty string and drops
-                    ' the row.
+                    ' text contains the current user's PNR remain. The PNR must stand as a whole
+                    ' entry, not adjoined by further letters or digits. A DBNull pnrs becomes an
+                    ' empty string and drops the row.
                     If SecpolEigen.GroupLevel > 100 AndAlso SecpolEigen.GroupLevel <> 9999 Then
                         Dim rowToRemove As New ArrayList
                         For Each row As DataRow In ret.Rows
                             Dim user = DRARALIOSecurityProvider.CurrentUser.PNR
-                            If row.Item("pnrs").ToString.Contains(user) = False Then
+                            If System.Text.RegularExpressions.Regex.IsMatch(row.Item("pnrs").ToString, "(?<![0-9A-Za-z])" & System.Text.RegularExpressions.Regex.Escape(user) & "(?![0-9A-Za-z])") = False Then
                                 rowToRemove.Add(row)
                             End If
                         Next
@@ -434,7 +434,7 @@ Public Class CalendarColumn
         End Get
         Set(ByVal value As DataGridViewCell)
             If value IsNot Nothing AndAlso
-                    Not value.[GetType]().IsAssignableFrom(GetType(CalendarCell)) Then
+                    Not GetType(CalendarCell).IsAssignableFrom(value.[GetType]()) Then
                 Throw New InvalidCastException("Must be a CalendarCell")
             End If
             MyBase.CellTemplate = value
