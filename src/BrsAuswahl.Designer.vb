@@ -75,6 +75,7 @@ Partial Class BrsAuswahl
         Me.dgLiegenschaft.AllowUserToAddRows = False
         Me.dgLiegenschaft.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgLiegenschaft.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgLiegenschaft.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dgLiegenschaft.BackgroundColor = System.Drawing.Color.White
         Me.dgLiegenschaft.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -85,6 +86,7 @@ Partial Class BrsAuswahl
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgLiegenschaft.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgLiegenschaft.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgLiegenschaft, 6)
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -94,6 +96,7 @@ Partial Class BrsAuswahl
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgLiegenschaft.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgLiegenschaft.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgLiegenschaft.EnableHeadersVisualStyles = False
         Me.dgLiegenschaft.Location = New System.Drawing.Point(0, 29)
