@@ -151,6 +151,7 @@ Public Class BrsAuswahl
                 End Select
             End If
         Catch ex As Exception
+            LogHandler.ShowError(GetType(BrsAuswahl), "Fehler beim Anlegen des Brandschutzeintrags", ex)
         End Try
     End Sub
 
@@ -166,14 +167,25 @@ Public Class BrsAuswahl
         Dim transaction As DbTransaction = BrsDatasource.Connection.BeginTransaction()
         Dim cmd As DbCommand = BrsDatasource.Connection.CreateCommand()
 
-        Dim strSql As String = Dblayer.GetSQLBrandschutzeintrag(m_DataSource, LiegID, OBJID)
+        Try
+            Dim strSql As String = Dblayer.GetSQLBrandschutzeintrag(m_DataSource, LiegID, OBJID)
 
-        cmd.CommandText = strSql
+            cmd.CommandText = strSql
 
-        cmd.Transaction = transaction
+            cmd.Transaction = transaction
 
-        cmd.ExecuteNonQuery()
-        transaction.Commit()
+            cmd.ExecuteNonQuery()
+            transaction.Commit()
+        Catch
+            Try
+                transaction.Rollback()
+            Finally
+                m_DataSource.CloseConnection()
+            End Try
+            Throw
+        Finally
+            cmd.Dispose()
+        End Try
 
         ' The highest auto_id is taken as the number of the new record. Its string value is
         ' converted to Integer by tAutoId.
@@ -206,7 +218,7 @@ Public Class BrsAuswahl
 
     Private Sub OnTimer(sender As Object, e As EventArgs)
         If Not m_lastKeytime Is Nothing Then
-            If (Now() - m_lastKeytime).Value.Milliseconds >= 100 Then
+            If (Now() - m_lastKeytime).Value.TotalMilliseconds >= 100 Then
                 m_lastKeytime = Nothing
                 If BRSMain.TextboxEintrag(txtFilter.Text, "Suchfeld") Then FillList(txtFilter.Text)
             End If
@@ -214,7 +226,7 @@ Public Class BrsAuswahl
     End Sub
 
     Private Sub picFilter_Click(sender As Object, e As EventArgs) Handles picFilter.Click
-        If BRSMain.TextboxEintrag(txtFilter.Text, "Suchfeld") Then FillList()
+        If BRSMain.TextboxEintrag(txtFilter.Text, "Suchfeld") Then FillList(txtFilter.Text)
     End Sub
 
     Private Sub txtFilter_TextChanged(sender As Object, e As EventArgs) Handles txtFilter.TextChanged
@@ -258,7 +270,7 @@ Public Class BrsAuswahl
                             If dc.DataType.FullName = GetType(String).FullName Then
                                 ' Text columns match on a substring. All terms are joined with OR,
                                 ' so a row matching any column is shown.
-                                strFilteritems &= dc.ColumnName & " Like '*" & Filter & "*' OR "
+                                strFilteritems &= dc.ColumnName & " Like '*" & EscapeLikeValue(Filter) & "*' OR "
                             ElseIf dc.DataType.FullName <> GetType(Date).FullName AndAlso IsNumeric(Filter) Then
                                 ' Non-text, non-date columns are searched only for numeric input,
                                 ' by equality. A comma becomes a dot because DataView expressions
@@ -294,6 +306,21 @@ Public Class BrsAuswahl
             MsgBox("Fehler beim befüllen. " & ex.Message)
         End Try
     End Sub
+
+    Private Shared Function EscapeLikeValue(ByVal value As String) As String
+        Dim sb As New System.Text.StringBuilder()
+        For Each c As Char In value
+            Select Case c
+                Case "["c, "]"c, "*"c, "%"c
+                    sb.Append("[").Append(c).Append("]")
+                Case "'"c
+                    sb.Append("''")
+                Case Else
+                    sb.Append(c)
+            End Select
+        Next
+        Return sb.ToString()
+    End Function
 
 #End Region
 

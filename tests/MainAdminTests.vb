@@ -33,6 +33,8 @@ Public Class MainAdminTests
         Assert.Equal({"100001-000", "100002-000", "100002-001"}, pick.dgLiegenschaft.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colLiegID").Value & "-" & r.Cells("colOBJID").Value))
         pick.txtFilter.Text = "Lager"
         Assert.Equal(2, pick.dgLiegenschaft.Rows.Count)
+        Ui.Raise(pick.picFilter, "OnClick")
+        Assert.Equal(2, pick.dgLiegenschaft.Rows.Count)
         ' The edit view (WPF) is asked for and can't open here: one message, then the list again.
         Dim shown = Ui.Answering({DialogResult.OK}, Sub() Ui.ClickCell(pick.dgLiegenschaft, "colAuswahl", 1))
 
