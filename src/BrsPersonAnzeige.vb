@@ -161,6 +161,7 @@ Public Class BrsPersonAnzeige
 
         Catch ex As Exception
             m_DataSource.CloseConnection()
+            MsgBox("Fehler beim Hinzufügen der Schulung!", MsgBoxStyle.Critical)
         End Try
     End Sub
     Private Sub LoadDg()
