@@ -194,7 +194,8 @@ Partial Public Class Dblayer
         iu.PerformUpdate()
     End Sub
     ''' <summary>
-    ''' Builds one string from every MelderBedienungsgruppen value, each followed by ';', splits it
+    ''' Builds one string from every MelderBedienungsgruppen value of the active permits of the
+    ''' given reference, each followed by ';', splits it
     ''' on ';' and keeps distinct non-empty entries. For example, "12;" and "7;12" give "12;;7;12;",
     ''' which yields 12 and 7. These are sorted as strings, so "12" comes before "7".
     ''' </summary>
@@ -203,6 +204,7 @@ Partial Public Class Dblayer
         sql = "select distinct PNR as MelderNr " & vbNewLine
         sql &= "From dbo.spSplitString(stuff( " & vbNewLine
         sql &= "(select MelderBedienungsgruppen + ';' from T_Brandschutzbuch_Freigabeschein " & vbNewLine
+        sql &= "where FreigabescheinReference = @FreigabescheinReference and InActive = 0 " & vbNewLine
         sql &= "For XML PATH(''))  " & vbNewLine
         sql &= ", 1, 0, '') ,';') " & vbNewLine
         sql &= "where PNR <> '' " & vbNewLine

@@ -142,7 +142,7 @@ Public Class PermitEventLogTests
         Ui.ShowMain()
         Persons()
         Db.Exec("insert into t_fm_lookup (id, bereich, subbereich, name, display_name, value_str) values (5, 'Brandschutzbuch', 'Freigabeschein', 'Massnahmen', 'Feuerlöscher', 'Feuerlöscher')")
-        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, arbeitsbereich, auftraggeber, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, 'Halle 1', 'Dach', '0000002', '12;7;', false, 2, false), (9, 'x', 'y', 'z', '30;', false, 2, false)")
+        Db.Exec("insert into t_brandschutzbuch_freigabeschein (freigabescheinreference, arbeitsort, arbeitsbereich, auftraggeber, melderbedienungsgruppen, kontrollorgan, nachkontrolledauer, inactive) values (7, 'Halle 1', 'Dach', '0000002', '12;7;', false, 2, false), (7, 'x', 'y', 'z', '30;', false, 2, false), (7, 'x', 'y', 'z', '55;', false, 2, true), (9, 'x', 'y', 'z', '66;', false, 2, false)")
         Dim list = Ui.Shown(New ucFreigabescheinUebersicht(ds, 7, "100001", "2026"))
         Assert.Empty(Ui.Answering({}, Sub() Ui.ClickCell(list.dgFreigabescheine, "colEdit", 0)))
         Dim ed = Editor(list)
@@ -167,7 +167,7 @@ Public Class PermitEventLogTests
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() Ui.ClickCell(ed.dgMassnahmen, "colDelete", 0))
         Assert.Equal({"True"}, Db.Rows("select inactive from t_brandschutzbuch_freigabeschein_massnahmen"))
 
-        ' Detector groups: the combo offers the groups of all permits; one chosen, one typed, one deleted, saved.
+        ' Detector groups: the combo offers the groups of the reference's active permits; one chosen, one typed, one deleted, saved.
         Assert.Equal({"12", "30", "7"}, ed.cmsMelderComboBox.Items.Cast(Of Object).Select(Function(o) o.ToString()))
         ed.cmsMelderComboBox.SelectedIndex = 1
         ed.cmsMelderAdd.PerformClick()
