@@ -145,8 +145,14 @@ Partial Public Class Dblayer
             dsEK = ds.RunQuery(sqlstringEK)
 
             For Each dr As DataRow In dsEK.Rows
-                If abschnitte.ContainsKey(dr("pnrs").ToString.Replace(";", "")) Then
-                    dr("BrandAbschnitt") = abschnitte(dr("pnrs").ToString.Replace(";", ""))
+                Dim teile As New List(Of String)
+                For Each pnr As String In dr("pnrs").ToString.Split(";"c)
+                    If abschnitte.ContainsKey(pnr) AndAlso Not teile.Contains(abschnitte(pnr)) Then
+                        teile.Add(abschnitte(pnr))
+                    End If
+                Next
+                If teile.Count > 0 Then
+                    dr("BrandAbschnitt") = String.Join(";", teile.ToArray())
                 End If
             Next
             If chkEinschraenkungMonat Then

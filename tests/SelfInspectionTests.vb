@@ -188,6 +188,7 @@ Public Class SelfInspectionTests
 
         pick({"0000002", "0000003"})
         Assert.Equal("Huber Anna;Maier Max;", Ui.Column(uc.dgEigenkontrolleEingabe, "idents")(0))
+        Assert.Equal("BA 1;BA 2", Ui.Column(uc.dgEigenkontrolleEingabe, "BrandAbschnitt")(0))
         Assert.Equal({"0000002", "0000003"}, Db.Rows("select pnr from t_brandschutzbuch_eigenkontrolleperson where eigenkontrolleid = 1 and rkvid = '100001' order by 1"))
         pick({})
         Assert.Equal(0L, Db.Value("select count(*) from t_brandschutzbuch_eigenkontrolleperson"))
