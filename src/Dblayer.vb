@@ -48,6 +48,7 @@ Partial Public Class Dblayer
 
     Shared Function InsertBrandschutzbuch(ByVal ds As TORTERIODataSource, ByVal rkv_id As String, ByVal jahr As String, ByRef BrandbuchID As Integer) As Boolean
         Try
+            ds.BeginTransaction()
             Dim selString As String = "select * from t_brandschutzbuch where jahr=" & SqlText(jahr) & " and rkv_id=" & SqlText(rkv_id)
             If ds.RunQuery(selString).Rows.Count = 0 Then
                 Dim sqlMax As String = "select max(Brandbuch) as maxBrandbuch from t_brandschutzbuch"
@@ -92,12 +93,15 @@ Partial Public Class Dblayer
                 ' after the rows above are already inserted.
                 If rkv_id.ToString.Length > 6 Then ExStoreprocedureBrandschutzbuch(ds, rkv_id.Substring(0, 6), rkv_id.Substring(7, 3))
 
+                ds.CommitTransaction()
                 Return True
             Else
+                ds.RollbackTransaction()
                 MsgBox("Brandschutzbuch für diese Liegenschaft und für dieses Jahr bereits vorhanden", vbInformation)
                 Return False
             End If
         Catch ex As Exception
+            ds.RollbackTransaction()
             MsgBox("Fehler beim Anlegen eines Brandschutzbuches" & ex.Message, MsgBoxStyle.Critical)
             Return False
         End Try
@@ -364,7 +368,7 @@ Partial Public Class Dblayer
             If Not RaeumungsOEBB Then raeumungsOEBB_ = 0
 
 
-            Dim ins As IDbCommand = ds.Connection.CreateCommand
+            Using ins As IDbCommand = ds.Connection.CreateCommand
             ins.Parameters.Clear()
             Dim strSQL As String = "insert into T_Brandschutzbuch_Uebung(brandid,abgeschlossen,beschreibung,raeumungsuebung,brandschutzuebung,crdat,cruid,chdat,chuid,jahr,unterweisung,rkvid,dauerStunden,DauerMinuten,RaeumungsuebungOEBB) values("
             strSQL = strSQL & BrandId & ",@abgeschlossen,@beschreibung," & raeumung_ & "," & uebung_ & ",GetDate()," & UID & ",GetDate()," & UID & ",@jahr," & unterweisung_ & ",@rkvid," & DauerH & "," & DauerMin & "," & raeumungsOEBB_ & ")"
@@ -375,7 +379,7 @@ Partial Public Class Dblayer
             ins.Parameters.Add(ds.GetNewParameter("@rkvid", If(RKVID, String.Empty)))
 
             ins.ExecuteNonQuery()
-            ins.Dispose()
+            End Using
             Return True
         Catch ex As Exception
             MsgBox("Fehler beim Einfügen der Brandschutzübung " & ex.Message, MsgBoxStyle.Critical)
@@ -390,7 +394,7 @@ Partial Public Class Dblayer
             If Not Raeumung Then raeumung_ = 0
             If Not Uebung Then uebung_ = 0
 
-            Dim up As IDbCommand = ds.Connection.CreateCommand
+            Using up As IDbCommand = ds.Connection.CreateCommand
             up.Parameters.Clear()
             ' Updates every drill with this brandid and jahr regardless of rkvid. Instruction,
             ' duration and the OEBB flag are left as they are.
@@ -402,7 +406,7 @@ Partial Public Class Dblayer
             up.Parameters.Add(ds.GetNewParameter("@jahr", If(jahr, String.Empty)))
 
             up.ExecuteNonQuery()
-            up.Dispose()
+            End Using
             Return True
         Catch ex As Exception
             MsgBox("Fehler beim Update der Brandschutzübung " & ex.Message, MsgBoxStyle.Critical)
