@@ -138,6 +138,7 @@ Partial Class FAddVorlageEigenkontrolle
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgVorlagen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle1
         Me.dgVorlagen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Window
@@ -146,6 +147,7 @@ Partial Class FAddVorlageEigenkontrolle
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgVorlagen.DefaultCellStyle = DataGridViewCellStyle2
         Me.dgVorlagen.EnableHeadersVisualStyles = False
         Me.dgVorlagen.Location = New System.Drawing.Point(6, 39)
         Me.dgVorlagen.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -158,6 +160,7 @@ Partial Class FAddVorlageEigenkontrolle
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgVorlagen.RowHeadersDefaultCellStyle = DataGridViewCellStyle3
         Me.dgVorlagen.RowHeadersWidth = 25
         Me.dgVorlagen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgVorlagen.ShowEditingIcon = False
