@@ -291,13 +291,17 @@ Public Class FDatenHistorie
                     ' The command is created on the data source's own connection, so it must be
                     ' open before SaveToFile runs the query.
                     m_ds.OpenConnection()
-                    Dim m_Cmd As IDbCommand = m_ds.Connection.CreateCommand
-                    m_Cmd.CommandText = m_SelectStatement
+                    Try
+                        Using m_Cmd As IDbCommand = m_ds.Connection.CreateCommand
+                            m_Cmd.CommandText = m_SelectStatement
 
-                    m_Spire.SQLCommand = m_Cmd
-                    m_Spire.FileName = tbFolderAusgabe.Text
-                    m_Spire.SaveToFile()
-                    m_ds.CloseConnection()
+                            m_Spire.SQLCommand = m_Cmd
+                            m_Spire.FileName = tbFolderAusgabe.Text
+                            m_Spire.SaveToFile()
+                        End Using
+                    Finally
+                        m_ds.CloseConnection()
+                    End Try
                     MsgBox("Export erfolgreich", MsgBoxStyle.Information)
                 Else
                     MsgBox("Zuerst bitte das SQL-Ausführen.", MsgBoxStyle.Information)
