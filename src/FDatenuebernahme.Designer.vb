@@ -74,6 +74,7 @@ Partial Class FDatenuebernahme
         Me.dgLieg.AllowUserToAddRows = False
         Me.dgLieg.AllowUserToDeleteRows = False
         DataGridViewCellStyle7.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgLieg.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle7
         Me.dgLieg.BackgroundColor = System.Drawing.Color.White
         Me.dgLieg.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle8.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -83,6 +84,7 @@ Partial Class FDatenuebernahme
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgLieg.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.dgLieg.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle9.BackColor = System.Drawing.SystemColors.Window
@@ -91,6 +93,7 @@ Partial Class FDatenuebernahme
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgLieg.DefaultCellStyle = DataGridViewCellStyle9
         Me.dgLieg.EnableHeadersVisualStyles = False
         Me.dgLieg.Location = New System.Drawing.Point(8, 8)
         Me.dgLieg.Margin = New System.Windows.Forms.Padding(0)
@@ -103,6 +106,7 @@ Partial Class FDatenuebernahme
         DataGridViewCellStyle10.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle10.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle10.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgLieg.RowHeadersDefaultCellStyle = DataGridViewCellStyle10
         Me.dgLieg.RowHeadersWidth = 25
         Me.dgLieg.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgLieg.ShowEditingIcon = False
