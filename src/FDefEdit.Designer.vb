@@ -69,6 +69,7 @@ Partial Class FDefEdit
         Me.dgDefinitionen.AllowUserToAddRows = False
         Me.dgDefinitionen.AllowUserToDeleteRows = False
         DataGridViewCellStyle7.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgDefinitionen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle7
         Me.dgDefinitionen.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dgDefinitionen.BackgroundColor = System.Drawing.Color.White
         Me.dgDefinitionen.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -79,6 +80,7 @@ Partial Class FDefEdit
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgDefinitionen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.dgDefinitionen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgDefinitionen, 2)
         DataGridViewCellStyle9.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -88,6 +90,7 @@ Partial Class FDefEdit
         DataGridViewCellStyle9.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle9.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle9.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgDefinitionen.DefaultCellStyle = DataGridViewCellStyle9
         Me.dgDefinitionen.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgDefinitionen.EnableHeadersVisualStyles = False
         Me.dgDefinitionen.Location = New System.Drawing.Point(0, 68)
