@@ -104,6 +104,7 @@ Public Class FDefEdit
                 Dim abg As New fDefAbgleich(m_ds, CInt(Me.dgDefinitionen.Rows(e.RowIndex).Cells("colAutoid").Value), CStr(Me.dgDefinitionen.Rows(e.RowIndex).Cells("colBrandeintrag").Value))
                 abg.StartPosition = FormStartPosition.CenterParent
                 abg.ShowDialog()
+                abg.Dispose()
             ElseIf Me.dgDefinitionen.Columns(e.ColumnIndex).Name = "colDokument" Then
                 Dim drv As DataRowView
                 ' The DataSource is a DataTable, so each bound item is a DataRowView.
@@ -130,7 +131,8 @@ Public Class FDefEdit
 
             End If
         Catch ex As Exception
-
+            TORTERIO.LogHandler.LogError(GetType(FDefEdit), ex.Message, ex)
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
     End Sub
@@ -181,10 +183,12 @@ Public Class FDefEdit
         If cmdSave.Enabled = True Then
             Dim msg As MsgBoxResult = MsgBox("Änderungen wurden noch nicht gespeichert." & vbCrLf & "Wollen Sie die Änderungen speichern?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
             If msg = MsgBoxResult.Yes Then
-                ' Speichern catches and logs its own errors, so the form closes even when saving
-                ' fails.
+                ' Speichern catches and logs its own errors. The form stays open while changes
+                ' remain unsaved.
                 Speichern()
-                Me.Close()
+                If Not cmdSave.Enabled Then
+                    Me.Close()
+                End If
             Else
                 Me.Close()
             End If
@@ -200,6 +204,7 @@ Public Class FDefEdit
     Private Sub Speichern()
         Try
             Dim dr As Data.DataRow
+            Dim allesGespeichert As Boolean = True
             For Each dr In m_dt.Rows
                 ' Only edited rows are written here. Adding and deleting go to the database
                 ' directly.
@@ -214,15 +219,18 @@ Public Class FDefEdit
                     If Not IsDBNull(dr.Item("Brandnr")) Then
                         Dblayer.UpdateBrandschutzbuchDef(m_ds, CInt(dr.Item("autoid")), dr.Item("Brandnr").ToString, dr.Item("brandtyp").ToString, docanzahl, dr.Item("Brandeintrag").ToString, dr.Item("link").ToString, CStr(dr.Item("sortierung")))
                         MsgBox("Speichern erfolgreich", MsgBoxStyle.Information)
-                        ' Each saved row shows its own message and reloads. The loop keeps walking
-                        ' the rows of the table it started with.
-                        LoadDaten()
-                        cmdSave.Enabled = False
+                        ' Each saved row shows its own message. The reload waits until every
+                        ' modified row was written.
                     Else
+                        allesGespeichert = False
                         MsgBox("Brandnr. muss aufgefüllt werden", MsgBoxStyle.Information)
                     End If
                 End If
             Next
+            If allesGespeichert Then
+                LoadDaten()
+                cmdSave.Enabled = False
+            End If
         Catch ex As Exception
             TORTERIO.LogHandler.LogError(GetType(FDefEdit), "Fehler beim Update der Definitionen", ex)
         End Try
