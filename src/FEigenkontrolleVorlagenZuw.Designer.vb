@@ -124,6 +124,7 @@ Partial Class FEigenkontrolleVorlagenZuw
         Me.dgEigenkontrollen.AllowUserToAddRows = False
         Me.dgEigenkontrollen.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgEigenkontrollen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgEigenkontrollen.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -137,6 +138,7 @@ Partial Class FEigenkontrolleVorlagenZuw
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEigenkontrollen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgEigenkontrollen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -145,6 +147,7 @@ Partial Class FEigenkontrolleVorlagenZuw
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgEigenkontrollen.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgEigenkontrollen.EnableHeadersVisualStyles = False
         Me.dgEigenkontrollen.Location = New System.Drawing.Point(12, 61)
         Me.dgEigenkontrollen.MultiSelect = False
@@ -156,6 +159,7 @@ Partial Class FEigenkontrolleVorlagenZuw
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEigenkontrollen.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgEigenkontrollen.RowHeadersWidth = 25
         Me.dgEigenkontrollen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgEigenkontrollen.ShowEditingIcon = False
