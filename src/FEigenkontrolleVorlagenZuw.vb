@@ -150,8 +150,24 @@ Public Class FEigenkontrolleVorlagenZuw
         Dim frm As New FAddVorlageEigenkontrolle(m_ds)
         frm.StartPosition = FormStartPosition.CenterParent
         frm.ShowDialog()
-        ' Rebinding the combo can change the selection, which reloads the grid and replaces m_dt.
+        frm.Dispose()
+        Dim selected As Object = cmbVorlagen.SelectedValue
+        Dim dtEdits As DataTable = m_dt
+        Dim unsaved As Boolean = cmdSave.Enabled
+        ' Rebinding the combo can change the selection, which reloads the grid and replaces m_dt,
+        ' so the previous selection and the edited table are put back afterwards.
         LoadVorlagen()
+        If selected IsNot Nothing Then
+            cmbVorlagen.SelectedValue = selected
+            If selected.Equals(cmbVorlagen.SelectedValue) Then
+                m_dt = dtEdits
+                dgEigenkontrollen.DataSource = m_dt
+                cmdSave.Enabled = unsaved
+            ElseIf cmbVorlagen.Items.Count > 0 Then
+                ' The selected template was deleted in the dialog.
+                cmbVorlagen.SelectedIndex = 0
+            End If
+        End If
     End Sub
 
 
