@@ -329,7 +329,7 @@ Public Class FEigenkontrolledef
     Private Sub dgEigenkontrolle_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgEigenkontrolle.CellClick
         Try
             'Termin Checkboxen
-            If dgEigenkontrolle.Columns(e.ColumnIndex).Name.ToLower.StartsWith("coltermin") Then
+            If Not dgEigenkontrolle.ReadOnly AndAlso dgEigenkontrolle.Columns(e.ColumnIndex).Name.ToLower.StartsWith("coltermin") Then
                 Dim row As DataGridViewRow = dgEigenkontrolle.Rows(e.RowIndex)
                 Dim drv As DataRowView = row.DataBoundItem
                 ' Marks the row Modified before the value is written, so Speichern picks it up
