@@ -66,10 +66,10 @@ Public Class FEigenkontrollenCreateCopy
                 If Not objektDict.ContainsKey(row("liegid").ToString.Substring(0, 6)) Then
                     objektDict.Add(row("liegid").ToString.Substring(0, 6), row)
                 End If
-                ' This records the raw liegid before the next step appends objid, so the "-000"
-                ' check below compares against the unchanged values.
-                If Not liegList.Contains(CStr(row("liegid"))) Then
-                    liegList.Add(CStr(row("liegid")))
+                ' This records liegid joined with objid, as the next step shows it, so the "-000"
+                ' check below matches an existing object with id 000.
+                If Not liegList.Contains(row("liegid").ToString & "-" & row("objid").ToString) Then
+                    liegList.Add(row("liegid").ToString & "-" & row("objid").ToString)
                 End If
                 If row("objid").ToString <> String.Empty Then
                     ' For example, liegid "123456" with objid "7" is shown as "123456-7".
@@ -79,7 +79,7 @@ Public Class FEigenkontrollenCreateCopy
 
             For Each liegID As String In objektDict.Keys
                 Dim newrow As DataRow = m_dt.NewRow
-                ' A "-000" row is added per prefix only if no raw liegid already equals it. The
+                ' A "-000" row is added per prefix only if no shown liegid already equals it. The
                 ' row gets only liegid, name and address.
                 If Not liegList.Contains(liegID & "-000") Then
                     newrow("liegid") = liegID & "-000"
