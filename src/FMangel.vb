@@ -115,7 +115,7 @@ Public Class FMangel
             m_dt = dt
 
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(FMangel), "Fehler beim Laden der Mangeldaten." & vbNewLine & ex.Message, ex)
         End Try
 
 
@@ -380,11 +380,11 @@ Public Class FMangel
 
                     If m_SecPolicyBrandschutzbuch.GroupLevel <= 100 Then
                         If MsgBox("Wollen Sie den Mangel wirklich löschen?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                            ' The grid row index is used as the table row index, so grid and table
-                            ' order must match. Deleting an added row removes it from the table,
-                            ' so Speichern never sees it.
-                            If m_dt.Rows(e.RowIndex).RowState = DataRowState.Added Then
-                                m_dt.Rows(e.RowIndex).Delete()
+                            ' The table row is taken from the bound item of the grid row, so
+                            ' sorting the grid does not matter. Deleting an added row removes it
+                            ' from the table, so Speichern never sees it.
+                            If DirectCast(row.DataBoundItem, DataRowView).Row.RowState = DataRowState.Added Then
+                                DirectCast(row.DataBoundItem, DataRowView).Row.Delete()
                             Else
                                 ' Stored entries with documents attached cannot be deleted; the
                                 ' document count comes from the bound row.
