@@ -107,6 +107,11 @@ Public Class FOgrpEdit
         Try
             ' Whitespace-only text passes this check.
             If tbKurz.Text <> String.Empty Then
+                ' The reload below replaces m_dt, so pending edits are written first.
+                If m_dt IsNot Nothing AndAlso m_dt.GetChanges(DataRowState.Modified) IsNot Nothing Then
+                    Speichern()
+                    If cmdSave.Enabled Then Return
+                End If
                 ' With no standard selected, CInt(Nothing) passes 0 as the standard id.
                 Dblayer.InsertObergruppe(m_ds, tbKurz.Text.ToString, CInt(cbNorm.SelectedValue))
                 LoadDaten()
@@ -133,9 +138,10 @@ Public Class FOgrpEdit
 
     Private Sub cmdOgrpAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOgrpAdd.Click
 
-        Dim f As New FNormEdit(m_ds) With {.StartPosition = FormStartPosition.CenterParent}
+        Using f As New FNormEdit(m_ds) With {.StartPosition = FormStartPosition.CenterParent}
 
-        f.ShowDialog()
+            f.ShowDialog()
+        End Using
 
         ' Rebinding the list may change the selection, which reloads the grid and drops unsaved
         ' edits.
