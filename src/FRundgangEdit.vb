@@ -164,8 +164,10 @@ Public Class FRundgangedit
                            MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                 If ErrorHandling() Then
                     Speichern()
-                    Me.DialogResult = m_result
-                    Me.Close()
+                    If Not cmdSave.Enabled Then
+                        Me.DialogResult = m_result
+                        Me.Close()
+                    End If
                 End If
             Else
                 Me.DialogResult = m_result
@@ -225,8 +227,8 @@ Public Class FRundgangedit
                 End If
                 m_status = ModeEnumRundgang.BearbeitenRundgang
                 cmdSave.Enabled = False
+                m_result = DialogResult.OK
             End If
-            m_result = DialogResult.OK
         Catch ex As Exception
             MsgBox("Fehler beim Hinzufügen" & ex.Message, MsgBoxStyle.Critical)
             TORTERIO.LogHandler.LogError(GetType(FRundgangedit), "Fehler beim Speichern", ex)
@@ -293,12 +295,13 @@ Public Class FRundgangedit
             If m_status = ModeEnumRundgang.NeuRundgang Then
                 If ErrorHandling() Then
                     Speichern()
+                    If m_status = ModeEnumRundgang.NeuRundgang Then Exit Sub
 
 
                     Dim fneu As New FRundgangMangel(m_ds, m_RundgangID, m_LiegID)
                     fneu.StartPosition = FormStartPosition.CenterParent
                     fneu.Text = "Mangel hinzufügen"
-                    fneu.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+                    fneu.Icon = BRSMain.DialogIcon
                     fneu.ShowDialog()
 
                     Loaddaten()
@@ -310,7 +313,7 @@ Public Class FRundgangedit
                 Dim fneu As New FRundgangMangel(m_ds, m_RundgangID, m_LiegID)
                 fneu.StartPosition = FormStartPosition.CenterParent
                 fneu.Text = "Mangel hinzufügen"
-                fneu.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+                fneu.Icon = BRSMain.DialogIcon
                 fneu.ShowDialog()
 
                 Loaddaten()
@@ -333,6 +336,7 @@ Public Class FRundgangedit
             m_FormUebung.StartPosition = FormStartPosition.CenterParent
             m_FormUebung.Controls.Add(uebung)
             m_FormUebung.ShowDialog(Me)
+            m_FormUebung.Dispose()
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(FRundgangedit), "Fehler " & vbNewLine & ex.Message, ex)
 
@@ -350,6 +354,7 @@ Public Class FRundgangedit
             m_FormEigenkontrolle.StartPosition = FormStartPosition.CenterParent
             m_FormEigenkontrolle.Controls.Add(EK)
             m_FormEigenkontrolle.ShowDialog(Me)
+            m_FormEigenkontrolle.Dispose()
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(FRundgangedit), "Fehler " & vbNewLine & ex.Message, ex)
 
