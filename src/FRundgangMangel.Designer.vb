@@ -85,6 +85,7 @@ Partial Class FRundgangMangel
         Me.dgMangel.AllowUserToAddRows = False
         Me.dgMangel.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgMangel.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgMangel.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -98,6 +99,7 @@ Partial Class FRundgangMangel
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgMangel.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgMangel.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -106,6 +108,7 @@ Partial Class FRundgangMangel
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgMangel.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgMangel.EnableHeadersVisualStyles = False
         Me.dgMangel.Location = New System.Drawing.Point(0, 48)
         Me.dgMangel.Margin = New System.Windows.Forms.Padding(0)
