@@ -82,7 +82,7 @@ Public Class FRundgangMangel
                                           "Rundgangmangel",
                                           "Klassifizierung")
             FMCommon.AddCmbBoxColumnToDG(Me.dgMangel,
-                                         "colArt",
+                                         "colKlassifizierung",
                                          "Klassifizierung",
                                          "Klassifizierung",
                                          120,
@@ -212,6 +212,7 @@ Public Class FRundgangMangel
                 ' added or deleted earlier.
                 If MsgBox("Daten wurden noch nicht gesichert" & vbNewLine & "Wollen Sie die Daten vor dem Schließen speichern?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     Call Speichern()
+                    If Me.cmdSave.Enabled Then Exit Sub
                     m_result = DialogResult.OK
                     Me.DialogResult = m_result
                     Me.Close()
@@ -251,9 +252,8 @@ Public Class FRundgangMangel
         Call Speichern()
     End Sub
     ''' <summary>
-    ''' Only Modified rows are written, because adds and deletes go straight to the database. Row
-    ''' states are not accepted here, so a second save in the same dialog writes those rows and
-    ''' their reminders again until LoadDaten runs.
+    ''' Only Modified rows are written, because adds and deletes go straight to the database. Each
+    ''' written row is accepted, so a second save in the same dialog writes only rows changed since.
     ''' </summary>
     Private Sub Speichern()
         Try
@@ -368,6 +368,7 @@ Public Class FRundgangMangel
 
 
                             End If
+                            row.AcceptChanges()
                         Else
                             MsgBox("Die Daten wurden nicht gespeichert (" & row("Beschreibung").ToString() & ")." & vbNewLine & "Es ist kein Behebungsverantwortlicher ausgefüllt" _
                                    , MsgBoxStyle.Information)
@@ -440,7 +441,7 @@ Public Class FRundgangMangel
                 ElseIf Me.dgMangel.Columns(e.ColumnIndex).Name = "colDelES1" Then
                     If MsgBox("Wollen Sie ES1 wirklich zurücksetzen?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                         Dim dv As DataRowView = row.DataBoundItem
-                        dv("ES1") = False
+                        dv("ES1") = DBNull.Value
                         dgMangel.Refresh()
                         ' The reset goes straight to the database, independent of Save. CInt
                         ' ensures the statement holds only an integer id.
@@ -567,8 +568,8 @@ Public Class FRundgangMangel
                 End If
             End If
             If Me.dgMangel.Columns(e.ColumnIndex).Name = "colDokumente" Then
-                ' The row index is zero-based, so the first row shows "(0)".
-                e.Value = "Dokumente hinzufügen (" & e.RowIndex & ")"
+                ' The query holds no document value for the link, so it shows the link text alone.
+                e.Value = "Dokumente hinzufügen"
             End If
 
         Catch ex As Exception
