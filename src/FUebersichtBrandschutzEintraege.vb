@@ -171,7 +171,7 @@ Public Class FUebersichtBrandschutzEintraege
             sql &= "left join T_OBJEKT obj on obj.LIEGID = lieg.LIEGID and obj.OBJID = SUBSTRING(ZuIDText, 8, 3)" & vbNewLine
             sql &= "where bereich = 'Brandschutzbuch'" & vbNewLine
             sql &= "and TerKategorie like 'Eigenkontrolle-%'" & vbNewLine
-            sql &= "and ErinnerungsDT >  convert(date,'" & dtDatum & "',104) and ErinnerungsDT <  convert(date,'" & dtVon & "',104)" & vbNewLine
+            sql &= "and ErinnerungsDT >=  convert(date,'" & dtDatum & "',104) and ErinnerungsDT <  convert(date,'" & dtVon & "',104)" & vbNewLine
             sql &= vbNewLine
 
             sql &= "union " & vbNewLine
@@ -347,7 +347,8 @@ Public Class FUebersichtBrandschutzEintraege
                 For Each row As DataRow In dt.Rows
                     'filtern, wo der benutzer kein brandschutzbeauftragter ist
                     'row("rkv_id").ToString.Substring(0, 6) = Liegenschafts-ID
-                    If liste_liegid.Contains(row("rkv_id").ToString.Substring(0, 6)) = False Then
+                    Dim strRkvId As String = row("rkv_id").ToString
+                    If strRkvId.Length < 6 OrElse liste_liegid.Contains(strRkvId.Substring(0, 6)) = False Then
                         ar_remove2.Add(row)
                     End If
                 Next
