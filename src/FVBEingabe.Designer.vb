@@ -172,6 +172,7 @@ Partial Class FVBEingabe
         Me.dgPersonen.AllowUserToAddRows = False
         Me.dgPersonen.AllowUserToDeleteRows = False
         DataGridViewCellStyle5.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgPersonen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle5
         Me.dgPersonen.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dgPersonen.BackgroundColor = System.Drawing.Color.White
         Me.dgPersonen.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -182,6 +183,7 @@ Partial Class FVBEingabe
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPersonen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle6
         Me.dgPersonen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle7.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle7.BackColor = System.Drawing.SystemColors.Window
@@ -190,6 +192,7 @@ Partial Class FVBEingabe
         DataGridViewCellStyle7.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle7.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle7.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPersonen.DefaultCellStyle = DataGridViewCellStyle7
         Me.dgPersonen.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgPersonen.EnableHeadersVisualStyles = False
         Me.dgPersonen.Location = New System.Drawing.Point(0, 30)
