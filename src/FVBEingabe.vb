@@ -113,6 +113,7 @@ Public Class FVBEingabe
         Try
             For Each tbp As TabPage In TabControl1.TabPages
                 TabControl1.TabPages.Remove(tbp)
+                tbp.Dispose()
             Next
 
             ' One tab per saved event row for this date. The row is kept in the tab's Tag.
@@ -164,7 +165,7 @@ Public Class FVBEingabe
                     cmdAddVeranstaltung.Enabled = True
                     tbVeranstaltung.Enabled = True
                     dgPersonen.ReadOnly = False
-                    dgPersonen.Columns("colDelete").Visible = False
+                    dgPersonen.Columns("colDelete").Visible = True
                     lbQuittiert.Text = ""
                     cmbVorlage.Enabled = True
                     cmdUebernahme.Enabled = True
@@ -240,6 +241,7 @@ Public Class FVBEingabe
                 AddPNR.Enabled = False
                 cmbVorlage.Enabled = False
                 dgPersonen.ReadOnly = True
+                dgPersonen.Columns("colDelete").Visible = False
                 chkQuittierung.Enabled = False
             ElseIf m_SecPolVB.GroupLevel = 500 Then
                 chkQuittierung.Enabled = False
