@@ -123,7 +123,7 @@ Public Class FWebCam
                 fullFilename = Path.Combine(FilePath, tbDateiname.Text.ToString + "_" + tempDateistring + ".png")
             End If
 
-            If Not bi Is Nothing Then
+            If Not bi Is Nothing AndAlso Not m_ShowPic Then
 
                 bi.Save(fullFilename, Imaging.ImageFormat.Png)
                 Dim ucDA As ucDocAdd = New ucDocAdd(m_ds, m_plugInManager, m_CatID, m_WId, m_RKVIDFuerDocs, "", fullFilename, tbDateiname.Text.ToString + "_" + tempDateistring + ".png")
@@ -137,6 +137,8 @@ Public Class FWebCam
 
             Else
                 MsgBox("Es wurde noch kein Bild erstellt", MsgBoxStyle.Information)
+                Button1_Click(Me, Nothing)
+                Return
             End If
 
             Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -168,7 +170,7 @@ Public Class FWebCam
                 FlowLayoutPanel1.Controls.Add(pb)
             Next
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(FWebCam), "Fehler beim Laden der Bilder " + ex.Message, ex)
         End Try
     End Sub
 
@@ -183,13 +185,14 @@ Public Class FWebCam
     End Sub
     Function PicResizeByWidth(ByVal SourceImage As String, ByVal NewHeigth As Integer) As System.Drawing.Bitmap
         Try
-            Dim sourcepic As New System.Drawing.Bitmap(SourceImage)
+            Using sourcepic As New System.Drawing.Bitmap(SourceImage)
             ' The value is a target height and width follows the ratio: 640 x 480 at 70 gives 93 x
             ' 70.
             Dim relation As Decimal = NewHeigth / sourcepic.Height
             Dim newwidth As Integer = CInt(relation * sourcepic.Width)
-            Dim bit As New System.Drawing.Bitmap(System.Drawing.Image.FromFile(SourceImage), newwidth, NewHeigth)
+            Dim bit As New System.Drawing.Bitmap(sourcepic, newwidth, NewHeigth)
             Return bit
+            End Using
         Catch ex As Exception
             MsgBox("Fehler beim Resize des Bildes " + ex.Message)
             ' On failure the caller receives Nothing, leaving the box empty.
