@@ -173,6 +173,7 @@ Partial Class VB_Verwaltung
         Me.dgDaten.AllowUserToDeleteRows = False
         Me.dgDaten.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgDaten.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgDaten.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -185,6 +186,7 @@ Partial Class VB_Verwaltung
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgDaten.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgDaten.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgDaten, 2)
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -194,6 +196,7 @@ Partial Class VB_Verwaltung
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgDaten.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgDaten.EnableHeadersVisualStyles = False
         Me.dgDaten.Location = New System.Drawing.Point(6, 35)
         Me.dgDaten.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -206,6 +209,7 @@ Partial Class VB_Verwaltung
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgDaten.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgDaten.RowHeadersWidth = 25
         Me.dgDaten.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgDaten.ShowEditingIcon = False
