@@ -92,7 +92,8 @@ Public Class fDefAbgleich
                     sm.AddDataParameter("jahr", r.Item("jahr"))
                     sm.PerformInsert()
                 Else
-                    sm.AddWhereParameter("DefID", dtDef.Rows(0).Item("AutoId"))
+                    sm.AddDataParameter("DefID", dtDef.Rows(0).Item("AutoId"))
+                    sm.AddWhereParameter("AutoId", dtInner.Rows(0).Item("AutoId"))
                     sm.AddWhereParameter("rkv_id", r.Item("rkv_id"))
                     sm.AddWhereParameter("jahr", r.Item("jahr"))
                     sm.PerformUpdate()
