@@ -70,7 +70,7 @@ Partial Public Class ucBrandschutzbuch
 		Dim dtWirtschaft As DataTable = FMLiegenschaftsLayer.GetLiegDatenByLIEGID(m_ds, liegid)
 		' Only the first row is read. With no row, the economic unit stays "".
 		If dtWirtschaft.Rows.Count > 0 Then
-			m_Wirtschaftseinheit = CStr(dtWirtschaft.Rows(0).Item("wirtschaftskoerper"))
+			m_Wirtschaftseinheit = dtWirtschaft.Rows(0).Item("wirtschaftskoerper").ToString()
 		End If
 
 		m_pluginmanager = pluginmanager
@@ -123,6 +123,7 @@ Partial Public Class ucBrandschutzbuch
 			Me.cbjahr.Text = CStr(Now.Year)
 			m_AbfrageBSB = False
 		Catch ex As Exception
+			LogHandler.ShowError(GetType(ucBrandschutzbuch), "Fehler beim Laden " & ex.Message, ex)
 
 		End Try
 	End Sub
@@ -167,7 +168,7 @@ Partial Public Class ucBrandschutzbuch
 						' The previous year is the copy source; for example, 2025 offers 2024.
 						Dim statusFBSBAnlegen As FBSBAnlegen = New FBSBAnlegen(m_ds, m_RKVID, CStr(cbjahr.SelectedValue - 1))
 						statusFBSBAnlegen.StartPosition = FormStartPosition.CenterParent
-						statusFBSBAnlegen.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+						statusFBSBAnlegen.Icon = BRSMain.DialogIcon
 
 						statusFBSBAnlegen.ShowDialog()
 
@@ -182,6 +183,7 @@ Partial Public Class ucBrandschutzbuch
 							cmdDelete.Visible = False
 
 						End If
+						statusFBSBAnlegen.Dispose()
 					Else
 						cmdAddBrandbuch.Visible = True
 						cmdDelete.Visible = False
@@ -201,6 +203,7 @@ Partial Public Class ucBrandschutzbuch
 			LoadVorgesetzterLabel()
 
 		Catch ex As Exception
+			LogHandler.ShowError(GetType(ucBrandschutzbuch), "Fehler beim Laden des Brandschutzbuchs " & ex.Message, ex)
 
 		End Try
 
@@ -330,6 +333,9 @@ Partial Public Class ucBrandschutzbuch
 		LoadDaten()
 		LoadBerechtigung()
 		' Clears any detail view that belonged to the previous year.
+		Do While SplitContainer1.Panel2.Controls.Count > 0
+			SplitContainer1.Panel2.Controls(0).Dispose()
+		Loop
 		SplitContainer1.Panel2.Controls.Clear()
 	End Sub
 End Class
