@@ -270,6 +270,7 @@ Partial Public Class ucBrandschutzbuch
             FEigen.Text = "Eigenkontrolle Brandschutzbuch " & cbjahr.SelectedValue
             FEigen.StartPosition = FormStartPosition.CenterParent
             FEigen.ShowDialog()
+            FEigen.Dispose()
         Catch ex As Exception
             MsgBox("Fehler beim Öffnen des Fensters." + ex.Message)
         End Try
@@ -302,6 +303,7 @@ Partial Public Class ucBrandschutzbuch
             ' The dialog result is not checked, so data and permissions are reloaded however the
             ' dialog was closed.
             FCopy.ShowDialog()
+            FCopy.Dispose()
             LoadDaten()
             LoadBerechtigung()
         Catch ex As Exception
@@ -314,6 +316,7 @@ Partial Public Class ucBrandschutzbuch
             Dim frmVorgesetzter = New FVorgesetzter(m_ds, m_RKVID, cbjahr.SelectedValue, m_ObjID)
             frmVorgesetzter.StartPosition = FormStartPosition.CenterParent
             frmVorgesetzter.ShowDialog()
+            frmVorgesetzter.Dispose()
             ' The label is refreshed after the dialog, since sign-offs may have changed there.
             LoadVorgesetzterLabel()
         Catch ex As Exception
