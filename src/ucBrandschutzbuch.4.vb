@@ -117,6 +117,7 @@ Partial Public Class ucBrandschutzbuch
         If FormatStyle <> String.Empty Then
             dgc.DefaultCellStyle.Format = FormatStyle
         End If
+        dgc.DefaultCellStyle.Alignment = Alignemnt
         dg.Columns.Add(dgc)
 
     End Sub
@@ -275,8 +276,9 @@ Partial Public Class ucBrandschutzbuch
         Try
             Dim fdefEdit As New FDefEdit(m_ds, m_pluginmanager)
             fdefEdit.StartPosition = FormStartPosition.CenterParent
-            fdefEdit.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+            fdefEdit.Icon = BRSMain.DialogIcon
             fdefEdit.ShowDialog()
+            fdefEdit.Dispose()
             ' The data is reloaded after the definition editor closes so that changed
             ' definitions appear.
             LoadDaten()
