@@ -227,7 +227,7 @@ Partial Public Class ucBrandschutzbuch
     End Sub
     ''' <summary>
     ''' Called once per report dataset. Branches not matching the report and dataset leave
-    ''' e.UpdatedData as it is. All exceptions are swallowed.
+    ''' e.UpdatedData as it is. Any exception is shown to the user.
     ''' </summary>
     Private Sub UpdateReportDatasetBrandschutzbuch(sender As Object, e As UpdateReportDataSetEventArgs)
         Try
@@ -240,9 +240,12 @@ Partial Public Class ucBrandschutzbuch
                 Dim lstNodes As Object = m_pluginmanager.QueryInformation("nodes", "FMS Baum", "ThemeReportFiles")
 
                 Dim Knotenname As String = ""
-                For Each n As TreeNode In lstNodes
-                    PrintRecursive(n, Knotenname, "BRANDSCHUTZPLAENE")
-                Next
+                ' Without a plan tree the query gives Nothing and no plans are added.
+                If lstNodes IsNot Nothing Then
+                    For Each n As TreeNode In lstNodes
+                        PrintRecursive(n, Knotenname, "BRANDSCHUTZPLAENE")
+                    Next
+                End If
                 e.UpdatedData = m_dt
 
             ElseIf e.ReportName = "Brandschutzbuch_SelviVo" And e.DataSetName = "FM_Brandschutz_T_BranschutzbuchPlan" Then
@@ -340,7 +343,7 @@ Partial Public Class ucBrandschutzbuch
                         ' Re-encoded as JPEG bytes for the report's image field.
                         img.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
 
-                        Dim buffer(ms.Length) As Byte
+                        Dim buffer(ms.Length - 1) As Byte
                         ' Save leaves the position at the end, so rewind before reading.
                         ms.Position = 0
                         ms.Read(buffer, 0, buffer.Length)
@@ -358,6 +361,7 @@ Partial Public Class ucBrandschutzbuch
                 End If
             End If
         Catch ex As Exception
+            LogHandler.ShowError(GetType(ucBrandschutzbuch), "Fehler beim Aufbereiten der Berichtsdaten " & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     ''' <summary>
