@@ -100,6 +100,7 @@ Partial Class ucBrandschutzbuch
         Me.dgBrandbuch.AllowUserToAddRows = False
         Me.dgBrandbuch.AllowUserToDeleteRows = False
         DataGridViewCellStyle10.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgBrandbuch.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle10
         Me.dgBrandbuch.BackgroundColor = System.Drawing.Color.White
         Me.dgBrandbuch.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle11.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -109,6 +110,7 @@ Partial Class ucBrandschutzbuch
         DataGridViewCellStyle11.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle11.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle11.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgBrandbuch.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle11
         Me.dgBrandbuch.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgBrandbuch, 3)
         DataGridViewCellStyle12.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -118,6 +120,7 @@ Partial Class ucBrandschutzbuch
         DataGridViewCellStyle12.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle12.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle12.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgBrandbuch.DefaultCellStyle = DataGridViewCellStyle12
         Me.dgBrandbuch.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgBrandbuch.EnableHeadersVisualStyles = False
         Me.dgBrandbuch.Location = New System.Drawing.Point(0, 73)
@@ -131,6 +134,7 @@ Partial Class ucBrandschutzbuch
         DataGridViewCellStyle13.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle13.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle13.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgBrandbuch.RowHeadersDefaultCellStyle = DataGridViewCellStyle13
         Me.dgBrandbuch.RowHeadersWidth = 25
         Me.dgBrandbuch.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgBrandbuch.ShowEditingIcon = False
