@@ -80,7 +80,7 @@ Public Class ucBrowser
             ' built from t_doc_ext is replaced with the value from DocumentHelper.
             If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)("dbdocid")) Then
                 Dim link As String
-                link = DocumentHelper.GetImageFromDatabaseDocument(m_ds, CInt(DocID), "Pfad")
+                link = DocumentHelper.GetImageFromDatabaseDocument(m_ds, CInt(CLng(Val(DocID))), "Pfad")
                 dt.Rows(0)("link") = link
             End If
 
@@ -91,8 +91,11 @@ Public Class ucBrowser
             End If
         Else
             ' This branch uses the first row returned for the fire record ID.
-            Dim sLink As String = Dblayer.GetLinkByBrandID(m_ds, m_BrandID).Rows(0)("link")
-            m_Browser.Address = sLink
+            Dim dtLink As DataTable = Dblayer.GetLinkByBrandID(m_ds, m_BrandID)
+            If dtLink.Rows.Count > 0 Then
+                Dim sLink As String = dtLink.Rows(0)("link")
+                m_Browser.Address = sLink
+            End If
         End If
     End Sub
 
@@ -303,7 +306,7 @@ Public Class ucBrowser
         End Try
     End Sub
 
-    Private Sub tb_TextChanged(sender As Object, e As EventArgs) Handles tbBSBAuftrag.TextChanged, tbBSB.TextChanged, tbBSBStv.TextChanged, tbBSBWart.TextChanged
+    Private Sub tb_TextChanged(sender As Object, e As EventArgs) Handles tbBSBAuftrag.TextChanged, tbBSB.TextChanged, tbBSBStv.TextChanged, tbBSBWart.TextChanged, tbPersErinnerung.TextChanged
         ' Save is only enabled for users with write permission.
         If m_secPolicy.AllowWrite Then
             cmdSave.Enabled = True
@@ -384,9 +387,10 @@ Public Class ucBrowser
             ' Darstellung SchulungplanDetail
             Dim Form As BrsPersonAnzeige = New BrsPersonAnzeige(m_ds, m_PluginManager, m_BrandAutoid, ModeEnum.Bsb, CStr(tbBSB.Tag), m_LiegID, m_ObjID, EnumVonModul.ucBrowser) With {
                 .StartPosition = FormStartPosition.CenterParent,
-                .Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                .Icon = BRSMain.DialogIcon
             }
             Form.ShowDialog()
+            Form.Dispose()
         Catch ex As Exception
             MsgBox("Fehler beim Öffnen des Fensters. " & ex.Message)
         End Try
@@ -396,9 +400,10 @@ Public Class ucBrowser
             ' Darstellung SchulungplanDetail
             Dim Form As BrsPersonAnzeige = New BrsPersonAnzeige(m_ds, m_PluginManager, m_BrandAutoid, ModeEnum.BsbStv, CStr(tbBSBStv.Tag), m_LiegID, m_ObjID, EnumVonModul.ucBrowser) With {
                 .StartPosition = FormStartPosition.CenterParent,
-                .Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                .Icon = BRSMain.DialogIcon
             }
             Form.ShowDialog()
+            Form.Dispose()
         Catch ex As Exception
             MsgBox("Fehler beim Öffnen des Fensters. " & ex.Message)
         End Try
@@ -408,9 +413,10 @@ Public Class ucBrowser
             ' Darstellung SchulungplanDetail
             Dim Form As BrsPersonAnzeige = New BrsPersonAnzeige(m_ds, m_PluginManager, m_BrandAutoid, ModeEnum.BsbGesondert, CStr(tbBSBAuftrag.Tag), m_LiegID, m_ObjID, EnumVonModul.ucBrowser) With {
                 .StartPosition = FormStartPosition.CenterParent,
-                .Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                .Icon = BRSMain.DialogIcon
             }
             Form.ShowDialog()
+            Form.Dispose()
         Catch ex As Exception
             MsgBox("Fehler beim Öffnen des Fensters. " & ex.Message)
         End Try
@@ -420,9 +426,10 @@ Public Class ucBrowser
             ' Darstellung SchulungplanDetail
             Dim Form As BrsPersonAnzeige = New BrsPersonAnzeige(m_ds, m_PluginManager, m_BrandAutoid, ModeEnum.BsWart, CStr(tbBSBWart.Tag), m_LiegID, m_ObjID, EnumVonModul.ucBrowser) With {
                 .StartPosition = FormStartPosition.CenterParent,
-                .Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                .Icon = BRSMain.DialogIcon
             }
             Form.ShowDialog()
+            Form.Dispose()
         Catch ex As Exception
             MsgBox("Fehler beim Öffnen des Fensters. " & ex.Message)
         End Try
@@ -464,7 +471,7 @@ Public Class ucBrowser
                                                   "t_brandschutzbuch_brandabschnitt", "brandabschnitt", "autoid", dtSp)
             ' Limits the existing-entry check to this record and stores rkvid with every new
             ' section, so new rows are listed for this fire record.
-            neuerAbschnitt.WhereBedingungSQL = "where rkvid='" & m_RKVID & "'"
+            neuerAbschnitt.WhereBedingungSQL = "where rkvid='" & SqlText(m_RKVID) & "'"
             neuerAbschnitt.ZusatzFuerInsertStatements.Add("rkvid", m_RKVID)
             neuerAbschnitt.UseZusatzSpalteFuerVorhandenAbfrage = True
             neuerAbschnitt.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
