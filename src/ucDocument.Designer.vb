@@ -47,6 +47,7 @@ Partial Class ucDocument
         Me.dgDokumente.AllowUserToAddRows = False
         Me.dgDokumente.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgDokumente.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgDokumente.BackgroundColor = System.Drawing.Color.White
         Me.dgDokumente.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -56,6 +57,7 @@ Partial Class ucDocument
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgDokumente.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgDokumente.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -64,6 +66,7 @@ Partial Class ucDocument
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgDokumente.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgDokumente.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgDokumente.EnableHeadersVisualStyles = False
         Me.dgDokumente.Location = New System.Drawing.Point(0, 0)
