@@ -84,6 +84,8 @@ Public Class ucDocument
                             pro.Start()
                         Catch ex As Exception
                             MsgBox("Dokument ist mit keinem Programm verknüpft!", MsgBoxStyle.Exclamation, "Dokument öffnen...")
+                        Finally
+                            pro.Dispose()
                         End Try
 
                     Else
