@@ -87,7 +87,7 @@ Partial Public Class ucEdit
                 If Not String.IsNullOrEmpty(m_ObjID) Then
                     ' Quotes are doubled because DataTable.Select parses the filter as an
                     ' expression string.
-                    Dim rows() As DataRow = Objekt_info.Select("OBJEKTID = '" & Replace(m_ObjID, "'", "''") & "'")
+                    Dim rows() As DataRow = If(m_ObjID = "000", Objekt_info.Select(), Objekt_info.Select("OBJEKTID = '" & Replace(m_ObjID, "'", "''") & "'"))
                     If rows.Length > 0 Then
                         objektDR = rows(0)
                     End If
@@ -354,10 +354,11 @@ Partial Public Class ucEdit
             Dim frmBSB As New BrsPersonAnzeige(m_DataSource, m_PluginManager, m_AutoID, ModeEnum.Bsb,
                                               txtBsBeauftragter.Tag, m_LiegID, m_ObjID, EnumVonModul.ucEdit) With {
                         .StartPosition = System.Windows.Forms.FormStartPosition.CenterParent,
-                        .Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                        .Icon = BRSMain.DialogIcon
                         }
 
             frmBSB.ShowDialog()
+            frmBSB.Dispose()
 
         Catch mer As Exception
             MsgBox("Fehler beim öffnen des Fensters. " & mer.Message)
@@ -369,10 +370,11 @@ Partial Public Class ucEdit
             Dim frmBSB As New BrsPersonAnzeige(m_DataSource, m_PluginManager, m_AutoID, ModeEnum.BsbStv,
                                               txtBsBeauftragterstv.Tag, m_LiegID, m_ObjID, EnumVonModul.ucEdit) With {
                         .StartPosition = System.Windows.Forms.FormStartPosition.CenterParent,
-                        .Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                        .Icon = BRSMain.DialogIcon
                         }
 
             frmBSB.ShowDialog()
+            frmBSB.Dispose()
 
         Catch mer As Exception
             MsgBox("Fehler beim öffnen des Fensters. " & mer.Message)
@@ -383,10 +385,11 @@ Partial Public Class ucEdit
             Dim frmBSB As New BrsPersonAnzeige(m_DataSource, m_PluginManager, m_AutoID, ModeEnum.BsbGesondert,
                                               txtBsbGesondert.Tag, m_LiegID, m_ObjID, EnumVonModul.ucEdit) With {
                         .StartPosition = System.Windows.Forms.FormStartPosition.CenterParent,
-                        .Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                        .Icon = BRSMain.DialogIcon
                         }
 
             frmBSB.ShowDialog()
+            frmBSB.Dispose()
 
         Catch mer As Exception
             MsgBox("Fehler beim öffnen des Fensters. " & mer.Message)
@@ -398,10 +401,11 @@ Partial Public Class ucEdit
             Dim frmBSB As New BrsPersonAnzeige(m_DataSource, m_PluginManager, m_AutoID, ModeEnum.BsWart,
                                               txtBsw.Tag, m_LiegID, m_ObjID, EnumVonModul.ucEdit) With {
                         .StartPosition = System.Windows.Forms.FormStartPosition.CenterParent,
-                        .Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+                        .Icon = BRSMain.DialogIcon
                         }
 
             frmBSB.ShowDialog()
+            frmBSB.Dispose()
 
         Catch mer As Exception
             MsgBox("Fehler beim öffnen des Fensters. " & mer.Message)
