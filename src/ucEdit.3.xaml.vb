@@ -200,8 +200,7 @@ Partial Public Class ucEdit
         Intervall As String,
         spanne As String,
         Optional Wartung As Boolean = True)
-        ' All exceptions are caught here and dropped, so a failing appointment does not stop
-        ' TerminSave from saving the remaining boxes.
+        ' Exceptions are passed on to TerminSave, which shows the error message.
         Try
             ' A missing interval unit is passed on as the literal text "Null", not as Nothing.
             If spanne Is Nothing Then
@@ -234,6 +233,7 @@ Partial Public Class ucEdit
             TORTERIO.BLL.FMTerminLayer.SaveDates(m_DataSource, ProvidedName, objecttype, m_AutoID, m_LiegID & "-" & m_ObjID, erinnerung, letzte_termin, naechste_termin, Intervall, spanne, objecttype, Beschreibung)
 
         Catch ex As Exception
+            Throw
         Finally
             ' This runs after every single appointment, so each pass of the loop in TerminSave
             ' leaves the connection closed.
