@@ -30,6 +30,7 @@ Partial Public Class ucEdit
                     Dim sqlTX As System.Data.Common.DbTransaction = m_DataSource.Connection.BeginTransaction
                     'COMMANDO-OBJEKT erzeugen
                     Dim cmd As System.Data.Common.DbCommand = m_DataSource.Connection.CreateCommand
+                    Dim gespeichert As Boolean = False
                     Try
 
                         Dim strSql As String = ""
@@ -121,17 +122,23 @@ Partial Public Class ucEdit
                         End If
 
                         TerminSave()
+                        gespeichert = True
 
                     Catch ex As Exception
                         MsgBox("Ein Fehler ist beim Speichern der Daten aufgetreten! Transaktion wird rückgängig gemacht." & ex.Message, MsgBoxStyle.Critical, "Speichern...")
-                        sqlTX.Rollback()
+                        Try
+                            sqlTX.Rollback()
+                        Catch
+                        End Try
                     End Try
 
                     sqlTX.Dispose()
 
                     m_DataSource.CloseConnection()
 
-                    MsgBox("Speicherung erfolgreich", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
+                    If gespeichert Then
+                        MsgBox("Speicherung erfolgreich", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
+                    End If
                 End If
 
             Else
