@@ -127,6 +127,7 @@ Partial Class ucEigenkontrolle
         Me.dgEigenkontrolleEingabe.AllowUserToAddRows = False
         Me.dgEigenkontrolleEingabe.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgEigenkontrolleEingabe.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgEigenkontrolleEingabe.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.AllCells
         Me.dgEigenkontrolleEingabe.BackgroundColor = System.Drawing.Color.White
         Me.dgEigenkontrolleEingabe.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -137,6 +138,7 @@ Partial Class ucEigenkontrolle
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEigenkontrolleEingabe.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgEigenkontrolleEingabe.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgEigenkontrolleEingabe, 3)
         Me.dgEigenkontrolleEingabe.DefaultCellBehavior = CType(4, TORTERIO.ADGV.ADGVColumnHeaderCellBehavior)
@@ -147,6 +149,7 @@ Partial Class ucEigenkontrolle
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgEigenkontrolleEingabe.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgEigenkontrolleEingabe.DefaultDateTimeGrouping = CType(6, TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping)
         Me.dgEigenkontrolleEingabe.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgEigenkontrolleEingabe.EnableHeadersVisualStyles = False
@@ -161,6 +164,7 @@ Partial Class ucEigenkontrolle
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgEigenkontrolleEingabe.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgEigenkontrolleEingabe.RowHeadersWidth = 25
         Me.dgEigenkontrolleEingabe.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgEigenkontrolleEingabe.ShowEditingIcon = False
