@@ -130,7 +130,7 @@ Public Class ucEigenkontrolle
             cbObergruppen.ValueMember = "autoid"
             cbObergruppen.DataSource = dt
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(ucEigenkontrolle), "Fehler beim Laden der Obergruppen " & ex.Message, ex)
         End Try
 
     End Sub
@@ -252,7 +252,7 @@ Public Class ucEigenkontrolle
 
 
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(ucEigenkontrolle), "Fehler beim Laden der Daten " & ex.Message, ex)
         End Try
     End Sub
 
@@ -545,7 +545,7 @@ Public Class ucEigenkontrolle
                         Dim dt1 As DataTable = m_ds.RunQuery(sql)
 
 
-                        Dim ff As New TORTERIO.BLL.FAuswahl(m_ds, "Auswahl der Brandschutzwarte", System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon), "Brandschutzbuch", dt1, dtSpalten, "pnrs")
+                        Dim ff As New TORTERIO.BLL.FAuswahl(m_ds, "Auswahl der Brandschutzwarte", BRSMain.DialogIcon, "Brandschutzbuch", dt1, dtSpalten, "pnrs")
                         ff.StartPosition = FormStartPosition.CenterParent
                         ff.ShowDialog()
                         Dblayer.DeleteEigenkontrollePerson(m_ds, m_jahr, objTemp("autoid"))
@@ -803,6 +803,7 @@ Public Class ucEigenkontrolle
 
                 If Anw = MsgBoxResult.Yes Then
 
+                    Call Speichern()
                     Dblayer.SaveTerminePM(m_ds, dr, dr("rkv_id"), MonatZahl, MonatBeschreibung)
                     LoadDaten()
                     m_NeueEintrag = True
