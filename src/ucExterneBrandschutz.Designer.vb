@@ -45,6 +45,7 @@ Partial Class ucExterneBrandschutz
         Me.dgExtern.AllowUserToAddRows = False
         Me.dgExtern.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgExtern.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgExtern.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -57,6 +58,7 @@ Partial Class ucExterneBrandschutz
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgExtern.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgExtern.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgExtern.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.Filter_And_Sort
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -66,6 +68,7 @@ Partial Class ucExterneBrandschutz
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgExtern.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgExtern.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.Year_Month
         Me.dgExtern.EnableHeadersVisualStyles = False
         Me.dgExtern.Location = New System.Drawing.Point(0, 68)
