@@ -245,7 +245,7 @@ Public Class ucExterneBrandschutz
                 ' The next date is recomputed only when the interval is a positive number and a
                 ' unit other than -1 ("Bitte wählen") is chosen. Otherwise the typed dates stay as
                 ' they are.
-                If drv.Item("intervall1") > 0 AndAlso drv.Item("einheit1") <> -1 AndAlso drv.Item("intervall1").ToString() <> String.Empty AndAlso IsNumeric(drv.Item("intervall1")) AndAlso drv.Item("intervall1") > 0 AndAlso drv.Item("einheit1") <> -1 Then
+                If drv.Item("intervall1").ToString() <> String.Empty AndAlso IsNumeric(drv.Item("intervall1")) AndAlso drv.Item("intervall1") > 0 AndAlso Not IsDBNull(drv.Item("einheit1")) AndAlso drv.Item("einheit1") <> -1 Then
                     ' An empty last date cannot convert to Date. The catch below then shows an
                     ' error, and the next date is left unchanged.
                     Dim ltzte As Date = drv.Item("letzte")
