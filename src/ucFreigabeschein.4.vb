@@ -108,11 +108,11 @@ Partial Public Class ucFreigabeschein
                 If MsgBox("Wollen Sie den Eintrag wirklich löschen?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                     strException &= "Eintrag löschen"
                     ' Deleting a follow-up check writes to the database at once by AutoID, not on
-                    ' save. The grid is rebound only when the reload returns rows; on zero rows
-                    ' the previous table stays bound.
+                    ' save. The grid is then rebound to the reloaded table, even when it has no
+                    ' rows.
                     DBLayer.DeleteFreigabescheinNachkontrolleByID(m_ds, row.DataBoundItem("AutoID"), m_UID)
                     Dim dtNachkontrolle As DataTable = DBLayer.GetNachkontrolle(m_ds, m_FreigabescheinId.Value)
-                    If dtNachkontrolle.Rows.Count > 0 Then
+                    If dtNachkontrolle IsNot Nothing Then
                         m_dt = dtNachkontrolle
                         dgNachkontrolle.DataSource = m_dt
                         TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgNachkontrolle, m_dt)
@@ -186,9 +186,8 @@ Partial Public Class ucFreigabeschein
     End Sub
 
     ''' <summary>
-    ''' The duplicate check is a substring match on the first cell. Typing "1" is refused when "12"
-    ''' is already listed. An empty text with no selection matches every row, so it shows the
-    ''' message whenever the grid has any rows.
+    ''' The duplicate check compares the whole first cell with the entry. An empty text with no
+    ''' selection matches only a row whose first cell is empty.
     ''' </summary>
     Private Sub AddRowToMelder(sender As Object, e As EventArgs) Handles cmsMelderAdd.Click
         Dim strException As String = "Meldergruppen: Zeile hinzufügen"
@@ -196,10 +195,10 @@ Partial Public Class ucFreigabeschein
         Try
             Dim isAdd As Boolean = False
             For Each row In dgMeldergruppe.Rows
-                If cmsMelderComboBox.SelectedItem IsNot Nothing AndAlso row.Cells(0).Value.ToString().Contains(cmsMelderComboBox.SelectedItem) Then
+                If cmsMelderComboBox.SelectedItem IsNot Nothing AndAlso row.Cells(0).Value.ToString() = cmsMelderComboBox.SelectedItem.ToString() Then
 
                     isAdd = True
-                ElseIf row.Cells(0).Value.ToString().Contains(cmsMelderComboBox.Text) Then
+                ElseIf row.Cells(0).Value.ToString() = cmsMelderComboBox.Text Then
 
                     isAdd = True
                 End If
@@ -290,6 +289,7 @@ Partial Public Class ucFreigabeschein
         Dim form As Form = ucFreigabeschein.CreateForm4UserControl("RKV-View Brandschutzbuch", My.Resources.Resources.alsavex_24, Massnahmen, Windows.Forms.FormBorderStyle.FixedDialog)
 
         form.ShowDialog(Me)
+        form.Dispose()
 
         ' The list is reloaded after the lookup dialog closes, so measures edited there appear in
         ' the combo box.
@@ -395,8 +395,7 @@ Partial Public Class ucFreigabeschein
 
     ''' <summary>
     ''' Asking only on a Nein that is being checked is what keeps the name. A confirmed Nein sets
-    ''' neinConfirmed, so the next time Nein is checked there is no prompt and the flag is cleared;
-    ''' the time after that asks again.
+    ''' neinConfirmed, and unchecking Nein clears it again, so each new Nein asks again.
     ''' </summary>
     Private Sub rbKontrollorganNein_CheckedChanged(sender As Object, e As EventArgs) Handles rbKontrollorganNein.CheckedChanged
         If rbKontrollorganNein.Checked Then
@@ -419,6 +418,8 @@ Partial Public Class ucFreigabeschein
                 neinConfirmed = False
                 Return
             End If
+        Else
+            neinConfirmed = False
         End If
 
     End Sub
