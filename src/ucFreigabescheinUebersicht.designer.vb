@@ -65,6 +65,7 @@ Partial Class ucFreigabescheinUebersicht
         Me.dgFreigabescheine.AllowUserToAddRows = False
         Me.dgFreigabescheine.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgFreigabescheine.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgFreigabescheine.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -78,6 +79,7 @@ Partial Class ucFreigabescheinUebersicht
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgFreigabescheine.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgFreigabescheine.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgFreigabescheine.ContextMenuStrip = Me.cmsFreigabeschein
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -87,6 +89,7 @@ Partial Class ucFreigabescheinUebersicht
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgFreigabescheine.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgFreigabescheine.EnableHeadersVisualStyles = False
         Me.dgFreigabescheine.Location = New System.Drawing.Point(7, 64)
         Me.dgFreigabescheine.Margin = New System.Windows.Forms.Padding(0)
@@ -99,6 +102,7 @@ Partial Class ucFreigabescheinUebersicht
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgFreigabescheine.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgFreigabescheine.RowHeadersWidth = 25
         Me.dgFreigabescheine.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgFreigabescheine.ShowEditingIcon = False
