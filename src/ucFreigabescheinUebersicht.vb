@@ -217,7 +217,7 @@ Public Class ucFreigabescheinUebersicht
                 ColorQRCode.Dispose()
                 Dim MemoryBuffer As System.IO.MemoryStream = New System.IO.MemoryStream()
                 BlackWhiteQRCode.Save(MemoryBuffer, Drawing.Imaging.ImageFormat.Bmp)
-                Dim QRPicture As Byte() = New Byte(CInt(MemoryBuffer.Length)) {}
+                Dim QRPicture As Byte() = New Byte(CInt(MemoryBuffer.Length) - 1) {}
                 MemoryBuffer.Position = 0
                 MemoryBuffer.Read(QRPicture, 0, QRPicture.Length)
                 MemoryBuffer.Dispose()
