@@ -79,7 +79,7 @@ Public Class ucPlan
                 ' Catch then shows the generic load error and the list stays hidden.
                 Dim ahreseintrag = m_pluginmanager.QueryInformation(m_rkvid.Substring(0, 6), "FMS Baum", "ThemeReportFiles") 'Verzeichnis (P:\Themenberichte\2015)
 
-                If ahreseintrag IsNot Nothing Then
+                If ahreseintrag IsNot Nothing AndAlso Not TypeOf ahreseintrag Is Exception Then
                     Dim BSPlanverzeichnis As String = IO.Path.Combine(ahreseintrag, BSPlanverzeichnisCustomName) 'Verzeichnis (P:\Themenberichte\2015\BRANDSCHUTZPLAENE_CUSTOM)
 
 
