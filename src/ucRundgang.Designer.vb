@@ -128,6 +128,7 @@ Partial Class ucRundgang
         Me.dgRundgang.AllowUserToAddRows = False
         Me.dgRundgang.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgRundgang.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgRundgang.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -141,6 +142,7 @@ Partial Class ucRundgang
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgRundgang.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgRundgang.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgRundgang.ContextMenuStrip = Me.ContextMenuStrip1
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -150,6 +152,7 @@ Partial Class ucRundgang
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgRundgang.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgRundgang.EnableHeadersVisualStyles = False
         Me.dgRundgang.Location = New System.Drawing.Point(5, 77)
         Me.dgRundgang.Margin = New System.Windows.Forms.Padding(0)
@@ -162,6 +165,7 @@ Partial Class ucRundgang
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgRundgang.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgRundgang.RowHeadersWidth = 25
         Me.dgRundgang.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgRundgang.ShowEditingIcon = False
