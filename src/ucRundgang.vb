@@ -306,24 +306,26 @@ Public Class ucRundgang
                 ElseIf dgRundgang.Columns(e.ColumnIndex).Name = "colEdit" Then
                     ' Rundgang bearbeiten
                     Dim frmRundgangBearbeiten As New FRundgangedit(m_ds, CInt(row.Cells("colRundgangID").Value), ModeEnumRundgang.BearbeitenRundgang, m_LiegID, CInt(m_BrandbuchId), m_Jahr, EnumRundgangMangelUebernahme.NormaleEingabe, 0, m_PlugInManager)
-                    frmRundgangBearbeiten.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+                    frmRundgangBearbeiten.Icon = BRSMain.DialogIcon
                     frmRundgangBearbeiten.StartPosition = FormStartPosition.CenterParent
                     frmRundgangBearbeiten.Text = "Rundgang bearbeiten"
                     frmRundgangBearbeiten.ShowDialog()
                     If frmRundgangBearbeiten.DialogResult = DialogResult.OK Then
                         LoadDaten()
                     End If
+                    frmRundgangBearbeiten.Dispose()
 
                 ElseIf dgRundgang.Columns(e.ColumnIndex).Name = "colMangel" Then
                     ' Mangel bearbeiten 
                     Dim frmMangelbearbeiten As New FRundgangMangel(m_ds, CInt(row.Cells("colRundgangID").Value), m_LiegID)
-                    frmMangelbearbeiten.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+                    frmMangelbearbeiten.Icon = BRSMain.DialogIcon
                     frmMangelbearbeiten.StartPosition = FormStartPosition.CenterParent
                     frmMangelbearbeiten.Text = "Mangel bearbeiten"
                     frmMangelbearbeiten.ShowDialog()
                     If frmMangelbearbeiten.DialogResult = DialogResult.OK Then
                         LoadDaten()
                     End If
+                    frmMangelbearbeiten.Dispose()
                 ElseIf dgRundgang.Columns(e.ColumnIndex).Name = "colBilderUpload" Then
                     ' Bilder Upload Formular 
                     Dim SecPolicyBrandschutzbuch As DRARALIOSecurityPolicy = DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
@@ -378,7 +380,8 @@ Public Class ucRundgang
             End If
 
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(ucRundgang), "Fehler " & vbNewLine & ex.Message, ex)
+            LoadDaten()
         End Try
     End Sub
 
@@ -457,7 +460,8 @@ Public Class ucRundgang
                         intNewHeight = intNewHeight * scale
                     End If
 
-                    Dim bmp1 As Bitmap = New Bitmap(Image.FromFile(SourceImage), NewWidth, intNewHeight)
+                    Dim bmp1 As Bitmap = New Bitmap(bmp, NewWidth, intNewHeight)
+                    bmp.Dispose()
 
                     Return bmp1
                 Catch ex As Exception
@@ -645,8 +649,9 @@ Public Class ucRundgang
                 frm.Text = "Rundgang hinzufügen"
             End If
             frm.StartPosition = FormStartPosition.CenterParent
-            frm.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+            frm.Icon = BRSMain.DialogIcon
             frm.ShowDialog()
+            frm.Dispose()
 
             ' Reloads whether the dialog was confirmed or cancelled.
             LoadDaten()
@@ -721,15 +726,23 @@ Public Class ucRundgang
             ' Row 0: columns 0–1 use colour 1, columns 2–3 colour 2. Row 1 is the reverse.
             If e.Row = 0 Then
                 If e.Column = 0 OrElse e.Column = 1 Then
-                    e.Graphics.FillRectangle(New SolidBrush(m_Color1), e.CellBounds)
+                    Using br As New SolidBrush(m_Color1)
+                        e.Graphics.FillRectangle(br, e.CellBounds)
+                    End Using
                 Else
-                    e.Graphics.FillRectangle(New SolidBrush(m_Color2), e.CellBounds)
+                    Using br As New SolidBrush(m_Color2)
+                        e.Graphics.FillRectangle(br, e.CellBounds)
+                    End Using
                 End If
             ElseIf e.Row = 1 Then
                 If e.Column = 0 OrElse e.Column = 1 Then
-                    e.Graphics.FillRectangle(New SolidBrush(m_Color2), e.CellBounds)
+                    Using br As New SolidBrush(m_Color2)
+                        e.Graphics.FillRectangle(br, e.CellBounds)
+                    End Using
                 Else
-                    e.Graphics.FillRectangle(New SolidBrush(m_Color1), e.CellBounds)
+                    Using br As New SolidBrush(m_Color1)
+                        e.Graphics.FillRectangle(br, e.CellBounds)
+                    End Using
                 End If
             End If
         Catch ex As Exception
@@ -797,7 +810,7 @@ Public Class ucRundgang
                 MsgBox("Bitte wählen Sie zuerst die Rundgänge aus, über welche Sie Informationen erhalten wollen!", MsgBoxStyle.Information, "Liegenschaftskurzinfo...")
             End If
         Catch ex As Exception
-
+            LogHandler.ShowError(GetType(ucRundgang), "Fehler beim Öffnen des Berichts" & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub
@@ -896,8 +909,9 @@ Public Class ucRundgang
             Dim frmRundgangVon As New FRundgangedit(m_ds, -1, ModeEnumRundgang.NeuRundgang, m_LiegID, CInt(m_BrandbuchId), m_Jahr, EnumRundgangMangelUebernahme.UebernahmeDerMangel, intRundgangID, m_PlugInManager)
             frmRundgangVon.StartPosition = FormStartPosition.CenterParent
             frmRundgangVon.Text = "Rundgang hinzufügen mit offene Mangel"
-            frmRundgangVon.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+            frmRundgangVon.Icon = BRSMain.DialogIcon
             frmRundgangVon.ShowDialog()
+            frmRundgangVon.Dispose()
             LoadDaten()
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucRundgang), "Fehler " & ex.Message, ex)
@@ -910,8 +924,9 @@ Public Class ucRundgang
             Dim frmRundgangNeu As New FRundgangedit(m_ds, -1, ModeEnumRundgang.NeuRundgang, m_LiegID, CInt(m_BrandbuchId), m_Jahr, EnumRundgangMangelUebernahme.NormaleEingabe, 0, m_PlugInManager)
             frmRundgangNeu.StartPosition = FormStartPosition.CenterParent
             frmRundgangNeu.Text = "Rundgang hinzufügen"
-            frmRundgangNeu.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+            frmRundgangNeu.Icon = BRSMain.DialogIcon
             frmRundgangNeu.ShowDialog()
+            frmRundgangNeu.Dispose()
             LoadDaten()
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucRundgang), "Fehler " & vbNewLine & ex.Message, ex)
@@ -947,32 +962,39 @@ Public Class ucRundgang
                     ' 3 Bilder einfügen, vergleich Brandschutzbuchbericht
                     Dim i As Integer = 1
                     For Each rowimages As DataRow In dtImages.Rows
-                        Dim newImage As System.Drawing.Bitmap = DocumentHelper.GetImageFromDatabaseDocument(m_ds, Integer.Parse(rowimages("docid")), "Bitmap")
+                        If Not e.UpdatedData.Columns.Contains("DocData" & i) Then Exit For
+                        Try
+                            Dim newImage As System.Drawing.Bitmap = DocumentHelper.GetImageFromDatabaseDocument(m_ds, Integer.Parse(rowimages("docid")), "Bitmap")
 
-                        Dim ratio As Double = newImage.Size.Width / newImage.Size.Height
-                        ' Images are scaled to 450 px wide with the aspect ratio kept. Example:
-                        ' 1200x900 gives scale 0.375 and 450x338.
-                        Dim scale As Double = 450 / newImage.Size.Width
+                            Dim ratio As Double = newImage.Size.Width / newImage.Size.Height
+                            ' Images are scaled to 450 px wide with the aspect ratio kept. Example:
+                            ' 1200x900 gives scale 0.375 and 450x338.
+                            Dim scale As Double = 450 / newImage.Size.Width
 
-                        Dim despucture_newImg As System.Drawing.Bitmap = New Bitmap(newImage, New Size(450, newImage.Size.Height * scale))
-                        newImage.Dispose()
-                        Dim imgstream As New MemoryStream()
-                        despucture_newImg.Save(imgstream, ImageFormat.Jpeg)
-                        Dim img(CInt(imgstream.Length)) As Byte
-                        imgstream.Position = 0
-                        imgstream.Read(img, 0, img.Length)
-                        imgstream.Dispose()
+                            Dim despucture_newImg As System.Drawing.Bitmap = New Bitmap(newImage, New Size(450, newImage.Size.Height * scale))
+                            newImage.Dispose()
+                            Dim imgstream As New MemoryStream()
+                            despucture_newImg.Save(imgstream, ImageFormat.Jpeg)
+                            despucture_newImg.Dispose()
+                            Dim img(CInt(imgstream.Length) - 1) As Byte
+                            imgstream.Position = 0
+                            imgstream.Read(img, 0, img.Length)
+                            imgstream.Dispose()
 
-                        Dim imgBase64 As String = Convert.ToBase64String(img)
+                            Dim imgBase64 As String = Convert.ToBase64String(img)
 
-                        row("DocData" & i) = imgBase64
-                        i = i + 1
+                            row("DocData" & i) = imgBase64
+                            i = i + 1
+                        Catch ex As Exception
+                            LogHandler.LogError(GetType(ucRundgang), "Fehler beim Laden eines Bildes für den Bericht", ex)
+                        End Try
                     Next
                 End If
             Next
             ' Bilder einfügen Nde
  
         Catch ex As Exception
+            LogHandler.LogError(GetType(ucRundgang), "Fehler beim Aufbereiten der Berichtsdaten", ex)
         End Try
 
     End Sub
