@@ -248,6 +248,7 @@ Public Class ucUebung
             End If
 
         Catch ex As Exception
+            LogHandler.ShowError(GetType(ucUebung), "Fehler " & ex.Message, ex)
         End Try
     End Sub
 
@@ -270,7 +271,6 @@ Public Class ucUebung
 
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         Speichern()
-        cmdSave.Enabled = False
     End Sub
 
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
@@ -311,6 +311,7 @@ Public Class ucUebung
                         Dblayer.InsertBrandschutzUebung(m_ds, m_BrandId, dtDat, tbBeschreibung.Text, chkRaeumung.Checked, chkBrandschutz.Checked, m_UID,
                                                                                             m_jahr, chkUnterweisung.Checked, m_LiegID,
                                                         CInt(tbDauerStunden.Value), CInt(tbDauerMinuten.Value), chkRaeumungsuebungSOLVALIX.Checked)
+                        cmdSave.Enabled = False
                         Me.LoadDaten()
                     Else
                         MsgBox("Abschlußdatum darf nicht mehr als 4 Wochen zurück liegen.", MsgBoxStyle.Information)
@@ -372,7 +373,7 @@ Public Class ucUebung
             Dim Reportpath As String = TORTERIO.PlugInLib.PlugInManager.ReportsPath
 
             Dim frmReports As New FReports(Reportpath, "BRANDB", arrInput, m_ds.Connection, "",
-                                           DRARALIOSecurityProvider.CurrentUser.Name, ReportWindowStyle.MDIChild,
+                                           If(DRARALIOSecurityProvider.CurrentUser Is Nothing, "", DRARALIOSecurityProvider.CurrentUser.Name), ReportWindowStyle.MDIChild,
                                            DRARALIO.EnumReportAusgabe.Bildschirm)
             'Filter setzen
             frmReports.Filter = FReports.FilterScope.AllgemeineSuche
