@@ -112,6 +112,7 @@ Partial Class ucVeranstaltungsbuch
         Me.dgDaten.AllowUserToAddRows = False
         Me.dgDaten.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgDaten.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgDaten.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dgDaten.BackgroundColor = System.Drawing.Color.White
         Me.dgDaten.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -122,6 +123,7 @@ Partial Class ucVeranstaltungsbuch
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgDaten.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgDaten.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgDaten, 3)
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -131,6 +133,7 @@ Partial Class ucVeranstaltungsbuch
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgDaten.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgDaten.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgDaten.EnableHeadersVisualStyles = False
         Me.dgDaten.Location = New System.Drawing.Point(0, 44)
@@ -144,6 +147,7 @@ Partial Class ucVeranstaltungsbuch
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgDaten.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgDaten.RowHeadersWidth = 25
         Me.dgDaten.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgDaten.ShowEditingIcon = False
