@@ -116,12 +116,13 @@ Public Class ucVeranstaltungsbuch
                 ' autoid.
                 If dgDaten.Columns(e.ColumnIndex).Name = "colEdit" OrElse _
                     dgDaten.Columns(e.ColumnIndex).Name = "colDatum" Then
-                    Dim dlg As New FVBEingabe(m_ds, m_jahr, m_rkvid, CInt(selDRow.Item("autoid")), m_PluginManager, m_SecPol)
-                    With dlg
-                        .StartPosition = FormStartPosition.CenterParent
-                        .Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
-                        .ShowDialog()
-                    End With
+                    Using dlg As New FVBEingabe(m_ds, m_jahr, m_rkvid, CInt(selDRow.Item("autoid")), m_PluginManager, m_SecPol)
+                        With dlg
+                            .StartPosition = FormStartPosition.CenterParent
+                            .Icon = BRSMain.DialogIcon
+                            .ShowDialog()
+                        End With
+                    End Using
                     ' Reloads after the dialog closes, whatever its result, so changed data shows.
                     Call LoadDaten()
                 ElseIf dgDaten.Columns(e.ColumnIndex).Name = "colDelete" Then
@@ -167,11 +168,13 @@ Public Class ucVeranstaltungsbuch
 
     Private Sub cmnuMitarbeiterpool_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuMitarbeiterpool.Click
         Try
-            With New VB_Verwaltung(m_ds, EnumVorlagenArt.MitarbeiterPool)
-                .Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
-                .StartPosition = FormStartPosition.CenterParent
-                .ShowDialog()
-            End With
+            Using dlg As New VB_Verwaltung(m_ds, EnumVorlagenArt.MitarbeiterPool)
+                With dlg
+                    .Icon = BRSMain.DialogIcon
+                    .StartPosition = FormStartPosition.CenterParent
+                    .ShowDialog()
+                End With
+            End Using
         Catch ex As Exception
             LogHandler.ShowError(GetType(ucVeranstaltungsbuch), "Fehler beim Öffnen des Fensters " & vbCrLf & ex.Message, ex)
         End Try
@@ -180,19 +183,23 @@ Public Class ucVeranstaltungsbuch
     End Sub
 
     Private Sub cmnuEingabeArzt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuEingabeArzt.Click
-        With New VB_Verwaltung(m_ds, EnumVorlagenArt.Arzt)
-            .Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
-            .StartPosition = FormStartPosition.CenterParent
-            .ShowDialog()
-        End With
+        Using dlg As New VB_Verwaltung(m_ds, EnumVorlagenArt.Arzt)
+            With dlg
+                .Icon = BRSMain.DialogIcon
+                .StartPosition = FormStartPosition.CenterParent
+                .ShowDialog()
+            End With
+        End Using
     End Sub
 
     Private Sub cmnuEingabeJurist_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmnuEingabeJurist.Click
-        With New VB_Verwaltung(m_ds, EnumVorlagenArt.Jurist)
-            .Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
-            .StartPosition = FormStartPosition.CenterParent
-            .ShowDialog()
-        End With
+        Using dlg As New VB_Verwaltung(m_ds, EnumVorlagenArt.Jurist)
+            With dlg
+                .Icon = BRSMain.DialogIcon
+                .StartPosition = FormStartPosition.CenterParent
+                .ShowDialog()
+            End With
+        End Using
     End Sub
 
     Private Sub cmdVerwaltung_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdVerwaltung.MouseClick
