@@ -133,7 +133,7 @@ Partial Public Class BRSMain
         ' The container is kept 10 pixels wider and 30 higher than this control's minimum, e.g.
         ' 800x600 becomes 810x630.
         ContainerForm.MinimumSize = New Size(Me.MinimumSize.Width + 10, Me.MinimumSize.Height + 30)
-        ContainerForm.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+        ContainerForm.Icon = DialogIcon
 
         ' Only designer-defined columns are shown, so DataTable columns without a matching grid
         ' column stay hidden.

@@ -239,8 +239,9 @@ Partial Public Class BRSMain
         Try
             Dim formLookup As Form = New TORTERIO.BLL.FLookup(m_datasource, ProvidedName, "Rundgangmangel", "Art", DRARALIOSecurityProvider.CurrentUser.ID, "value_str")
             formLookup.StartPosition = FormStartPosition.CenterParent
-            formLookup.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+            formLookup.Icon = DialogIcon
             formLookup.ShowDialog()
+            formLookup.Dispose()
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(BRSMain), " " & vbNewLine & ex.Message, ex)
         End Try
@@ -250,8 +251,9 @@ Partial Public Class BRSMain
         Try
             Dim formLookup As Form = New TORTERIO.BLL.FLookup(m_datasource, ProvidedName, "Rundgangmangel", "Klassifizierung", DRARALIOSecurityProvider.CurrentUser.ID, "value_str")
             formLookup.StartPosition = FormStartPosition.CenterParent
-            formLookup.Icon = Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+            formLookup.Icon = DialogIcon
             formLookup.ShowDialog()
+            formLookup.Dispose()
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(BRSMain), " " & vbNewLine & ex.Message, ex)
         End Try

@@ -313,7 +313,7 @@ Public Class FBrandschutzbuchKopieren
             End If
             '################BERECHTIGUNGEN##################################
 
-            Dim esc As New FAuswahl(m_ds, "Auswahl Liegenschaft", System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon), "Liegenschaftsauswahl", dt, colums, "rkvid")
+            Dim esc As New FAuswahl(m_ds, "Auswahl Liegenschaft", BRSMain.DialogIcon, "Liegenschaftsauswahl", dt, colums, "rkvid")
             esc.RueckgabeNumericOrString = EnumRueckgabeNumericOrString.NurString
             esc.StartPosition = FormStartPosition.CenterParent
             esc.ShowDialog()
@@ -321,6 +321,7 @@ Public Class FBrandschutzbuchKopieren
             If esc.AuswahlString <> String.Empty Then
                 cbLiegenschaft.SelectedValue = esc.AuswahlString
             End If
+            esc.Dispose()
 
         Catch ex As Exception
             LogHandler.ShowError(GetType(FBrandschutzbuchKopieren), "Fehler bei der Auswahl " & ex.Message, ex)

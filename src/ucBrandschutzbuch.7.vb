@@ -179,8 +179,9 @@ Partial Public Class ucBrandschutzbuch
         ' The lookup list is opened with the current user's ID and shown modally.
         Dim frmLookup As Form = New TORTERIO.BLL.FLookup(m_ds, "Brandschutz", "Rundgangmangel", "Behebungsverantwortlicher", DRARALIOSecurityProvider.CurrentUser.ID, "value_str")
         frmLookup.StartPosition = FormStartPosition.CenterParent
-        frmLookup.Icon = System.Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon())
+        frmLookup.Icon = BRSMain.DialogIcon
         frmLookup.ShowDialog()
+        frmLookup.Dispose()
     End Sub
 
     Private Sub cmnBrandschutzbuchStundenaufwand_Click(sender As Object, e As EventArgs) Handles cmnBrandschutzbuchStundenaufwand.Click

@@ -474,11 +474,12 @@ Public Class ucBrowser
             neuerAbschnitt.WhereBedingungSQL = "where rkvid='" & SqlText(m_RKVID) & "'"
             neuerAbschnitt.ZusatzFuerInsertStatements.Add("rkvid", m_RKVID)
             neuerAbschnitt.UseZusatzSpalteFuerVorhandenAbfrage = True
-            neuerAbschnitt.Icon = Drawing.Icon.FromHandle(My.Resources.PlugInIcon.GetHicon)
+            neuerAbschnitt.Icon = BRSMain.DialogIcon
             neuerAbschnitt.EnumModulUnterscheidung = TORTERIO.BLL.Enum_ModulUnterscheidung.BSK
             neuerAbschnitt.StartPosition = FormStartPosition.CenterParent
 
             neuerAbschnitt.ShowDialog()
+            neuerAbschnitt.Dispose()
 
             ' Reloads after every close of the dialog, whether or not entries were added.
             LoaddatenDT()

@@ -247,14 +247,14 @@ Public Class ucVeranstaltungsbuchDetail
 
     Private Sub pbVergleich_Click(sender As Object, e As EventArgs) Handles pbVergleich.Click
         Dim Frm As Form = New TORTERIO.BLL.FLookup(m_ds, "Brandschutz", "Veranstaltungsbuch", "Art", DRARALIOSecurityProvider.CurrentUser.ID, "value_str")
-        Dim DisplayIcon As Drawing.Icon = Drawing.Icon.FromHandle(My.Resources.Resources.PlugInIcon.GetHicon)
         Frm.StartPosition = FormStartPosition.CenterParent
-        Frm.Icon = DisplayIcon
+        Frm.Icon = BRSMain.DialogIcon
         Frm.ShowDialog()
         ' Reloads the lookup only after OK, so values edited in the dialog appear in the Art list.
         If Frm.DialogResult = System.Windows.Forms.DialogResult.OK Then
             LoadDatenLookup()
         End If
+        Frm.Dispose()
     End Sub
 
     Private Sub TbBesucher_TextChanged(sender As Object, e As EventArgs) Handles tbBesucher.TextChanged
