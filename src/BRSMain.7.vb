@@ -87,10 +87,9 @@ Partial Public Class BRSMain
                     For Each col As DataColumn In m_dt.Columns
                         If col.ColumnName <> "AutoId" Then
                             If col.DataType.FullName = GetType(String).FullName Then
-                                ' String columns get a LIKE with * wildcards on both sides. Single
-                                ' quotes are doubled so that a quote in the search text does not
-                                ' end the literal.
-                                strFilter += col.ColumnName & " Like '" & "*" & Filter.Replace("'", "''") & "*" & "' OR "
+                                ' String columns get a LIKE with * wildcards on both sides. Quotes,
+                                ' brackets and wildcards in the search text are escaped.
+                                strFilter += col.ColumnName & " Like '" & "*" & BrsAuswahl.EscapeLikeValue(Filter) & "*" & "' OR "
                             ElseIf col.DataType.FullName = GetType(DateTime).FullName Then
 
                             ElseIf IsNumeric(Filter) = True Then

@@ -307,7 +307,7 @@ Public Class BrsAuswahl
         End Try
     End Sub
 
-    Private Shared Function EscapeLikeValue(ByVal value As String) As String
+    Friend Shared Function EscapeLikeValue(ByVal value As String) As String
         Dim sb As New System.Text.StringBuilder()
         For Each c As Char In value
             Select Case c
