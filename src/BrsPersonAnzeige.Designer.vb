@@ -106,6 +106,7 @@ Partial Class BrsPersonAnzeige
         Me.dgBrandSchulung.AllowUserToDeleteRows = False
         Me.dgBrandSchulung.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgBrandSchulung.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgBrandSchulung.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -118,6 +119,7 @@ Partial Class BrsPersonAnzeige
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgBrandSchulung.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgBrandSchulung.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgBrandSchulung.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colAktuellSetzen, Me.colID, Me.colObjTyp, Me.colSchulungsname, Me.colSchulungsDT, Me.colDelete, Me.colFill})
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgBrandSchulung, 3)
@@ -128,6 +130,7 @@ Partial Class BrsPersonAnzeige
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgBrandSchulung.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgBrandSchulung.EnableHeadersVisualStyles = False
         Me.hlp.SetHelpKeyword(Me.dgBrandSchulung, "ms-its:hilfesystem.chm::/Brandschutzmanagement.chm::/Brandschutz.htm#BrandSchulung" & _
         "")

@@ -114,6 +114,7 @@ Partial Class FEigenkontrolledef
     Me.dgEigenkontrolle.AllowUserToAddRows = False
     Me.dgEigenkontrolle.AllowUserToDeleteRows = False
     DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+    Me.dgEigenkontrolle.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
     Me.dgEigenkontrolle.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.AllCells
     Me.dgEigenkontrolle.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.AllCells
     Me.dgEigenkontrolle.BackgroundColor = System.Drawing.Color.White
@@ -125,6 +126,7 @@ Partial Class FEigenkontrolledef
     DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
     DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
     DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+    Me.dgEigenkontrolle.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
     Me.dgEigenkontrolle.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
     Me.TableLayoutPanel3.SetColumnSpan(Me.dgEigenkontrolle, 7)
     Me.dgEigenkontrolle.ContextMenuStrip = Me.cmsAuswahl
@@ -135,6 +137,7 @@ Partial Class FEigenkontrolledef
     DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
     DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
     DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+    Me.dgEigenkontrolle.DefaultCellStyle = DataGridViewCellStyle3
     Me.dgEigenkontrolle.Dock = System.Windows.Forms.DockStyle.Fill
     Me.dgEigenkontrolle.EnableHeadersVisualStyles = False
     Me.dgEigenkontrolle.Location = New System.Drawing.Point(0, 95)
@@ -148,6 +151,7 @@ Partial Class FEigenkontrolledef
     DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
     DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
     DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+    Me.dgEigenkontrolle.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
     Me.dgEigenkontrolle.RowHeadersWidth = 25
     Me.dgEigenkontrolle.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
     Me.dgEigenkontrolle.ShowEditingIcon = False

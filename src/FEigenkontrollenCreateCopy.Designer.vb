@@ -115,6 +115,7 @@ Partial Class FEigenkontrollenCreateCopy
         Me.dgZuweisung.AllowUserToAddRows = False
         Me.dgZuweisung.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgZuweisung.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgZuweisung.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -128,6 +129,7 @@ Partial Class FEigenkontrollenCreateCopy
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgZuweisung.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgZuweisung.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -136,6 +138,7 @@ Partial Class FEigenkontrollenCreateCopy
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgZuweisung.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgZuweisung.EnableHeadersVisualStyles = False
         Me.dgZuweisung.Location = New System.Drawing.Point(8, 90)
         Me.dgZuweisung.MultiSelect = False
@@ -147,6 +150,7 @@ Partial Class FEigenkontrollenCreateCopy
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgZuweisung.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgZuweisung.RowHeadersWidth = 25
         Me.dgZuweisung.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgZuweisung.ShowEditingIcon = False

@@ -46,6 +46,7 @@ Partial Class FFehlendeObjIDsAnlegen
         Me.dgFehlende.AllowUserToAddRows = False
         Me.dgFehlende.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgFehlende.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgFehlende.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -58,6 +59,7 @@ Partial Class FFehlendeObjIDsAnlegen
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgFehlende.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgFehlende.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgFehlende.ContextMenuStrip = Me.cmsMenu
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -67,6 +69,7 @@ Partial Class FFehlendeObjIDsAnlegen
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgFehlende.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgFehlende.EnableHeadersVisualStyles = False
         Me.dgFehlende.Location = New System.Drawing.Point(8, 8)
         Me.dgFehlende.Margin = New System.Windows.Forms.Padding(0)
@@ -79,6 +82,7 @@ Partial Class FFehlendeObjIDsAnlegen
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgFehlende.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgFehlende.RowHeadersWidth = 25
         Me.dgFehlende.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgFehlende.ShowEditingIcon = False

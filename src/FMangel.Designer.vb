@@ -148,6 +148,7 @@ Partial Class FMangel
         Me.dgMangel.AllowUserToAddRows = False
         Me.dgMangel.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgMangel.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgMangel.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.AllCells
         Me.dgMangel.BackgroundColor = System.Drawing.Color.White
         Me.dgMangel.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -158,6 +159,7 @@ Partial Class FMangel
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgMangel.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgMangel.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel1.SetColumnSpan(Me.dgMangel, 3)
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -167,6 +169,7 @@ Partial Class FMangel
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgMangel.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgMangel.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgMangel.EnableHeadersVisualStyles = False
         Me.dgMangel.Location = New System.Drawing.Point(0, 80)

@@ -147,6 +147,7 @@ Partial Class FNormEdit
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgNorm.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle1
         Me.dgNorm.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Window
@@ -155,6 +156,7 @@ Partial Class FNormEdit
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgNorm.DefaultCellStyle = DataGridViewCellStyle2
         Me.dgNorm.EnableHeadersVisualStyles = False
         Me.dgNorm.Location = New System.Drawing.Point(12, 46)
         Me.dgNorm.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -167,6 +169,7 @@ Partial Class FNormEdit
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgNorm.RowHeadersDefaultCellStyle = DataGridViewCellStyle3
         Me.dgNorm.RowHeadersWidth = 25
         Me.dgNorm.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgNorm.ShowEditingIcon = False

@@ -170,6 +170,7 @@ Partial Class FOgrpEdit
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgObergruppen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle1
         Me.dgObergruppen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle2.BackColor = System.Drawing.SystemColors.Window
@@ -178,6 +179,7 @@ Partial Class FOgrpEdit
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgObergruppen.DefaultCellStyle = DataGridViewCellStyle2
         Me.dgObergruppen.EnableHeadersVisualStyles = False
         Me.dgObergruppen.Location = New System.Drawing.Point(4, 62)
         Me.dgObergruppen.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -190,6 +192,7 @@ Partial Class FOgrpEdit
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgObergruppen.RowHeadersDefaultCellStyle = DataGridViewCellStyle3
         Me.dgObergruppen.RowHeadersWidth = 25
         Me.dgObergruppen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgObergruppen.ShowEditingIcon = False

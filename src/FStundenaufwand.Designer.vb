@@ -116,6 +116,7 @@ Partial Class FStundenaufwand
         'dgStundenaufwand
         '
         DataGridViewCellStyle4.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgStundenaufwand.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle4
         Me.dgStundenaufwand.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
@@ -127,6 +128,7 @@ Partial Class FStundenaufwand
         DataGridViewCellStyle5.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle5.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle5.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStundenaufwand.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle5
         Me.dgStundenaufwand.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle6.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle6.BackColor = System.Drawing.SystemColors.Window
@@ -135,6 +137,7 @@ Partial Class FStundenaufwand
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgStundenaufwand.DefaultCellStyle = DataGridViewCellStyle6
         Me.dgStundenaufwand.Location = New System.Drawing.Point(15, 48)
         Me.dgStundenaufwand.Name = "dgStundenaufwand"
         Me.dgStundenaufwand.Size = New System.Drawing.Size(589, 191)

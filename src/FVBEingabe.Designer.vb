@@ -206,6 +206,7 @@ Partial Class FVBEingabe
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgPersonen.RowHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.dgPersonen.RowHeadersWidth = 25
         Me.dgPersonen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgPersonen.ShowEditingIcon = False

@@ -65,6 +65,7 @@ Partial Class FVorgesetzter
         Me.dgStammdaten.AllowUserToAddRows = False
         Me.dgStammdaten.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgStammdaten.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgStammdaten.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -77,6 +78,7 @@ Partial Class FVorgesetzter
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStammdaten.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgStammdaten.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Window
@@ -85,6 +87,7 @@ Partial Class FVorgesetzter
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgStammdaten.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgStammdaten.EnableHeadersVisualStyles = False
         Me.dgStammdaten.Location = New System.Drawing.Point(5, 67)
         Me.dgStammdaten.Margin = New System.Windows.Forms.Padding(0)
@@ -97,6 +100,7 @@ Partial Class FVorgesetzter
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStammdaten.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgStammdaten.RowHeadersWidth = 25
         Me.dgStammdaten.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgStammdaten.ShowEditingIcon = False

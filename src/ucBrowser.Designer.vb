@@ -163,6 +163,7 @@ Partial Class ucBrowser
         Me.dgAbschnitte.AllowUserToDeleteRows = False
         Me.dgAbschnitte.AllowUserToResizeRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgAbschnitte.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgAbschnitte.BackgroundColor = System.Drawing.Color.White
         Me.dgAbschnitte.BorderStyle = System.Windows.Forms.BorderStyle.None
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -172,6 +173,7 @@ Partial Class ucBrowser
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgAbschnitte.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgAbschnitte.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.TableLayoutPanel2.SetColumnSpan(Me.dgAbschnitte, 2)
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -181,6 +183,7 @@ Partial Class ucBrowser
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgAbschnitte.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgAbschnitte.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgAbschnitte.EnableHeadersVisualStyles = False
         Me.dgAbschnitte.Location = New System.Drawing.Point(0, 245)
@@ -194,6 +197,7 @@ Partial Class ucBrowser
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgAbschnitte.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgAbschnitte.RowHeadersWidth = 25
         Me.dgAbschnitte.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgAbschnitte.ShowEditingIcon = False

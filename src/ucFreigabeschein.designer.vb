@@ -924,6 +924,7 @@ Partial Class ucFreigabeschein
         Me.dgMassnahmen.AllowUserToAddRows = False
         Me.dgMassnahmen.AllowUserToDeleteRows = False
         DataGridViewCellStyle1.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgMassnahmen.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle1
         Me.dgMassnahmen.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dgMassnahmen.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(250, Byte), Integer), CType(CType(195, Byte), Integer), CType(CType(157, Byte), Integer))
         Me.dgMassnahmen.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -934,6 +935,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgMassnahmen.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle2
         Me.dgMassnahmen.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgMassnahmen.ContextMenuStrip = Me.cmsMassnahmen
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -943,6 +945,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgMassnahmen.DefaultCellStyle = DataGridViewCellStyle3
         Me.dgMassnahmen.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgMassnahmen.EnableHeadersVisualStyles = False
         Me.dgMassnahmen.Location = New System.Drawing.Point(0, 0)
@@ -956,6 +959,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle4.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle4.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgMassnahmen.RowHeadersDefaultCellStyle = DataGridViewCellStyle4
         Me.dgMassnahmen.RowHeadersWidth = 25
         Me.dgMassnahmen.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgMassnahmen.ShowEditingIcon = False
@@ -1489,6 +1493,7 @@ Partial Class ucFreigabeschein
         Me.dgMeldergruppe.AllowUserToAddRows = False
         Me.dgMeldergruppe.AllowUserToDeleteRows = False
         DataGridViewCellStyle5.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgMeldergruppe.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle5
         Me.dgMeldergruppe.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dgMeldergruppe.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(216, Byte), Integer), CType(CType(232, Byte), Integer), CType(CType(197, Byte), Integer))
         Me.dgMeldergruppe.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -1499,6 +1504,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle6.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle6.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle6.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgMeldergruppe.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle6
         Me.dgMeldergruppe.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.tlpFreigabeGiltBis.SetColumnSpan(Me.dgMeldergruppe, 4)
         Me.dgMeldergruppe.ContextMenuStrip = Me.cmsMelder
@@ -1509,6 +1515,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle7.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle7.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle7.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgMeldergruppe.DefaultCellStyle = DataGridViewCellStyle7
         Me.dgMeldergruppe.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgMeldergruppe.EnableHeadersVisualStyles = False
         Me.dgMeldergruppe.Location = New System.Drawing.Point(233, 27)
@@ -1522,6 +1529,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle8.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle8.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle8.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgMeldergruppe.RowHeadersDefaultCellStyle = DataGridViewCellStyle8
         Me.dgMeldergruppe.RowHeadersWidth = 25
         Me.dgMeldergruppe.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgMeldergruppe.ShowEditingIcon = False
@@ -1913,6 +1921,7 @@ Partial Class ucFreigabeschein
         Me.dgNachkontrolle.AllowUserToAddRows = False
         Me.dgNachkontrolle.AllowUserToDeleteRows = False
         DataGridViewCellStyle9.BackColor = System.Drawing.Color.Cornsilk
+        Me.dgNachkontrolle.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle9
         Me.dgNachkontrolle.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dgNachkontrolle.BackgroundColor = System.Drawing.Color.FromArgb(CType(CType(240, Byte), Integer), CType(CType(216, Byte), Integer), CType(CType(234, Byte), Integer))
         Me.dgNachkontrolle.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -1923,6 +1932,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle10.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle10.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle10.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgNachkontrolle.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle10
         Me.dgNachkontrolle.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.tlpNachkontrolle.SetColumnSpan(Me.dgNachkontrolle, 3)
         Me.dgNachkontrolle.ContextMenuStrip = Me.cmsNachkontrolle
@@ -1933,6 +1943,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle11.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle11.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle11.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgNachkontrolle.DefaultCellStyle = DataGridViewCellStyle11
         Me.dgNachkontrolle.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgNachkontrolle.EnableHeadersVisualStyles = False
         Me.dgNachkontrolle.Location = New System.Drawing.Point(0, 50)
@@ -1946,6 +1957,7 @@ Partial Class ucFreigabeschein
         DataGridViewCellStyle12.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle12.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle12.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgNachkontrolle.RowHeadersDefaultCellStyle = DataGridViewCellStyle12
         Me.dgNachkontrolle.RowHeadersWidth = 25
         Me.dgNachkontrolle.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dgNachkontrolle.ShowEditingIcon = False

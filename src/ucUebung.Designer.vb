@@ -406,6 +406,7 @@ Partial Class ucUebung
         'dguebung
         '
         DataGridViewCellStyle24.BackColor = System.Drawing.Color.Cornsilk
+        Me.dguebung.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle24
         Me.dguebung.AutoSizeRowsMode = System.Windows.Forms.DataGridViewAutoSizeRowsMode.DisplayedCells
         Me.dguebung.BackgroundColor = System.Drawing.Color.White
         Me.dguebung.BorderStyle = System.Windows.Forms.BorderStyle.None
@@ -416,6 +417,7 @@ Partial Class ucUebung
         DataGridViewCellStyle25.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle25.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle25.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dguebung.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle25
         Me.dguebung.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         DataGridViewCellStyle26.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle26.BackColor = System.Drawing.SystemColors.Window
@@ -424,6 +426,7 @@ Partial Class ucUebung
         DataGridViewCellStyle26.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle26.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle26.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dguebung.DefaultCellStyle = DataGridViewCellStyle26
         Me.dguebung.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dguebung.EnableHeadersVisualStyles = False
         Me.dguebung.Location = New System.Drawing.Point(0, 0)
@@ -437,6 +440,7 @@ Partial Class ucUebung
         DataGridViewCellStyle27.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle27.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle27.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dguebung.RowHeadersDefaultCellStyle = DataGridViewCellStyle27
         Me.dguebung.RowHeadersWidth = 25
         Me.dguebung.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.CellSelect
         Me.dguebung.ShowEditingIcon = False
