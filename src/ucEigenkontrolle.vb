@@ -715,9 +715,9 @@ Public Class ucEigenkontrolle
                             Exit Sub
                         End If
 
-                        ' The grid row index is used directly as an index into m_dt.Rows, so this
-                        ' assumes grid rows are in table order.
-                        Dim dr As DataRow = m_dt.Rows(e.RowIndex)
+                        ' The table row is taken from the bound item of the grid row, so sorting or
+                        ' filtering the grid does not matter.
+                        Dim dr As DataRow = DirectCast(dgEigenkontrolleEingabe.Rows(e.RowIndex).DataBoundItem, DataRowView).Row
                         If colName = "colJan" Then
                             dgvCellKlickMonate(dr, "colJan", "01", "Jänner", "BerJan")
                         ElseIf colName = "colFeb" Then
