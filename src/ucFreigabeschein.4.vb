@@ -339,7 +339,7 @@ Partial Public Class ucFreigabeschein
                 'Existiert Ausgewaehltes Element, wenn ja : tun nichts!
                 Dim isAdd As Boolean = False
                 For Each row In dgMassnahmen.Rows
-                    If cmsMassnahmenComboBox.SelectedItem IsNot Nothing AndAlso row.Cells(0).Value.ToString().Contains(cmsMassnahmenComboBox.SelectedItem("DISPLAY_NAME")) Then
+                    If cmsMassnahmenComboBox.SelectedItem IsNot Nothing AndAlso row.Cells(0).Value.ToString() = cmsMassnahmenComboBox.SelectedItem("DISPLAY_NAME").ToString() Then
                         isAdd = True
                     End If
                 Next
