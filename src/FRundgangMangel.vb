@@ -452,7 +452,7 @@ Public Class FRundgangMangel
                 ElseIf Me.dgMangel.Columns(e.ColumnIndex).Name = "colDelES2" Then
                     If MsgBox("Wollen Sie ES2 wirklich zurücksetzen?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                         Dim dv As DataRowView = row.DataBoundItem
-                        dv("ES2") = False
+                        dv("ES2") = DBNull.Value
                         dgMangel.Refresh()
                         Dim sqlstr As String = "update T_Brandschutzbuch_RundgangMangel set es2 = NULL where autoid = " & CInt(dv("autoid"))
                         m_ds.ExcecuteNonQuery(sqlstr)
