@@ -859,7 +859,6 @@ Public Class ucEigenkontrolle
 
     Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdSave.Click
         Call Speichern()
-        cmdSave.Enabled = False
     End Sub
 
     Private Sub Speichern()
