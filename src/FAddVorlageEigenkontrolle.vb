@@ -77,12 +77,12 @@ Public Class FAddVorlageEigenkontrolle
     End Sub
 
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
-        ' cmdSave.Enabled serves as the unsaved-changes flag. Every branch closes the form; a
-        ' failed Speichern is logged rather than thrown, so the form closes anyway.
+        ' cmdSave.Enabled serves as the unsaved-changes flag. After a failed Speichern the form
+        ' stays open.
         If cmdSave.Enabled Then
             If MsgBox("Änderungen wurden noch nicht gespeichert." & vbNewLine & "Wollen Sie die Daten vorher speichern?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 Speichern()
-                Me.Close()
+                If Not cmdSave.Enabled Then Me.Close()
             Else
                 Me.Close()
             End If

@@ -129,11 +129,11 @@ Public Class FEigenkontrolleVorlagenZuw
 
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         If cmdSave.Enabled = True Then
-            ' Speichern asks its own confirmation and catches its own errors, so the form closes
-            ' whatever happens there.
+            ' Speichern asks its own confirmation and catches its own errors; the form stays open
+            ' while the changes remain unsaved.
             If MsgBox("Daten wurden noch nicht gespeichert." & vbNewLine & "Wollen Sie die Daten zuerst speichern?", vbYesNo + vbQuestion) = vbYes Then
                 Speichern()
-                Me.Close()
+                If Not cmdSave.Enabled Then Me.Close()
             Else
                 Me.Close()
             End If

@@ -390,10 +390,11 @@ Public Class FEigenkontrolledef
 
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         ' If the user answers No, the changes are dropped. Clearing cmdSave.Enabled stops
-        ' FormClosing from blocking the close.
+        ' FormClosing from blocking the close. After a failed save the form stays open.
         If cmdSave.Enabled Then
             If MsgBox("Daten wurden noch nicht gespeichert" & vbNewLine & "Wollen Sie vor dem Schließen speichern? ", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 Call Speichern()
+                If cmdSave.Enabled Then Exit Sub
             End If
         End If
         Me.cmdSave.Enabled = False

@@ -174,10 +174,11 @@ Public Class FMangel
     End Sub
 
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
-        ' Speichern catches its own errors, so the form closes even if saving failed.
+        ' Speichern catches its own errors; after a failed save the form stays open.
         If cmdSave.Enabled Then
             If MsgBox("Daten wurden noch nicht gespeichert." & vbNewLine & "Wollen Sie die Daten vor dem Schließen speichern?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                 Speichern()
+                If cmdSave.Enabled Then Exit Sub
             End If
 
         End If
