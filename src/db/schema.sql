@@ -24,8 +24,8 @@
 create extension if not exists citext;
 
 -- Fire-safety entry per property/object (objekt_id '000' = whole property). Bits are written as 'True'/'False'
--- literals (ucEdit.4.xaml.vb:37-76, DBLayer.5.vb:438); counts and costs are held as text. wirtschaftskoerper,
--- strasse and objekttyp are overwritten on the loaded row in ucEdit.2.xaml.vb:100-102, so they must exist here.
+-- literals (ucEdit.Save.xaml.vb:37-76, Dblayer.RoundsAndTemplate.vb:438); counts and costs are held as text. wirtschaftskoerper,
+-- strasse and objekttyp are overwritten on the loaded row in ucEdit.Load.xaml.vb:100-102, so they must exist here.
 create table t_brandschutz (
     auto_id                          serial primary key,
     liegid                           citext,

@@ -30,7 +30,7 @@ Namespace TORTERIO.BLL
                                " order by liegid, objid", ds.GetNewParameter("@alle", If(onlyActive, 0, 1)))
         End Function
 
-        ''' <summary>A property is in use while aufgelassendatum is empty or 0 (as BRSMain.7.vb reads it).</summary>
+        ''' <summary>A property is in use while aufgelassendatum is empty or 0 (as BRSMain.ListAndReportWindows.vb reads it).</summary>
         Private Const ActiveFilter As String = "(@alle = 1 or l.aufgelassendatum is null or l.aufgelassendatum = 0)"
 
         ''' <summary>The fire-safety officers and their deputies named in T_OBJEKT (pnr, ident), each once.</summary>

@@ -14,7 +14,7 @@ Namespace TORTERIO.BLL
     Public Class FMTerminLayer
         ''' <summary>
         ''' Deletes the dates of a key and aborts their processes. kategorie may be a LIKE pattern ("Eigenkontrolle%").
-        ''' The 3-argument form (BRSMain.3.vb, an entry deleted) passes the id the dates belong to in place of the
+        ''' The 3-argument form (BRSMain.Panels.vb, an entry deleted) passes the id the dates belong to in place of the
         ''' category: all dates of that id in the area go.
         ''' </summary>
         Public Shared Sub DeleteDateValues(ds As TORTERIODataSource, bereich As String, kategorie As Object, Optional zuid As Object = Nothing, Optional zuidText As Object = Nothing)
@@ -113,7 +113,7 @@ Namespace TORTERIO.BLL
             Return If(value.HasValue, CObj(value.Value), DBNull.Value)
         End Function
 
-        ''' <summary>An interval or unit id as a number; "", "Null" (ucEdit.3.xaml.vb) or nothing is stored as NULL.</summary>
+        ''' <summary>An interval or unit id as a number; "", "Null" (ucEdit.Dates.xaml.vb) or nothing is stored as NULL.</summary>
         Private Shared Function NumberOrNull(value As Object) As Object
             If value Is Nothing OrElse value Is DBNull.Value OrElse Not IsNumeric(value) Then Return DBNull.Value
             Return CInt(value)
@@ -125,7 +125,7 @@ End Namespace
 Namespace TORTERIO.BLL.PM.Parameters
 
     ''' <summary>One date of the host's date store (T_FM_TERMINE) and of its processes; dates as 14-digit text. As process parameters
-    ''' its xml has the element names BRSMain.4.vb reads (/Termin/ZUIDText, /Termin/ZuID, /Termin/SubBereich, …).</summary>
+    ''' its xml has the element names BRSMain.AdminMenu.vb reads (/Termin/ZUIDText, /Termin/ZuID, /Termin/SubBereich, …).</summary>
     Public Class Termin
         Public Sub New()
         End Sub

@@ -12,7 +12,7 @@ Namespace TORTERIO.PM.Runtime.ClientInterface
         Friend Const StatusOpen As Integer = 10
         ''' <summary>statusnum of a process that ended with its work done (a closed work order).</summary>
         Friend Const StatusDone As Integer = 200
-        ''' <summary>statusnum of an aborted process (BRSMain.4.vb reads StatusNum = 300).</summary>
+        ''' <summary>statusnum of an aborted process (BRSMain.AdminMenu.vb reads StatusNum = 300).</summary>
         Friend Const StatusAborted As Integer = 300
 
         ''' <summary>Starts a process of the key with the parameters (Termin, BrandschutzbuchQuartal) as xml; returns its id.</summary>

@@ -20,9 +20,9 @@ create schema if not exists sys;
 
 -- 'a' + 'b'; NULL + 'x' is NULL as in SQL Server (CONCAT_NULL_YIELDS_NULL). citext operands resolve here
 -- through citext's implicit cast to text. The result is citext, so a concatenation compares
--- case-insensitively like the columns (doc.rkv_id = T_BRANDSCHUTZ.LIEGID + '-' + ..., BRSMain.7.vb:306;
--- RKV_ID like '%' + @rkvid + '%', DBLayer.5.vb:367).
--- Caller: DBLayer.5.vb:351  wirtschaftskoerper + ' (' + liegid + ')'
+-- case-insensitively like the columns (doc.rkv_id = T_BRANDSCHUTZ.LIEGID + '-' + ..., BRSMain.ListAndReportWindows.vb:306;
+-- RKV_ID like '%' + @rkvid + '%', Dblayer.RoundsAndTemplate.vb:367).
+-- Caller: Dblayer.RoundsAndTemplate.vb:351  wirtschaftskoerper + ' (' + liegid + ')'
 create function tsql_concat(text, text) returns citext
     language sql immutable parallel safe
     as $$ select ($1 || $2)::citext $$;
@@ -39,27 +39,27 @@ create function getdate() returns timestamp
     as $$ select statement_timestamp()::timestamp $$;
 
 -- isnull(a, b) = coalesce(a, b), on any two compatible types.
--- Caller: BRSMain.4.vb:124  isnull(obj.BEZ,'Alle Objekte der Liegenschaft')
+-- Caller: BRSMain.AdminMenu.vb:124  isnull(obj.BEZ,'Alle Objekte der Liegenschaft')
 create function isnull(anycompatible, anycompatible) returns anycompatible
     language sql immutable parallel safe
     as $$ select coalesce($1, $2) $$;
 
 -- isnull(bit column, 0|1): boolean and integer have no common type, so this overload turns the integer
 -- into a boolean (0 = false).
--- Caller: Dblayer.3.vb:96  isnull(IsMangel,0) <> 0
+-- Caller: Dblayer.SelfInspections.vb:96  isnull(IsMangel,0) <> 0
 create function isnull(boolean, integer) returns boolean
     language sql immutable parallel safe
     as $$ select coalesce($1, $2 <> 0) $$;
 
 -- len(x): number of characters without trailing blanks, of text, citext, literals and untyped parameters.
--- Callers: BRSMain.4.vb:175  len(zuidtext) > 0 ; FDatenHistorie.vb:164  len(eigendatum.monat)
+-- Callers: BRSMain.AdminMenu.vb:175  len(zuidtext) > 0 ; FDatenHistorie.vb:164  len(eigendatum.monat)
 create function len(text) returns integer
     language sql immutable parallel safe
     as $$ select length(rtrim($1)) $$;
 
 -- charindex(find, search, start): 1-based position of find in search from start (start < 1 counts as 1),
 -- 0 when absent; case-insensitive like the SQL Server default collation.
--- Caller: Dblayer.8.vb:123  substring(username,charindex('@', username, 0) + 1,len(username))
+-- Caller: Dblayer.EventLogPersonsAndHours.vb:123  substring(username,charindex('@', username, 0) + 1,len(username))
 create function charindex(text, text, integer) returns integer
     language sql immutable parallel safe
     as $$
@@ -71,30 +71,30 @@ create function charindex(text, text, integer) returns integer
     $$;
 
 -- replicate(s, n) = s repeated n times.
--- Caller: Dblayer.8.vb:222  RIGHT(REPLICATE('0',7) + Beauftragter,7)
+-- Caller: Dblayer.EventLogPersonsAndHours.vb:222  RIGHT(REPLICATE('0',7) + Beauftragter,7)
 create function replicate(text, integer) returns text
     language sql immutable parallel safe
     as $$ select repeat($1, $2) $$;
 
 -- iif(condition, then, else); a NULL condition gives the else value as in SQL Server.
--- Caller: DBLayer.5.vb:110  iif(zuw.AuftragID is null, 'Auftrag anlegen', '') createAuftrag
+-- Caller: Dblayer.RoundsAndTemplate.vb:110  iif(zuw.AuftragID is null, 'Auftrag anlegen', '') createAuftrag
 create function iif(boolean, anycompatible, anycompatible) returns anycompatible
     language sql immutable parallel safe
     as $$ select case when $1 then $2 else $3 end $$;
 
 -- year(d) / month(d) for timestamp (datetime columns and getdate(); a date casts to it).
--- Callers: Dblayer.3.vb:188  Jahr < year(GETDATE()) ; Dblayer.vb:165  year(LaufzeitVon)
+-- Callers: Dblayer.SelfInspections.vb:188  Jahr < year(GETDATE()) ; Dblayer.vb:165  year(LaufzeitVon)
 create function year(timestamp) returns integer
     language sql immutable parallel safe
     as $$ select extract(year from $1)::integer $$;
 
--- Callers: BRSMain.6.vb:411  Month(rund.RundgangWann) ; Brandschutz.vb:174  MONTH(GETDATE()) > 1
+-- Callers: BRSMain.ReportData.vb:411  Month(rund.RundgangWann) ; Brandschutz.vb:174  MONTH(GETDATE()) > 1
 create function month(timestamp) returns integer
     language sql immutable parallel safe
     as $$ select extract(month from $1)::integer $$;
 
 -- left(date, n): SQL Server converts a date to text as 'yyyy-mm-dd' first.
--- Caller: DBLayer.5.vb:43  left(cast(RundgangWann As Date),7) = '2024-03'
+-- Caller: Dblayer.RoundsAndTemplate.vb:43  left(cast(RundgangWann As Date),7) = '2024-03'
 create function left(date, integer) returns text
     language sql immutable parallel safe
     as $$ select left(to_char($1, 'YYYY-MM-DD'), $2) $$;
@@ -115,7 +115,7 @@ create function tsql_split(list text, separator text) returns table (n bigint, e
 
 -- dbo.spSplitString(list, separator): one row per entry of a separated list, column PNR, in list order;
 -- entries are trimmed and empty entries are left out ("12;;7;" gives 12 and 7). A NULL list gives no rows.
--- Callers: Dblayer.3.vb:76  cross apply dbo.spSplitString(pnrs,';') as split ; Dblayer.2.vb:204 (GetMelder)
+-- Callers: Dblayer.SelfInspections.vb:76  cross apply dbo.spSplitString(pnrs,';') as split ; Dblayer.Permits.vb:204 (GetMelder)
 create function dbo.spsplitstring(list text, separator text) returns table (pnr citext)
     language sql immutable parallel safe
     as $$ select s.entry from tsql_split(list, separator) s order by s.n $$;
@@ -124,8 +124,8 @@ create function dbo.spsplitstring(list text, separator text) returns table (pnr 
 -- rtrim(fnam) + ' ' + rtrim(vnam) elsewhere in the plug-in) of the persons in a separated PNR list, in list
 -- order, joined by outSeparator (an empty outSeparator joins with ', '). A PNR without a T_FMS_Person row
 -- shows as unknownText, or as the PNR itself when unknownText is empty. NULL list -> NULL, empty list -> ''.
--- Callers: Dblayer.2.vb:135  dbo.PnrsToNames(Auftraggeber,';','','') as AuftraggeberText ;
---          BRSMain.7.vb:322  dbo.PnrsToNames(dbo.ResolvePNRs(BS_BSB_gesondert, ';'), ';', ',','')
+-- Callers: Dblayer.Permits.vb:135  dbo.PnrsToNames(Auftraggeber,';','','') as AuftraggeberText ;
+--          BRSMain.ListAndReportWindows.vb:322  dbo.PnrsToNames(dbo.ResolvePNRs(BS_BSB_gesondert, ';'), ';', ',','')
 create function dbo.pnrstonames(pnrs text, separator text, outseparator text, unknowntext text) returns text
     language sql stable parallel safe
     as $$
@@ -141,7 +141,7 @@ create function dbo.pnrstonames(pnrs text, separator text, outseparator text, un
 
 -- dbo.ResolvePNRs(pnrs, separator): the PNR list made canonical: entries trimmed, empty entries and repeats
 -- dropped (first occurrence kept, case-insensitive); joined by separator. NULL list -> NULL, empty list -> ''.
--- Caller: BRSMain.7.vb:322  dbo.ResolvePNRs(BS_BSB_gesondert, ';')
+-- Caller: BRSMain.ListAndReportWindows.vb:322  dbo.ResolvePNRs(BS_BSB_gesondert, ';')
 create function dbo.resolvepnrs(pnrs text, separator text) returns text
     language sql stable parallel safe
     as $$
@@ -162,8 +162,8 @@ create function dbo.resolvepnrs(pnrs text, separator text) returns text
 --   3. a PNR assigned twice to the same self-inspection keeps only its first row.
 -- Persons are never added here: an empty selection in ucEigenkontrolle deliberately leaves a
 -- self-inspection without persons. Called with CALL (a procedure, so sys.objects lists it as type 'P').
--- Caller: Dblayer.8.vb:241  ds.ExcecuteProcedure("spUpdateBrandschutzEigenkontrollePersonen", FilterLiegID, FilterObjID)
---         (after Dblayer.8.vb:238 found it in sys.objects); reached from Dblayer.vb:93, ucEigenkontrolle.vb:574.
+-- Caller: Dblayer.EventLogPersonsAndHours.vb:241  ds.ExcecuteProcedure("spUpdateBrandschutzEigenkontrollePersonen", FilterLiegID, FilterObjID)
+--         (after Dblayer.EventLogPersonsAndHours.vb:238 found it in sys.objects); reached from Dblayer.vb:93, ucEigenkontrolle.vb:574.
 create procedure spupdatebrandschutzeigenkontrollepersonen(filterliegid text, filterobjid text)
     language plpgsql
     as $$
@@ -203,7 +203,7 @@ $$;
 -- ---------------------------------------------------------------------------------------------------------
 
 -- sys.objects: the routines of schemas public and dbo with SQL Server's type codes ('P' procedure, 'FN' function).
--- Caller: Dblayer.8.vb:238  SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[spUpdate...]') AND type in (N'P', N'PC')
+-- Caller: Dblayer.EventLogPersonsAndHours.vb:238  SELECT * FROM sys.objects WHERE object_id = OBJECT_ID(N'[spUpdate...]') AND type in (N'P', N'PC')
 create view sys.objects as
     select p.oid::integer                                      as object_id,
            p.proname::text                                     as name,
@@ -215,7 +215,7 @@ create view sys.objects as
 -- object_id(name): the object_id of sys.objects for a name written as name, [name], dbo.name or [dbo].[name]
 -- (case-insensitive; the schema part is ignored, T-SQL's dbo covers both public and dbo here); NULL when
 -- there is no such object.
--- Caller: Dblayer.8.vb:238  OBJECT_ID(N'[spUpdateBrandschutzEigenkontrollePersonen]')
+-- Caller: Dblayer.EventLogPersonsAndHours.vb:238  OBJECT_ID(N'[spUpdateBrandschutzEigenkontrollePersonen]')
 create function object_id(text) returns integer
     language sql stable parallel safe
     as $$
@@ -236,17 +236,17 @@ create function tsql_bool_eq_int(boolean, integer) returns boolean
 create function tsql_bool_ne_int(boolean, integer) returns boolean
     language sql immutable parallel safe as $$ select $1::integer <> $2 $$;
 
--- Caller: DBLayer.5.vb:30  T_Brandschutzbuch_Rundgangmangel.behoben=1 ; Dblayer.2.vb:164  InActive = 0
+-- Caller: Dblayer.RoundsAndTemplate.vb:30  T_Brandschutzbuch_Rundgangmangel.behoben=1 ; Dblayer.Permits.vb:164  InActive = 0
 create operator = (leftarg = boolean, rightarg = integer, function = tsql_bool_eq_int,
                    negator = <>, restrict = eqsel, join = eqjoinsel);
--- Caller: Dblayer.3.vb:96  isnull(IsMangel,0) <> 0
+-- Caller: Dblayer.SelfInspections.vb:96  isnull(IsMangel,0) <> 0
 create operator <> (leftarg = boolean, rightarg = integer, function = tsql_bool_ne_int,
                     negator = =, restrict = neqsel, join = neqjoinsel);
 
 -- int -> boolean as an ASSIGNMENT cast (it is explicit-only in PostgreSQL): INSERT/UPDATE may write 0/1
 -- into bit columns, as literals or as integer parameters.
 -- Callers: ucUebung.vb:197  update T_Brandschutzbuch_Uebung set inaktiv = 1 ;
---          Dblayer.2.vb:176  iu.AddDataParameter("InActive", 1)
+--          Dblayer.Permits.vb:176  iu.AddDataParameter("InActive", 1)
 update pg_cast set castcontext = 'a'
  where castsource = 'integer'::regtype and casttarget = 'boolean'::regtype;
 
@@ -257,7 +257,7 @@ update pg_cast set castcontext = 'a'
 create function tsql_ts_eq_int(timestamp, integer) returns boolean
     language sql immutable parallel safe
     as $$ select $1 = timestamp '1900-01-01' + make_interval(days => $2) $$;
--- Caller: BRSMain.7.vb:159  (AufgelassenDatum is null or AufgelassenDatum = 0)
+-- Caller: BRSMain.ListAndReportWindows.vb:159  (AufgelassenDatum is null or AufgelassenDatum = 0)
 create operator = (leftarg = timestamp, rightarg = integer, function = tsql_ts_eq_int,
                    restrict = eqsel, join = eqjoinsel);
 
@@ -277,14 +277,14 @@ create function tsql_text_lt_int(text, integer) returns boolean language sql imm
 create function tsql_text_ge_int(text, integer) returns boolean language sql immutable parallel safe as $$ select tsql_num($1) >= $2 $$;
 create function tsql_int_eq_text(integer, text) returns boolean language sql immutable parallel safe as $$ select $1 =  tsql_num($2) $$;
 
--- text = int. Callers: BRSMain.7.vb:311  bsb.Jahr=year(getdate()) ;
---                     DBLayer.5.vb:25  substring(RKV_ID,12,5) = T_Brandschutzbuch_Rundgang.AutoID
+-- text = int. Callers: BRSMain.ListAndReportWindows.vb:311  bsb.Jahr=year(getdate()) ;
+--                     Dblayer.RoundsAndTemplate.vb:25  substring(RKV_ID,12,5) = T_Brandschutzbuch_Rundgang.AutoID
 create operator = (leftarg = text, rightarg = integer, function = tsql_text_eq_int,
                    commutator = =, restrict = eqsel, join = eqjoinsel);
--- text < int. Caller: Dblayer.3.vb:188  Jahr < year(GETDATE())
+-- text < int. Caller: Dblayer.SelfInspections.vb:188  Jahr < year(GETDATE())
 create operator < (leftarg = text, rightarg = integer, function = tsql_text_lt_int,
                    negator = >=, restrict = scalarltsel, join = scalarltjoinsel);
--- text >= int. Caller: BRSMain.4.vb:179  jahr >=2014
+-- text >= int. Caller: BRSMain.AdminMenu.vb:179  jahr >=2014
 create operator >= (leftarg = text, rightarg = integer, function = tsql_text_ge_int,
                     negator = <, restrict = scalargesel, join = scalargejoinsel);
 -- int = text. Callers: FDatenHistorie.vb:180  eigen.AutoID = track.primarykeyvalue ;

@@ -10,8 +10,8 @@
 -- Column names are chosen so that the plug-in's unqualified column references stay unambiguous in its
 -- joins, e.g. T_DOC_EXT has no "id" (Dblayer.vb:154 "COUNT(id) from ixDoc left join T_DOC_EXT"), no
 -- path/label/ext (ucBrowser.vb:70) and ixDoc has no rkv_id/categoryid/wid/laufzeit* (Dblayer.vb:159,
--- Dblayer.6.vb:354); T_OBJEKT has no objekttyp/aufgelassendatum (BRSMain.7.vb:159); T_FM_TERMINE has no
--- jahr (BRSMain.4.vb:178).
+-- Dblayer.SupervisorsAndTemplates.vb:354); T_OBJEKT has no objekttyp/aufgelassendatum (BRSMain.ListAndReportWindows.vb:159); T_FM_TERMINE has no
+-- jahr (BRSMain.AdminMenu.vb:178).
 
 create extension if not exists citext;
 
@@ -19,8 +19,8 @@ create extension if not exists citext;
 -- Users and sign-in
 -- ---------------------------------------------------------------------------------------------------------
 
--- Host users. Read: ixuser.name joined on cruid/chuid (Dblayer.vb:327, Dblayer.6.vb:33, Dblayer.4.vb:75),
--- convert(nvarchar,ixuser.id) (Dblayer.7.vb:440). The sign-in stand-in reads id, name, pnr.
+-- Host users. Read: ixuser.name joined on cruid/chuid (Dblayer.vb:327, Dblayer.SupervisorsAndTemplates.vb:33, Dblayer.DefectsAndDates.vb:75),
+-- convert(nvarchar,ixuser.id) (Dblayer.ReportsAndEventLog.vb:440). The sign-in stand-in reads id, name, pnr.
 create table ixuser (
     id    serial primary key,
     name  citext,
@@ -44,11 +44,11 @@ create table t_security_policy (
 -- ---------------------------------------------------------------------------------------------------------
 
 -- Employees. PNR is the person number ('0012345'); the plug-in stores ';'-separated PNR lists elsewhere.
--- Read: pnr, ident, fnam (family name), vnam (first name) (BrsPersonAnzeige.vb:171, Dblayer.2.vb:161,
--- Dblayer.3.vb:112, Dblayer.7.vb:518, BRSMain.6.vb:269). email/hauptnrbez/klappe feed the telephone-directory
--- view below (FMCommon.GetMitarbeiterDaten, Dblayer.7.vb:25-38); virtuell marks placeholder persons
+-- Read: pnr, ident, fnam (family name), vnam (first name) (BrsPersonAnzeige.vb:171, Dblayer.Permits.vb:161,
+-- Dblayer.SelfInspections.vb:112, Dblayer.ReportsAndEventLog.vb:518, BRSMain.ReportData.vb:269). email/hauptnrbez/klappe feed the telephone-directory
+-- view below (FMCommon.GetMitarbeiterDaten, Dblayer.ReportsAndEventLog.vb:25-38); virtuell marks placeholder persons
 -- (PersonSelector.ShowVirtuellePersonen, ucBrowser.vb:504); handy is the mobile number
--- (FMPerson.GetPersonErweitertByPNR, ucBrandschutzbuch.6.vb:176).
+-- (FMPerson.GetPersonErweitertByPNR, ucBrandschutzbuch.Printing.vb:176).
 create table t_fms_person (
     pnr         citext primary key,
     ident       citext,
@@ -61,8 +61,8 @@ create table t_fms_person (
     virtuell    boolean default false
 );
 
--- Telephone directory view of the employees. Read: HauptNrBez by Id = PNR (Dblayer.2.vb:218);
--- hauptnrbez, klappe, email (Dblayer.7.vb:25-38 via FMCommon.GetMitarbeiterDaten).
+-- Telephone directory view of the employees. Read: HauptNrBez by Id = PNR (Dblayer.Permits.vb:218);
+-- hauptnrbez, klappe, email (Dblayer.ReportsAndEventLog.vb:25-38 via FMCommon.GetMitarbeiterDaten).
 create view t_telvz_vwmitarbeitererw as
     select p.pnr as id,
            p.email,
@@ -74,9 +74,9 @@ create view t_telvz_vwmitarbeitererw as
 -- Properties and objects (buildings)
 -- ---------------------------------------------------------------------------------------------------------
 
--- Properties; liegid is six characters ('001112'). Read: BRSMain.7.vb:183-189, 289-294, 324 (address,
--- Wirtschaftskoerper, Objekttyp, Eigentuemer), BRSMain.7.vb:159 (AufgelassenDatum: NULL or 0 = still in use),
--- ucEdit.2.xaml.vb:83, DBLayer.5.vb:351.
+-- Properties; liegid is six characters ('001112'). Read: BRSMain.ListAndReportWindows.vb:183-189, 289-294, 324 (address,
+-- Wirtschaftskoerper, Objekttyp, Eigentuemer), BRSMain.ListAndReportWindows.vb:159 (AufgelassenDatum: NULL or 0 = still in use),
+-- ucEdit.Load.xaml.vb:83, Dblayer.RoundsAndTemplate.vb:351.
 create table t_liegenschaft (
     liegid              citext primary key,
     wirtschaftskoerper  citext,
@@ -91,8 +91,8 @@ create table t_liegenschaft (
 
 -- Objects (buildings) of a property; objid is three characters ('001'; '000' is never a row, it stands for
 -- the whole property). brand_beauf / brand_vertret are ';'-separated PNR lists of the fire-safety officers
--- and deputies, written by ucBrowser.vb:254 and ucEdit.4.xaml.vb:97/110. nutz is the use of the building
--- (search result column "NUTZ", Brandschutz.vb:370, from Dblayer.3.vb GetEigenkontrolleSearch "select *").
+-- and deputies, written by ucBrowser.vb:254 and ucEdit.Save.xaml.vb:97/110. nutz is the use of the building
+-- (search result column "NUTZ", Brandschutz.vb:370, from Dblayer.SelfInspections.vb GetEigenkontrolleSearch "select *").
 create table t_objekt (
     liegid         citext,
     objid          citext,
@@ -107,7 +107,7 @@ create table t_objekt (
 
 -- Persons responsible for an object in a category ('BSBVorgesetzterVerantwortlicher',
 -- 'BSBVorgesetzterVerantwortlicherStv.', 'Firmenemail'; FMObjektLayer.GetObjektVerantwortlicheByKategorie,
--- Dblayer.vb:114, ucBrandschutzbuch.6.vb:186); objid '000' = the whole property. E-mails through t_fms_person.
+-- Dblayer.vb:114, ucBrandschutzbuch.Printing.vb:186); objid '000' = the whole property. E-mails through t_fms_person.
 create table t_objekt_verantwortliche (
     id         serial primary key,
     liegid     citext,
@@ -123,7 +123,7 @@ create table t_objekt_verantwortliche (
 -- Document index: one row per stored file. The file is path\label.ext on a share (ucBrowser.vb:70) or,
 -- when T_DOC_BIN has a row with the same id, the bytes in the database. name is the display name (also
 -- used as file name by FWebCam.vb:161), tooltip a hint, rkvid the key the document is filed under
--- (same value as T_DOC_EXT.rkv_id; written by FAufObjektabhaengigkeit.vb:145, ucBrandschutzbuch.4.vb:323).
+-- (same value as T_DOC_EXT.rkv_id; written by FAufObjektabhaengigkeit.vb:145, ucBrandschutzbuch.ColumnsAndAdminMenu.vb:323).
 create table ixdoc (
     id       serial primary key,
     name     citext,
@@ -140,9 +140,9 @@ create table ixdoc (
 
 -- Document assignment: which document (docid = ixdoc.id) is filed under which category (701 Brandschutz,
 -- 1450 persons/signatures, 1460 rounds), position (wid) and key (rkv_id). Read: Dblayer.vb:307
--- (az, bezeichnung, datum_*), Dblayer.vb:165 and BRSMain.7.vb:306 (year(laufzeitvon/laufzeitbis)),
--- Dblayer.7.vb:289 (schlagwoerter like '%Vorschaubild%'), ucBrandschutzbuch.6.vb:162 ('Unterschrift;').
--- Written: rkv_id, laufzeitvon, laufzeitbis (ucBrandschutzbuch.4.vb:229-241, FAufObjektabhaengigkeit.vb:140).
+-- (az, bezeichnung, datum_*), Dblayer.vb:165 and BRSMain.ListAndReportWindows.vb:306 (year(laufzeitvon/laufzeitbis)),
+-- Dblayer.ReportsAndEventLog.vb:289 (schlagwoerter like '%Vorschaubild%'), ucBrandschutzbuch.Printing.vb:162 ('Unterschrift;').
+-- Written: rkv_id, laufzeitvon, laufzeitbis (ucBrandschutzbuch.ColumnsAndAdminMenu.vb:229-241, FAufObjektabhaengigkeit.vb:140).
 -- The datum_* columns are datetimes: convert(date, datum_erinnerung, 104) in
 -- FUebersichtBrandschutzEintraege.vb:161 is a plain date cast in SQL Server (the style only applies to
 -- strings).
@@ -176,11 +176,11 @@ create table t_doc_bin (
 -- Dates and reminders (FMTerminLayer, PM.Parameters.Termin). One row per (bereich, terkategorie, zuid, zuidtext);
 -- tername is the caller's tag ('Brandschutzbuch' for self-inspection months, the date kind for an entry's
 -- dates, FMTerminLayer.SaveDates). Read: tername, terkategorie ('Eigenkontrolle-Jänner' ...), terbeschreibung, zuid (id of the
--- record the date belongs to), zuidtext (its rkv key), bereich, erinnerungsdt (Dblayer.2.vb:280,
--- Dblayer.3.vb:121, BRSMain.4.vb:164, FUebersichtBrandschutzEintraege.vb:167/215). Written: zuid/zuidtext
--- (BRSMain.8.vb:198, FAufObjektabhaengigkeit.vb:189-205, FDatenuebernahme.vb:187), deleted (Dblayer.vb:220,
--- BRSMain.3.vb:266). datum1 (last check), erledigungsdt (next due), intervall1/einheit1 (interval and its
--- unit id) are the Termin values the date-store stand-in keeps (ucEdit.2.xaml.vb:66-74,
+-- record the date belongs to), zuidtext (its rkv key), bereich, erinnerungsdt (Dblayer.Permits.vb:280,
+-- Dblayer.SelfInspections.vb:121, BRSMain.AdminMenu.vb:164, FUebersichtBrandschutzEintraege.vb:167/215). Written: zuid/zuidtext
+-- (BRSMain.PrintMenu.vb:198, FAufObjektabhaengigkeit.vb:189-205, FDatenuebernahme.vb:187), deleted (Dblayer.vb:220,
+-- BRSMain.Panels.vb:266). datum1 (last check), erledigungsdt (next due), intervall1/einheit1 (interval and its
+-- unit id) are the Termin values the date-store stand-in keeps (ucEdit.Load.xaml.vb:66-74,
 -- ucExterneBrandschutz.vb:326).
 create table t_fm_termine (
     id               serial primary key,
@@ -201,9 +201,9 @@ create table t_fm_termine (
     chuid            integer
 );
 
--- Processes (PMClient). Read: eventsenderid (text; compared with convert(nvarchar, zuid), BRSMain.4.vb:173),
--- bereich, subbereich, params (xml: /Termin/ZUIDText, /Termin/ErinnerungsDT, ..., BRSMain.4.vb:259-287),
--- statusnum (= 300 BRSMain.4.vb:281; <= 30 still open, FAufObjektabhaengigkeit.vb:184). The process engine is
+-- Processes (PMClient). Read: eventsenderid (text; compared with convert(nvarchar, zuid), BRSMain.AdminMenu.vb:173),
+-- bereich, subbereich, params (xml: /Termin/ZUIDText, /Termin/ErinnerungsDT, ..., BRSMain.AdminMenu.vb:259-287),
+-- statusnum (= 300 BRSMain.AdminMenu.vb:281; <= 30 still open, FAufObjektabhaengigkeit.vb:184). The process engine is
 -- a host server and not rebuilt: the row is the process. PMClient writes statusnum 10 (open), 300 (aborted);
 -- a closed work order (FMBrandschutz.CloseMangelAuftrag) gets 200 (done).
 -- Written: params (FAufObjektabhaengigkeit.vb:179-184).
@@ -220,7 +220,7 @@ create table t_pm_evroot (
 );
 
 -- Lookup values (FLookup, LookupBearbeiten, ComboLookupValues, FMCommon.GetLookup). Read: id, display_name,
--- value_str by bereich/subbereich/name (Dblayer.2.vb:223-225, 235-238; FRundgangMangel.vb:126).
+-- value_str by bereich/subbereich/name (Dblayer.Permits.vb:223-225, 235-238; FRundgangMangel.vb:126).
 create table t_fm_lookup (
     id            serial primary key,
     bereich       citext,
@@ -234,7 +234,7 @@ create table t_fm_lookup (
 
 -- Change history written by the host's change tracking. Read: username ('userid@First Last'), tablename,
 -- primarykeyvalue (text; joined to integer ids, FDatenHistorie.vb:180-187), type (I/U/D), updatedate,
--- fieldname, oldvalue, newvalue (FDatenHistorie.vb:159-225, Dblayer.8.vb:119-128).
+-- fieldname, oldvalue, newvalue (FDatenHistorie.vb:159-225, Dblayer.EventLogPersonsAndHours.vb:119-128).
 create table t_fm_changetracking (
     id               serial primary key,
     username         citext,
@@ -280,7 +280,7 @@ create trigger track after insert or update or delete on ixdoc for each row exec
 
 -- Work orders assigned to records (a view in the host; a table here). Read: auftragid, assign_value_int
 -- (the record's id), assign_type ('Brandschutzeigenkontrollmangel', 'Brandschutzrundgangmangel')
--- (Dblayer.4.vb:73-77, DBLayer.5.vb:110-112). auftragid is the t_pm_evroot id of the work order's process
+-- (Dblayer.DefectsAndDates.vb:73-77, Dblayer.RoundsAndTemplate.vb:110-112). auftragid is the t_pm_evroot id of the work order's process
 -- (FMBrandschutz.CreateMangelCreatedPMEvent).
 create table atv_auftrag_zuw_typed (
     id                serial primary key,
@@ -306,7 +306,7 @@ create table t_doc_word (
 );
 
 -- Saved list layouts per plug-in, view, user and column (FMWPFLayer.SaveListenansicht / ApplyListenansicht,
--- BRSMain.10.vb:16-48).
+-- BRSMain.ViewAndFilterEvents.vb:16-48).
 create table t_fm_listenansicht (
     plugin       citext,
     ansicht      citext,

@@ -399,7 +399,7 @@ Namespace TORTERIO.XMLStructure
 
 #Region "Rules"
 
-        ' Rule 1. BRSMain.7.vb GetSQLBrs: "declare @t as table (c type, ...)" + "insert into @t select ..." (several),
+        ' Rule 1. BRSMain.ListAndReportWindows.vb GetSQLBrs: "declare @t as table (c type, ...)" + "insert into @t select ..." (several),
         ' then one SELECT that joins @t; callers append WHERE / ORDER BY to that SELECT. Becomes one statement:
         ' "with t(c, ...) as (select cast(c1 as type), ... from (select ...) as t_src(c1, ...)), ... SELECT ...".
         ' The casts give the table variable's column types, as the INSERT would have converted to them.
@@ -481,7 +481,7 @@ Namespace TORTERIO.XMLStructure
         End Sub
 
         ' Rule 2. A scalar subquery "(select X as [text()] from ... [order by o] FOR XML PATH(''))" (the alias may
-        ' be missing, as in Dblayer.2.vb GetMelder) concatenates X over the rows: string_agg(X, '' order by o).
+        ' be missing, as in Dblayer.Permits.vb GetMelder) concatenates X over the rows: string_agg(X, '' order by o).
         Private Sub RewriteForXmlPath(nodes As List(Of Node))
             For Each grp In nodes
                 If grp.Kind <> TokKind.Group Then Continue For
@@ -520,7 +520,7 @@ Namespace TORTERIO.XMLStructure
             Next
         End Sub
 
-        ' Rule 3. stuff(X, 1, 0, '') inserts nothing: it is X (Dblayer.2.vb GetMelder wraps its FOR XML in it).
+        ' Rule 3. stuff(X, 1, 0, '') inserts nothing: it is X (Dblayer.Permits.vb GetMelder wraps its FOR XML in it).
         Private Sub RewriteStuff(nodes As List(Of Node))
             Dim i = -1
             While i + 1 < nodes.Count
@@ -537,7 +537,7 @@ Namespace TORTERIO.XMLStructure
         End Sub
 
         ' Rule 4. "(select a as x, k as kat from ...) as t pivot (count(kat) for kat in ([v1], [v2])) as p"
-        ' (Dblayer.3.vb) groups by the source's other columns and counts per value:
+        ' (Dblayer.SelfInspections.vb) groups by the source's other columns and counts per value:
         ' "(select x, count(kat) filter (where kat = 'v1') as "v1", ... from (...) as t group by x) as p".
         Private Sub RewritePivot(nodes As List(Of Node))
             Dim ip = FindWord(nodes, "pivot")
@@ -599,7 +599,7 @@ Namespace TORTERIO.XMLStructure
 
         ' Rule 5. "select [distinct] top n ..." -> "select ... limit n", the limit at the end of that select (at this
         ' level: before a union, a ";" or the end of the enclosing parentheses). Dblayer.vb:168 (in a scalar
-        ' subquery), Dblayer.7.vb:289.
+        ' subquery), Dblayer.ReportsAndEventLog.vb:289.
         Private Sub RewriteTop(nodes As List(Of Node))
             Dim i = -1
             While i + 1 < nodes.Count
@@ -664,7 +664,7 @@ Namespace TORTERIO.XMLStructure
             End While
         End Sub
 
-        ' Rule 7. xml col.value('(/a/b)[1]', 'nvarchar(max)') (BRSMain.4.vb:261) -> the same XPath through xmltable:
+        ' Rule 7. xml col.value('(/a/b)[1]', 'nvarchar(max)') (BRSMain.AdminMenu.vb:261) -> the same XPath through xmltable:
         ' (select v from xmltable('(/a/b)[1]' passing col columns v text path '.')). Like .value() this gives the
         ' node's text unescaped ("a & b"; xpath()::text would give "a &amp; b"), '' for an empty element and NULL
         ' when there is no such node.

@@ -1,5 +1,5 @@
 -- Trainings of the officers, deputies, separate officers and fire wardens of the ticked entries (M8): one row per
--- entry and object (a property's "000" row takes all its objects); the hook BRSMain.6.vb makes one row per person,
+-- entry and object (a property's "000" row takes all its objects); the hook BRSMain.ReportData.vb makes one row per person,
 -- role and training.
 -- dataset: FM_Brandschutz_T_Brandschutz
 select b.liegid, b.objekt_id, l.wirtschaftskoerper, o.bez as objektbez,

@@ -1,6 +1,6 @@
 -- Open defects of the ticked properties (M8), of the inspection rounds and of the self-inspections. rkv_id-autoid is
 -- the key the defect's photos are filed under (rounds: the logbook's ten-character key, FRundgangMangel.vb; self-
--- inspections: the logbook's key, FMangel.vb); the hook BRSMain.6.vb puts the photos into DocData1-4 (rounds) and
+-- inspections: the logbook's key, FMangel.vb); the hook BRSMain.ReportData.vb puts the photos into DocData1-4 (rounds) and
 -- EKDocData1-4 (self-inspections).
 -- dataset: OffeneMaengel
 select 'Rundgang' as herkunft, case when len(r.rkv_id) = 10 then r.rkv_id else r.rkv_id + '-000' end as rkv_id, m.autoid,

@@ -1,5 +1,5 @@
 -- Inspection rounds of the ticked properties per month (M8): all rounds and those without open defects; the hook
--- BRSMain.6.vb adds the running total of rounds with open defects, the defects by classification and type, and
+-- BRSMain.ReportData.vb adds the running total of rounds with open defects, the defects by classification and type, and
 -- the month's name.
 -- dataset: Rundgang
 select year(r.rundgangwann) as jahr, month(r.rundgangwann) as monat, count(*) as allerundgaenge,

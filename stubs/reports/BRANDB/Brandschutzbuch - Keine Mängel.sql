@@ -1,5 +1,5 @@
 -- Confirmation that a logbook (@id) has no open defect (B5, "keine Mängel"): the property and object and the count
--- of open defects of its self-inspections and rounds; the hook of ucBrandschutzbuch.6.vb writes the chosen year.
+-- of open defects of its self-inspections and rounds; the hook of ucBrandschutzbuch.Printing.vb writes the chosen year.
 -- dataset: Brandschutzbuch
 select @id as rkv_id, l.liegid, l.wirtschaftskoerper, l.strasse, l.hausnr, l.plz, l.ort,
        isnull((select o.bez from t_objekt o where o.liegid = l.liegid and len(@id) = 10 and o.objid = right(@id, 3)), 'Alle Objekte der Liegenschaft') as objektbez,

@@ -1,6 +1,6 @@
 -- The logbook of a property or object and year (B5, "Brandschutzbuch"): its lines, the documents filed at them
 -- (@CatId/@Wid; keys "<logbook>-Buch-<line>", whose first @CntFuerKat characters are "<logbook>-B") and the plans;
--- the hook of ucBrandschutzbuch.6.vb adds the plans of the host's FMS tree (or of the customer's plan folder).
+-- the hook of ucBrandschutzbuch.Printing.vb adds the plans of the host's FMS tree (or of the customer's plan folder).
 -- dataset: FM_Brandschutz_T_Brandschutzbuch
 select b.autoid, b.rkv_id, b.jahr, b.brandbuch, b.brandnr, b.brandtyp, b.brandeintrag, b.link, b.docanzahl, b.sortierung
 from t_brandschutzbuch b

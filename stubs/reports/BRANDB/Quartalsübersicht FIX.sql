@@ -1,6 +1,6 @@
 -- The logbook's quarterly report in the layout "Quartalsübersicht FIX" (B5): the self-inspections of the year due in any month
 -- ({@filter}), the defects closed in the quarter before (@AbgeschlosseneMaengelQuartal/-Year) and the open defects of the year.
--- Its own name is the one the hook of ucBrandschutzbuch.6.vb reads: it puts the officer's signature (ParameterFuerVELLENO)
+-- Its own name is the one the hook of ucBrandschutzbuch.Printing.vb reads: it puts the officer's signature (ParameterFuerVELLENO)
 -- into DSUnterschrift.
 -- report: Quartalsübersicht VELLENO
 -- dataset: Eigenkontrollen

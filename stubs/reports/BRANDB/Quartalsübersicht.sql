@@ -1,5 +1,5 @@
 -- The logbook's quarterly report (B5, quarters 1-4 and year, "Quartalsbericht"): the self-inspections of the year
--- ({@filter}: "1=1", all); the hook of ucBrandschutzbuch.6.vb marks the months with a date (JanDef ... DezDef) and keeps
+-- ({@filter}: "1=1", all); the hook of ucBrandschutzbuch.Printing.vb marks the months with a date (JanDef ... DezDef) and keeps
 -- the quarter's. Beside them the defects closed in the quarter before (@AbgeschlosseneMaengelQuartal/-Year) and the
 -- open defects.
 -- dataset: FM_Brandschutz_T_BrandschutzbuchEigen

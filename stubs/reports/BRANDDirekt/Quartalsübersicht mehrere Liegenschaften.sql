@@ -1,5 +1,5 @@
 -- The self-inspections of the ticked properties in the chosen year (M9, quarters 1-4), those due in a month of the
--- quarter ({@filter}: the quarter's months); the hook BRSMain.9.vb adds the address (BSBAdresse) and one address row
+-- quarter ({@filter}: the quarter's months); the hook BRSMain.QuarterReportsAndNavigation.vb adds the address (BSBAdresse) and one address row
 -- per logbook.
 -- dataset: Eigenkontrollen
 select k.rkv_id, 'Eigenkontrolle' as unterscheidung, @quartal as quartal, g.obergruppenname, k.inhalt, k.zielsetzung, k.zustaendig,
