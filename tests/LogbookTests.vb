@@ -1,4 +1,4 @@
-' B1-B4, B6: the logbook of a property/object and year (ucBrandschutzbuch), its template, norms, groups and the
+' The logbook of a property/object and year (ucBrandschutzbuch), its template, norms, groups and the
 ' supervisor's sign-off.
 
 Public Class LogbookTests
@@ -40,7 +40,7 @@ Public Class LogbookTests
     Private Shared ReadOnly LastYear As String = (Now.Year - 1).ToString()
 
     ' ---------------------------------------------------------------------------------------------------------
-    ' B1: opening the logbook, years, new / copy / delete
+    ' Opening the logbook, years, new / copy / delete
     ' ---------------------------------------------------------------------------------------------------------
 
     <Fact>
@@ -155,7 +155,7 @@ Public Class LogbookTests
     End Sub
 
     ' ---------------------------------------------------------------------------------------------------------
-    ' B2: the template editor and pushing an entry into the logbooks
+    ' The template editor and pushing an entry into the logbooks
     ' ---------------------------------------------------------------------------------------------------------
 
     <Fact>
@@ -211,7 +211,7 @@ Public Class LogbookTests
     End Sub
 
     ' ---------------------------------------------------------------------------------------------------------
-    ' B3: norms and self-inspection groups
+    ' Norms and self-inspection groups
     ' ---------------------------------------------------------------------------------------------------------
 
     <Fact>
@@ -268,7 +268,7 @@ Public Class LogbookTests
     End Sub
 
     ' ---------------------------------------------------------------------------------------------------------
-    ' B4: the supervisor's quarterly sign-off
+    ' The supervisor's quarterly sign-off
     ' ---------------------------------------------------------------------------------------------------------
 
     <Fact>
@@ -298,7 +298,7 @@ Public Class LogbookTests
     End Sub
 
     ' ---------------------------------------------------------------------------------------------------------
-    ' B6: responsible persons, documents of a line
+    ' Responsible persons, documents of a line
     ' ---------------------------------------------------------------------------------------------------------
 
     <Fact>

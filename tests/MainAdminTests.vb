@@ -1,4 +1,4 @@
-' M4, M6, M7, M10, M11, M14: adding and deleting entries, the overview of coming dates, the change history and the
+' Adding and deleting entries, the overview of coming dates, the change history and the
 ' admin items of the main list.
 Imports System.Globalization
 

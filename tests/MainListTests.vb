@@ -1,4 +1,4 @@
-' M1-M3: the main list of fire-safety entries, its filters and its saved layout.
+' The main list of fire-safety entries, its filters and its saved layout.
 Public Class MainListTests
 
     <Fact>

@@ -1,4 +1,4 @@
-' V7 hot-work permits (ucFreigabescheinUebersicht, ucFreigabeschein) and V8 the event log (ucVeranstaltungsbuch,
+' Hot-work permits (ucFreigabescheinUebersicht, ucFreigabeschein) and the event log (ucVeranstaltungsbuch,
 ' VB_Verwaltung, FVBEingabe, ucVeranstaltungsbuchDetail), created as the logbook creates them.
 
 Public Class PermitEventLogTests
@@ -14,7 +14,7 @@ Public Class PermitEventLogTests
     End Sub
 #End Region
 
-#Region "V7 hot-work permits"
+#Region "Hot-work permits"
     Private Shared Function Editor(list As ucFreigabescheinUebersicht) As ucFreigabeschein
         Return CType(list.SplitContainer1.Panel2.Controls(0), ucFreigabeschein)
     End Function
@@ -180,7 +180,7 @@ Public Class PermitEventLogTests
     End Sub
 #End Region
 
-#Region "V8 event log"
+#Region "Event log"
     Private Shared Function Policy() As DRARALIOSecurity.DRARALIOSecurityPolicy
         Return DRARALIOSecurity.DRARALIOSecurityProvider.GetInheritedSecPolicy("BrandschutzBuch")
     End Function

@@ -1,4 +1,4 @@
-' M8, M9, B5 and the print buttons of the views: the report window gets the report and the parameters computed from
+' The reports of the main list and the logbook and the print buttons of the views: the report window gets the report and the parameters computed from
 ' the selection, and the plug-in's dataset hooks rewrite the data of the report definitions (stubs/reports).
 Imports TORTERIO.BLL.DRARALIO
 Imports TORTERIO.PlugInLib

@@ -1,4 +1,4 @@
-' V5 and M13: inspection rounds (ucRundgang, FRundgangedit), their defects (FRundgangMangel), pictures and camera
+' Inspection rounds (ucRundgang, FRundgangedit), their defects (FRundgangMangel), pictures and camera
 ' (FWebCam), and the lookups of the defects (FLookup from the main list's admin menu).
 
 Public Class RoundTests

@@ -1,4 +1,4 @@
-' V4, M12, M15, M16: self-inspections of a logbook (grid, months, persons, protocol, definitions, hours), the
+' Self-inspections of a logbook (grid, months, persons, protocol, definitions, hours), the
 ' templates for ticked objects, the deep link from the session and the global search.
 Imports TORTERIO.PlugInLib
 

@@ -1,4 +1,4 @@
-' V1, V2, V3, V6: the views of a logbook line (officers sheet, plans, drills, external inspections) as the logbook
+' The views of a logbook line (officers sheet, plans, drills, external inspections) as the logbook
 ' creates them for the line's type, and the training records dialog the officers sheet opens.
 Imports TORTERIO.PlugInLib
 Imports TORTERIO.BLL.DRARALIO

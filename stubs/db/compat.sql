@@ -1,7 +1,7 @@
 -- Stand-in for SQL Server's built-in functions, operators and implicit conversions (and for the host
 -- database's own routines in schema dbo), so that the plug-in's T-SQL runs on PostgreSQL with as little
--- query rewriting as possible. This is the server-side half of the compatibility layer (PLAN.md
--- "Data: SQL Server stand-in"); the query-text rewrite in the data-source stand-in does the rest
+-- query rewriting as possible. This is the server-side half of the compatibility layer; the query-text rewrite in
+-- the data-source stand-in does the rest
 -- ([x], TOP n, convert(), FOR XML PATH(''), stuff(), PIVOT, CROSS APPLY, "delete T where", the table-variable
 -- batch, xml .value(), NULLS FIRST).
 --

@@ -27,7 +27,7 @@ create table ixuser (
     pnr   citext
 );
 
--- Host security policies (PLAN.md "Sign-in and permissions"): one row per user and object name,
+-- Host security policies: one row per user and object name,
 -- optionally limited to one rkv_id (a property id or LIEGID-OBJID). No row = no rights.
 create table t_security_policy (
     id          serial primary key,

@@ -1,4 +1,4 @@
--- Fire-safety officers of the ticked entries (M8, "Berichte"). The hook BRSMain.ReportData.vb turns the PNR lists into names;
+-- Fire-safety officers of the ticked entries ("Berichte"). The hook BRSMain.ReportData.vb turns the PNR lists into names;
 -- for a property's row ("000") it collects the officers of all its objects.
 -- dataset: FM_Brandschutz_T_Brandschutz
 select b.auto_id, b.liegid, b.objekt_id, l.wirtschaftskoerper, l.strasse, l.hausnr, l.plz, l.ort,

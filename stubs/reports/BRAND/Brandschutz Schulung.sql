@@ -1,4 +1,4 @@
--- Trainings of the officers, deputies, separate officers and fire wardens of the ticked entries (M8): one row per
+-- Trainings of the officers, deputies, separate officers and fire wardens of the ticked entries: one row per
 -- entry and object (a property's "000" row takes all its objects); the hook BRSMain.ReportData.vb makes one row per person,
 -- role and training.
 -- dataset: FM_Brandschutz_T_Brandschutz

@@ -1,4 +1,4 @@
--- All defects of the inspection rounds of the ticked properties (M8), open and fixed.
+-- All defects of the inspection rounds of the ticked properties, open and fixed.
 -- dataset: Maengel
 select r.rkv_id, r.jahr, convert(varchar(10), r.rundgangwann, 104) as rundgang, m.autoid, m.beschreibung, m.massnahme, m.art,
        m.klassifizierung, m.behebungsverantwortlicher, convert(varchar(10), m.behebungsfrist, 104) as behebungsfrist,

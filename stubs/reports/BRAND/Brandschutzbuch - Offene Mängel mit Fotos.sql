@@ -1,4 +1,4 @@
--- Open defects of the ticked properties (M8), of the inspection rounds and of the self-inspections. rkv_id-autoid is
+-- Open defects of the ticked properties, of the inspection rounds and of the self-inspections. rkv_id-autoid is
 -- the key the defect's photos are filed under (rounds: the logbook's ten-character key, FRundgangMangel.vb; self-
 -- inspections: the logbook's key, FMangel.vb); the hook BRSMain.ReportData.vb puts the photos into DocData1-4 (rounds) and
 -- EKDocData1-4 (self-inspections).

@@ -1,4 +1,4 @@
--- Inspection rounds of the ticked properties per month (M8): all rounds and those without open defects; the hook
+-- Inspection rounds of the ticked properties per month: all rounds and those without open defects; the hook
 -- BRSMain.ReportData.vb adds the running total of rounds with open defects, the defects by classification and type, and
 -- the month's name.
 -- dataset: Rundgang

@@ -1,4 +1,4 @@
--- Evacuation drills of the ticked properties (M8): one row per ticked entry; the hook BRSMain.ReportData.vb replaces them
+-- Evacuation drills of the ticked properties: one row per ticked entry; the hook BRSMain.ReportData.vb replaces them
 -- with one row per drill of the property (T_Brandschutzbuch_Uebung).
 -- dataset: FM_Brandschutz_T_Brandschutz
 select l.objekttyp, b.liegid, b.objekt_id, l.wirtschaftskoerper,

@@ -1,4 +1,4 @@
--- Overview of the ticked entries (M8): the entry with its officers (the hook BRSMain.ReportData.vb puts the names of the
+-- Overview of the ticked entries: the entry with its officers (the hook BRSMain.ReportData.vb puts the names of the
 -- officers of the object, or of all objects of a property's "000" row, into the BS_ columns) and, second part, the
 -- entry's dates with the persons to remind.
 -- dataset: LROOE_QRR_Brandschutz

@@ -1,5 +1,5 @@
 -- The periodic inspections (dates of the entry: last check, next check, reminder) of the ticked entries with their
--- officers (M8). The hook BRSMain.ReportData.vb turns the PNR lists into names.
+-- officers. The hook BRSMain.ReportData.vb turns the PNR lists into names.
 -- dataset: FM_Brandschutz_T_Brandschutz
 select b.auto_id, b.liegid, b.objekt_id, l.wirtschaftskoerper, isnull(o.bez, 'Alle Objekte der Liegenschaft') as objektbez,
        isnull(b.bs_beauf, o.brand_beauf) as bs_beauf, isnull(b.bs_beauf_stv, o.brand_vertret) as bs_beauf_stv,

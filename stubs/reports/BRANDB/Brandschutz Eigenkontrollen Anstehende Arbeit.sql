@@ -1,4 +1,4 @@
--- The self-inspections of a logbook and year with a date in the chosen months (V4, print menu of ucEigenkontrolle
+-- The self-inspections of a logbook and year with a date in the chosen months (print menu of ucEigenkontrolle
 -- with "Ausgabe" ticked): {@filter} is the caller's condition on the month dates terJan ... terDez.
 -- dataset: Eigenkontrollen
 select k.autoid, k.rkv_id, k.jahr, g.obergruppenname, k.inhalt, k.zielsetzung, k.hinweis, k.zustaendig, k.anmerkung,

@@ -1,4 +1,4 @@
--- The self-inspections of a logbook and year (V4, print menu of ucEigenkontrolle): months due, persons, open defects.
+-- The self-inspections of a logbook and year (print menu of ucEigenkontrolle): months due, persons, open defects.
 -- dataset: Eigenkontrollen
 select k.autoid, k.rkv_id, k.jahr, g.obergruppenname, k.inhalt, k.zielsetzung, k.hinweis, k.zustaendig, k.anmerkung,
        k.jan, k.feb, k.mar, k.apr, k.mai, k.jun, k.jul, k.aug, k.sep, k.okt, k.nov, k.dez,

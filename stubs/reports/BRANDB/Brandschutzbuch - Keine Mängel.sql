@@ -1,4 +1,4 @@
--- Confirmation that a logbook (@id) has no open defect (B5, "keine Mängel"): the property and object and the count
+-- Confirmation that a logbook (@id) has no open defect ("keine Mängel"): the property and object and the count
 -- of open defects of its self-inspections and rounds; the hook of ucBrandschutzbuch.Printing.vb writes the chosen year.
 -- dataset: Brandschutzbuch
 select @id as rkv_id, l.liegid, l.wirtschaftskoerper, l.strasse, l.hausnr, l.plz, l.ort,

@@ -1,4 +1,4 @@
--- Hours spent on a logbook (B5, "Stundenaufwand"): per month and officer, as FStundenaufwand lists them.
+-- Hours spent on a logbook ("Stundenaufwand"): per month and officer, as FStundenaufwand lists them.
 -- dataset: Stundenaufwand
 select s.monat, right(replicate('0', 7) + s.beauftragter, 7) as pnr, dbo.PnrsToNames(right(replicate('0', 7) + s.beauftragter, 7), ';', ', ', '') as beauftragter,
        s.aufwand

@@ -1,4 +1,4 @@
--- The logbook of a property or object and year (B5, "Brandschutzbuch"): its lines, the documents filed at them
+-- The logbook of a property or object and year ("Brandschutzbuch"): its lines, the documents filed at them
 -- (@CatId/@Wid; keys "<logbook>-Buch-<line>", whose first @CntFuerKat characters are "<logbook>-B") and the plans;
 -- the hook of ucBrandschutzbuch.Printing.vb adds the plans of the host's FMS tree (or of the customer's plan folder).
 -- dataset: FM_Brandschutz_T_Brandschutzbuch

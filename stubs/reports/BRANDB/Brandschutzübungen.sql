@@ -1,4 +1,4 @@
--- The drills of a logbook line and year (V3, print of ucUebung), as the view lists them.
+-- The drills of a logbook line and year (print of ucUebung), as the view lists them.
 -- dataset: Uebungen
 select convert(varchar(10), u.abgeschlossen, 104) as abgeschlossen, u.beschreibung,
        case when u.raeumungsuebung = 1 then 'Ja' else 'Nein' end as raeumungsuebung,

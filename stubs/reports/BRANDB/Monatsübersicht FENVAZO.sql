@@ -1,4 +1,4 @@
--- The logbook's month report in the layout "Monatsübersicht FENVAZO" (B5, months): the self-inspections due in the month ({@filter}:
+-- The logbook's month report in the layout "Monatsübersicht FENVAZO" (months): the self-inspections due in the month ({@filter}:
 -- its column, e.g. mar=1) with the day they were done, and the defects reported in the month (@Monat).
 -- dataset: Eigenkontrollen
 select k.autoid, k.rkv_id, k.jahr, g.obergruppenname, k.inhalt, k.zielsetzung, k.hinweis, k.zustaendig, k.anmerkung,

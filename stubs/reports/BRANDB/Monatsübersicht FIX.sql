@@ -1,4 +1,4 @@
--- The logbook's month report in the layout "Monatsübersicht FIX" (B5, months): the self-inspections due in the month ({@filter}:
+-- The logbook's month report in the layout "Monatsübersicht FIX" (months): the self-inspections due in the month ({@filter}:
 -- its column, e.g. mar=1) with the day they were done, and the defects reported in the month (@Monat).
 -- Its own name is the one the hook of ucBrandschutzbuch.Printing.vb reads: it puts the officer's signature (ParameterFuerVELLENO)
 -- into DSUnterschrift.

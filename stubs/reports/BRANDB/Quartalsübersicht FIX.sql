@@ -1,4 +1,4 @@
--- The logbook's quarterly report in the layout "Quartalsübersicht FIX" (B5): the self-inspections of the year due in any month
+-- The logbook's quarterly report in the layout "Quartalsübersicht FIX": the self-inspections of the year due in any month
 -- ({@filter}), the defects closed in the quarter before (@AbgeschlosseneMaengelQuartal/-Year) and the open defects of the year.
 -- Its own name is the one the hook of ucBrandschutzbuch.Printing.vb reads: it puts the officer's signature (ParameterFuerVELLENO)
 -- into DSUnterschrift.

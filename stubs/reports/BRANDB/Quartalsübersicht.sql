@@ -1,4 +1,4 @@
--- The logbook's quarterly report (B5, quarters 1-4 and year, "Quartalsbericht"): the self-inspections of the year
+-- The logbook's quarterly report (quarters 1-4 and year, "Quartalsbericht"): the self-inspections of the year
 -- ({@filter}: "1=1", all); the hook of ucBrandschutzbuch.Printing.vb marks the months with a date (JanDef ... DezDef) and keeps
 -- the quarter's. Beside them the defects closed in the quarter before (@AbgeschlosseneMaengelQuartal/-Year) and the
 -- open defects.

@@ -1,5 +1,5 @@
 -- The logbook's quarterly report in the layouts "Quartalsübersicht_Einzeln", "_Hoch" and "_Hoch_Mängel_Details" (the other two
--- files link here; B5): the self-inspections of the year due in any month
+-- files link here): the self-inspections of the year due in any month
 -- ({@filter}), the defects closed in the quarter before (@AbgeschlosseneMaengelQuartal/-Year) and the open defects of the year.
 -- dataset: Eigenkontrollen
 select k.autoid, k.rkv_id, k.jahr, g.obergruppenname, k.inhalt, k.zielsetzung, k.hinweis, k.zustaendig, k.anmerkung,

@@ -1,4 +1,4 @@
--- The logbook's quarterly report in the layout "Quartalsübersicht_Hoch_Alle_Offenen" (B5): the self-inspections of the year due in any month
+-- The logbook's quarterly report in the layout "Quartalsübersicht_Hoch_Alle_Offenen": the self-inspections of the year due in any month
 -- ({@filter}), the defects closed in the quarter before (@AbgeschlosseneMaengelQuartal/-Year) and all open defects of every year.
 -- dataset: Eigenkontrollen
 select k.autoid, k.rkv_id, k.jahr, g.obergruppenname, k.inhalt, k.zielsetzung, k.hinweis, k.zustaendig, k.anmerkung,

@@ -1,4 +1,4 @@
--- All defects of all inspection rounds, every year (M9); its own name is the one the hook BRSMain.ReportData.vb reads (and keeps).
+-- All defects of all inspection rounds, every year; its own name is the one the hook BRSMain.ReportData.vb reads (and keeps).
 -- report: Brandschutzbuch - Alle Mängel
 -- dataset: Maengel
 select r.rkv_id, r.jahr, convert(varchar(10), r.rundgangwann, 104) as rundgang, m.autoid, m.beschreibung, m.massnahme, m.art,

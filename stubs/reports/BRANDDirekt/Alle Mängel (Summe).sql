@@ -1,4 +1,4 @@
--- Inspection rounds of the chosen year per month (M9): all rounds and those without open defects. Its own name is the one
+-- Inspection rounds of the chosen year per month: all rounds and those without open defects. Its own name is the one
 -- the hook BRSMain.ReportData.vb reads: it adds the running total of rounds with open defects, the defects by classification and
 -- type, and the month's name.
 -- report: Brandschutzbuch - Rundgang Mangel (Summe)

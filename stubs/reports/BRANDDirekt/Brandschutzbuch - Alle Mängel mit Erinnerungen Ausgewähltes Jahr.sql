@@ -1,4 +1,4 @@
--- All defects of the self-inspections of the ticked properties in the chosen year with their reminder dates (M9).
+-- All defects of the self-inspections of the ticked properties in the chosen year with their reminder dates.
 -- dataset: Maengel
 select k.rkv_id, m.autoid, m.jahr, k.inhalt as betreff, m.bemerkung as beschreibung, m.massnahmen as massnahme, m.firma,
        convert(varchar(10), m.meldedatum, 104) as gemeldet, convert(varchar(10), m.erinnerungsdatum, 104) as erinnerung,

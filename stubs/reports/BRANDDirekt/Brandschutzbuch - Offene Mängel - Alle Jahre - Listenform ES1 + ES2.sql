@@ -1,4 +1,4 @@
--- List of the open defects marked ES1 or ES2 of the inspection rounds of the ticked properties, all years (M9).
+-- List of the open defects marked ES1 or ES2 of the inspection rounds of the ticked properties, all years.
 -- dataset: Maengel
 select r.rkv_id, r.jahr, convert(varchar(10), r.rundgangwann, 104) as rundgang, m.autoid, m.beschreibung, m.massnahme, m.art,
        m.klassifizierung, case when m.es1 = 1 then 'X' else '' end as es1, case when m.es2 = 1 then 'X' else '' end as es2,

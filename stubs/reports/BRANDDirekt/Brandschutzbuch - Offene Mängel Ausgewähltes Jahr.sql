@@ -1,4 +1,4 @@
--- Open defects of the self-inspections and inspection rounds of the ticked properties in the chosen year (M9).
+-- Open defects of the self-inspections and inspection rounds of the ticked properties in the chosen year.
 -- dataset: Maengel
 select k.rkv_id, 'Eigenkontrolle' as herkunft, m.autoid, m.jahr, k.inhalt as betreff, m.bemerkung as beschreibung, m.massnahmen as massnahme,
        convert(varchar(10), m.meldedatum, 104) as gemeldet, convert(varchar(10), m.erinnerungsdatum, 104) as frist

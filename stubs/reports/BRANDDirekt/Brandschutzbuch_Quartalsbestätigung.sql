@@ -1,4 +1,4 @@
--- Confirmation of the supervisor's quarterly sign-off (B4, FVorgesetzter): the signing supervisor (@PNRUser), the
+-- Confirmation of the supervisor's quarterly sign-off (FVorgesetzter): the signing supervisor (@PNRUser), the
 -- property and object (@LiegID, @ObjektID) and the sign-offs of its logbook.
 -- dataset: Vorgesetzter
 select p.pnr, p.ident, p.fnam, p.vnam, p.email

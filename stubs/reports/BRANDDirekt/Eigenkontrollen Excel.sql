@@ -1,4 +1,4 @@
--- The self-inspections of a logbook and year as a list (V4, "Excel" in the print menu of ucEigenkontrolle), with
+-- The self-inspections of a logbook and year as a list ("Excel" in the print menu of ucEigenkontrolle), with
 -- the months due and the persons assigned.
 -- dataset: Eigenkontrollen
 select k.rkv_id, k.jahr, g.obergruppenname, k.inhalt, k.zielsetzung, k.hinweis, k.zustaendig, k.anmerkung,

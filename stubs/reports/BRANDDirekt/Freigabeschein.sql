@@ -1,4 +1,4 @@
--- One hot-work permit (V7, print in the permit list): the permit, its fire-safety measures and its follow-up
+-- One hot-work permit (print in the permit list): the permit, its fire-safety measures and its follow-up
 -- checks; the hook of ucFreigabescheinUebersicht.vb puts the QR code of "FR-<AutoID>" (FRNRQR) and the number
 -- (FRNR) into the permit's row.
 -- dataset: Freigabeschein

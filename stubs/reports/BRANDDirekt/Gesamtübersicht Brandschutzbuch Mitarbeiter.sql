@@ -1,4 +1,4 @@
--- The year's overview (M9) for the properties of one fire-safety officer (@Lids: the properties whose objects name
+-- The year's overview for the properties of one fire-safety officer (@Lids: the properties whose objects name
 -- the officer).
 -- dataset: Brandschutzbuch
 select b.rkv_id, b.jahr, l.wirtschaftskoerper, l.strasse, l.hausnr, l.plz, l.ort,

@@ -1,4 +1,4 @@
--- The logbooks of the chosen year (M9) with what falls in the chosen month: the self-inspections due that month
+-- The logbooks of the chosen year with what falls in the chosen month: the self-inspections due that month
 -- (@monat: its column jan ... dez), the rounds walked and the defects reported in it (@monnr).
 -- dataset: Brandschutzbuch
 select b.rkv_id, b.jahr, l.wirtschaftskoerper, l.strasse, l.ort,

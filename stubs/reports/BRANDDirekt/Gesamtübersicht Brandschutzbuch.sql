@@ -1,4 +1,4 @@
--- Overview of all logbooks of the chosen year (M9 print menu): per logbook its self-inspections, their defects
+-- Overview of all logbooks of the chosen year (print menu): per logbook its self-inspections, their defects
 -- (all, fixed), the inspection rounds with their defects and the drills.
 -- dataset: Brandschutzbuch
 select b.rkv_id, b.jahr, l.wirtschaftskoerper, l.strasse, l.hausnr, l.plz, l.ort,

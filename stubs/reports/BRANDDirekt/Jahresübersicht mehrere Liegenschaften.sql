@@ -1,4 +1,4 @@
--- The self-inspections of the ticked properties in the chosen year, all months (M9); the hook BRSMain.QuarterReportsAndNavigation.vb adds the
+-- The self-inspections of the ticked properties in the chosen year, all months; the hook BRSMain.QuarterReportsAndNavigation.vb adds the
 -- address (BSBAdresse) and one address row per logbook.
 -- dataset: Eigenkontrollen
 select k.rkv_id, 'Eigenkontrolle' as unterscheidung, g.obergruppenname, k.inhalt, k.zielsetzung, k.zustaendig,

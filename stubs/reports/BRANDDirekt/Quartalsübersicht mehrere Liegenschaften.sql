@@ -1,4 +1,4 @@
--- The self-inspections of the ticked properties in the chosen year (M9, quarters 1-4), those due in a month of the
+-- The self-inspections of the ticked properties in the chosen year (quarters 1-4), those due in a month of the
 -- quarter ({@filter}: the quarter's months); the hook BRSMain.QuarterReportsAndNavigation.vb adds the address (BSBAdresse) and one address row
 -- per logbook.
 -- dataset: Eigenkontrollen

@@ -1,4 +1,4 @@
--- One day of the event log (V8, FVBEingabe print): the date and its sign-offs, the persons on duty, the events.
+-- One day of the event log (FVBEingabe print): the date and its sign-offs, the persons on duty, the events.
 -- dataset: Datum
 select d.autoid, convert(varchar(10), d.datum, 104) as datum, d.jahr, d.rkvid,
        case when d.quittiert = 1 then 'Ja' else 'Nein' end as quittiert, q.name as quittiertvon,

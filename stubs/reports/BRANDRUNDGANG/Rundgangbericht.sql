@@ -1,4 +1,4 @@
--- The chosen inspection rounds (V5, print of ucRundgang: @rundgangIDs) and their defects; rkv_id-MangelID is the key
+-- The chosen inspection rounds (print of ucRundgang: @rundgangIDs) and their defects; rkv_id-MangelID is the key
 -- the defect's photos are filed under (FRundgangMangel.vb), the hook of ucRundgang.vb puts them into DocData1-4.
 -- dataset: Rundgang
 select r.autoid, r.rkv_id, r.jahr, r.art, r.beschreibung, r.rundgangvonwem, convert(varchar(10), r.rundgangwann, 104) as datum, convert(varchar(8), r.rundgangwann, 108) as uhrzeit,
