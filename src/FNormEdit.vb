@@ -84,7 +84,7 @@ Public Class FNormEdit
                 End If
             Next
 
-            MsgBox("Speichern erfolgreich", CType(MsgBoxStyle.Information, MsgBoxStyle))
+            MsgBox("Speichern erfolgreich", MsgBoxStyle.Information)
             ' Save stays off until the next cell edit turns it back on.
             cmdSave.Enabled = False
         Catch ex As Exception
@@ -101,7 +101,7 @@ Public Class FNormEdit
                     Call LoadDaten()
                     tbNorm.Text = ""
                 Else
-                    MsgBox("Norm muss ausgefüllt werden. ", CType(MsgBoxStyle.Information, MsgBoxStyle))
+                    MsgBox("Norm muss ausgefüllt werden. ", MsgBoxStyle.Information)
                 End If
             End If
         Catch ex As Exception

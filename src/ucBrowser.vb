@@ -80,7 +80,7 @@ Public Class ucBrowser
             ' built from t_doc_ext is replaced with the value from DocumentHelper.
             If dt.Rows.Count > 0 AndAlso Not IsDBNull(dt.Rows(0)("dbdocid")) Then
                 Dim link As String
-                link = DocumentHelper.GetImageFromDatabaseDocument(m_ds, CInt(CLng(Val(DocID))), "Pfad")
+                link = DocumentHelper.GetImageFromDatabaseDocument(m_ds, CInt(Val(DocID)), "Pfad")
                 dt.Rows(0)("link") = link
             End If
 

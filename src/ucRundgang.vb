@@ -833,7 +833,7 @@ Public Class ucRundgang
         Dim currentScreen As Screen = Screen.FromHandle(DirectCast(sender, DRARALIO.FReports).Handle)
 
         ' Example: a 1920 px working area and 3 windows give a width of 640 at x 0, 640 and 1280.
-        Dim windowWidth As Integer = CInt(CInt(currentScreen.WorkingArea.Width / m_ReportWindows.Count))
+        Dim windowWidth As Integer = CInt(currentScreen.WorkingArea.Width / m_ReportWindows.Count)
 
         Dim cnt As Integer = 0
 
