@@ -505,10 +505,9 @@ Partial Public Class BRSMain
                         sqlCommand &= vbTab & " from  T_Brandschutzbuch_Uebung uebung where left(uebung.RKVID,6)='" & row("liegid").ToString.Replace("'", "''") & "'" & vbNewLine
                         sqlCommand &= "order by rkvid,jahr" & vbNewLine
 
-                        Dim letze As New DataTable
-                        letze = m_datasource.RunQuery(sqlCommand)
+                        Dim uebungen As DataTable = m_datasource.RunQuery(sqlCommand)
 
-                        For Each uebung As DataRow In letze.Rows
+                        For Each uebung As DataRow In uebungen.Rows
                             Dim qipNewRow As DataRow = qipNewTable.NewRow
                             qipNewRow("objekttyp") = row("objekttyp").ToString
                             qipNewRow("liegid") = row("liegid").ToString

@@ -96,11 +96,11 @@ Partial Public Class ucBrandschutzbuch
     ''' <param name="ValueMember">Feldname, der die interne ID enthält</param>
     ''' <param name="auffuellen">Soll die Spalte aufgefüllt werden </param>
     ''' <param name="FormatStyle">Wie sollen die Einträge formatiert werden?</param>
-    ''' <param name="Alignemnt">Ausrichtung innerhalb der Zelle</param>
+    ''' <param name="Alignment">Ausrichtung innerhalb der Zelle</param>
     Public Shared Sub AddCmbBoxColumnToDG(dg As DataGridView, Spaltenname As String, Headertext As String, Datenfeldname As String, Breite As Integer, datasource As Object, DisplayMember As String, ValueMember As String,
         Optional auffuellen As DataGridViewAutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None,
                                              Optional onlyread As Boolean = False, Optional Visible As Boolean = True, Optional FormatStyle As String = "",
-        Optional Alignemnt As DataGridViewContentAlignment = Nothing)
+        Optional Alignment As DataGridViewContentAlignment = Nothing)
         Dim dgc As DataGridViewComboBoxColumn
         dgc = New DataGridViewComboBoxColumn
         dgc.Width = Breite
@@ -117,7 +117,7 @@ Partial Public Class ucBrandschutzbuch
         If FormatStyle <> String.Empty Then
             dgc.DefaultCellStyle.Format = FormatStyle
         End If
-        dgc.DefaultCellStyle.Alignment = Alignemnt
+        dgc.DefaultCellStyle.Alignment = Alignment
         dg.Columns.Add(dgc)
 
     End Sub

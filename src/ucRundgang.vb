@@ -971,11 +971,11 @@ Public Class ucRundgang
                             ' 1200x900 gives scale 0.375 and 450x338.
                             Dim scale As Double = 450 / newImage.Size.Width
 
-                            Dim despucture_newImg As System.Drawing.Bitmap = New Bitmap(newImage, New Size(450, newImage.Size.Height * scale))
+                            Dim resizedImage As System.Drawing.Bitmap = New Bitmap(newImage, New Size(450, newImage.Size.Height * scale))
                             newImage.Dispose()
                             Dim imgstream As New MemoryStream()
-                            despucture_newImg.Save(imgstream, ImageFormat.Jpeg)
-                            despucture_newImg.Dispose()
+                            resizedImage.Save(imgstream, ImageFormat.Jpeg)
+                            resizedImage.Dispose()
                             Dim img(CInt(imgstream.Length) - 1) As Byte
                             imgstream.Position = 0
                             imgstream.Read(img, 0, img.Length)
