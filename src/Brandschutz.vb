@@ -322,7 +322,7 @@ Public Class BrandschutzSearchProvider
                         Dim rowToRemove As New ArrayList
                         For Each row As DataRow In ret.Rows
                             Dim user = DRARALIOSecurityProvider.CurrentUser.PNR
-                            If System.Text.RegularExpressions.Regex.IsMatch(row.Item("pnrs").ToString, "(?<![0-9A-Za-z])" & System.Text.RegularExpressions.Regex.Escape(user) & "(?![0-9A-Za-z])") = False Then
+                            If Dblayer.ContainsPnr(row.Item("pnrs").ToString, user) = False Then
                                 rowToRemove.Add(row)
                             End If
                         Next

@@ -263,6 +263,14 @@ Partial Public Class Dblayer
         Return ds.RunQuery(sqlstring, sqlParameters)
     End Function
 
+    ''' <summary>
+    ''' True when the PNR stands in the list as a whole entry, not adjoined by further letters or
+    ''' digits: "0002" is in "0001;0002;" but not in "00021;".
+    ''' </summary>
+    Public Shared Function ContainsPnr(ByVal pnrs As String, ByVal pnr As String) As Boolean
+        Return System.Text.RegularExpressions.Regex.IsMatch(pnrs, "(?<![0-9A-Za-z])" & System.Text.RegularExpressions.Regex.Escape(pnr) & "(?![0-9A-Za-z])")
+    End Function
+
     Public Shared Function GetJahrEigenkontrolle(ByVal ds As TORTERIODataSource, ByVal LiegID As String) As DataTable
         Try
             Dim sqlstring As String = "Select distinct jahr from T_Brandschutzbuch_Eigenkontrolle where rkv_id='" & Replace(LiegID, "'", "''") & "'"

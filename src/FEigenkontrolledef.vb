@@ -171,7 +171,7 @@ Public Class FEigenkontrolledef
                 Dim liste As New ArrayList
                 For Each dr As DataRow In dt.Rows
                     Dim pnr As String = DRARALIOSecurityProvider.CurrentUser.PNR
-                    If System.Text.RegularExpressions.Regex.IsMatch(dr.Item("pnrs").ToString, "(?<![0-9A-Za-z])" & System.Text.RegularExpressions.Regex.Escape(pnr) & "(?![0-9A-Za-z])") = False Then
+                    If Dblayer.ContainsPnr(dr.Item("pnrs").ToString, pnr) = False Then
                         liste.Add(dr)
                     End If
                 Next

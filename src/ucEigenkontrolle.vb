@@ -236,7 +236,7 @@ Public Class ucEigenkontrolle
                 Dim zuEntfernendeDRs As New ArrayList
                 For Each dr As DataRow In dt.Rows
                     Dim pnr As String = DRARALIOSecurityProvider.CurrentUser.PNR
-                    If Not System.Text.RegularExpressions.Regex.IsMatch(dr("pnrs").ToString, "(?<![0-9A-Za-z])" & System.Text.RegularExpressions.Regex.Escape(pnr) & "(?![0-9A-Za-z])") Then
+                    If Not Dblayer.ContainsPnr(dr("pnrs").ToString, pnr) Then
                         zuEntfernendeDRs.Add(dr)
                     End If
                 Next
