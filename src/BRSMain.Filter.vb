@@ -130,6 +130,7 @@ Partial Public Class BRSMain
             ' This runs after the grid is refilled, because the refill replaces the grid rows.
             MarkierungAusgewaehlteZeile()
         Catch ex As Exception
+            LogHandler.ShowError(GetType(BRSMain), "Fehler beim Filtern " & ex.Message, ex)
         End Try
     End Function
 

@@ -300,9 +300,10 @@ Partial Public Class BRSMain
             result = result + "END AS OBJBEZ," + vbNewLine
             result = result + "T_BRANDSCHUTZ.Auto_Id,T_OBJEKT.BRAND_BEAUF,T_OBJEKT.BRAND_VERTRET," + vbNewLine
             ' FOR XML PATH('') joins the matching document names into one string, each name
-            ' followed by a comma. Only documents whose validity years include the current year
-            ' are counted, and a NULL bound counts as open.
-            result = result + "(select doc.bezeichnung + ',' as [text()] from T_DOC_EXT doc where doc.CategoryID=701 and WID=120 and doc.rkv_id=  T_BRANDSCHUTZ.LIEGID +'-' +T_OBJEKT.objid +'-Buch-" & m_BSBDefID_Gesendete & "' and (year(LaufzeitVon) <= YEAR(getdate()) or laufzeitvon is null) and (year(LaufzeitBis) >= YEAR(getdate()) or laufzeitbis is null)   FOR XML path('') ) as zugewJahresDokumente,"
+            ' followed by a comma. The documents of an Objekt_ID '000' row are filed under the
+            ' property ID alone, as the logbook files them. Only documents whose validity years
+            ' include the current year are counted, and a NULL bound counts as open.
+            result = result + "(select doc.bezeichnung + ',' as [text()] from T_DOC_EXT doc where doc.CategoryID=701 and WID=120 and doc.rkv_id=  T_BRANDSCHUTZ.LIEGID + case when T_BRANDSCHUTZ.Objekt_ID='000' then '' else '-' +T_OBJEKT.objid end +'-Buch-" & m_BSBDefID_Gesendete & "' and (year(LaufzeitVon) <= YEAR(getdate()) or laufzeitvon is null) and (year(LaufzeitBis) >= YEAR(getdate()) or laufzeitbis is null)   FOR XML path('') ) as zugewJahresDokumente,"
 
             ' Chars 1 to 6 of the book RKV_ID are the property ID. Chars 8 to 10 are the object
             ' ID, and a six-character ID means object '000'. Only books for the current year are

@@ -38,7 +38,7 @@ Partial Public Class BRSMain
                         Dim rt As String = DelteSelectedRow(rowItem)
                         If rt <> "" Then
                             MsgBox("Bitte entfernen Sie zuerst alle dazugehörigen Brandschutzbücher - " & rt, MsgBoxStyle.Information)
-                        Else
+                        ElseIf rt IsNot Nothing Then ' Nothing: the delete failed and its error was shown
                             MsgBox("Der Eintrag wurde erfolgreich gelöscht")
                         End If
                     End If
@@ -312,7 +312,7 @@ Partial Public Class BRSMain
         Try
 
             If Not m_SecPolicy.AllowWrite AndAlso Not m_SecPolicyBrandschutzbuch.AllowWrite Then
-                e.Cancel = False
+                e.Cancel = True
             End If
         Catch ex As Exception
             ShowError(GetType(BRSMain), "Fehler " & ex.Message, ex)

@@ -316,12 +316,13 @@ Partial Public Class BRSMain
                     Dim row As DataGridViewRow = dgBrand.Rows(i)
                     If row.Cells(colSelect.Name).Value = True Then
                         ' A non-empty return names what still blocks the deletion and counts as a
-                        ' failure. An empty return counts as deleted.
+                        ' failure. An empty return counts as deleted; Nothing (the delete failed and
+                        ' its error was shown) counts as neither.
                         Dim ret As String = DelteSelectedRow(row)
                         If ret <> "" Then
                             iCount += 1
                             msgRet += ret + vbNewLine
-                        Else
+                        ElseIf ret IsNot Nothing Then
                             iCountSameSub += 1
                         End If
                     End If

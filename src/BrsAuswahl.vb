@@ -187,9 +187,10 @@ Public Class BrsAuswahl
             cmd.Dispose()
         End Try
 
-        ' The highest auto_id is taken as the number of the new record. Its string value is
-        ' converted to Integer by tAutoId.
-        Dim strAuto As String = m_DataSource.RunQuery("select max(auto_id) as autoid from t_brandschutz").Rows(0).Item("autoid")
+        ' The highest auto_id of this property and object is taken as the number of the new
+        ' record. Its string value is converted to Integer by tAutoId.
+        Dim strAuto As String = m_DataSource.RunQuery("select max(auto_id) as autoid from t_brandschutz where liegid=@liegid and objekt_id=@objid",
+                                                      m_DataSource.GetNewParameter("@liegid", LiegID), m_DataSource.GetNewParameter("@objid", OBJID)).Rows(0).Item("autoid")
 
         tAutoId = strAuto
         tLiegId = LiegID

@@ -395,12 +395,12 @@ Partial Public Class Dblayer
             TORTERIO.LogHandler.LogError(GetType(Dblayer), ex.Message, ex)
         End Try
     End Function
-    Public Shared Function GetAktuelleNr(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource) As Integer
+    Public Shared Function GetAktuelleNr(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource, ByVal UID As Integer) As Integer
         Try
-            Dim Query As String = "select max(autoid) as maxid from T_Brandschutzbuch_Rundgang"
-            ' Returns the highest existing id, not a reserved next one. On an empty table max() is
-            ' NULL, the conversion throws, a message appears, and the result is 0.
-            Return ds.RunQuery(Query).Rows(0)("maxid")
+            Dim Query As String = "select max(autoid) as maxid from T_Brandschutzbuch_Rundgang where cruid=@uid"
+            ' Returns the highest existing id created by UID, not a reserved next one. With none,
+            ' max() is NULL, the conversion throws, a message appears, and the result is 0.
+            Return ds.RunQuery(Query, ds.GetNewParameter("@uid", UID)).Rows(0)("maxid")
         Catch ex As Exception
             MsgBox("Fehler beim Auslesen der Nummer. " & ex.Message, MsgBoxStyle.Critical)
         End Try

@@ -95,10 +95,10 @@ Partial Public Class Dblayer
     Public Shared Function GetFilterStringFuerEigenkontrollen(Von As Integer, Bis As Integer, AndORBeginn As Integer, TableOrView As String)
         Try
             Dim suchfilter As String = ""
-            ' "1=2" is a false seed, so a view filter with no months matches nothing. With
-            ' AndORBeginn = 1 the first month is joined by " or ", so only the month terms decide
-            ' the result.
-            Dim suchfilterView As String = "1=2 "
+            ' With AndORBeginn = 1, "1=2" is a false seed, so a view filter with no months matches
+            ' nothing, and the first month is joined by " or ", so only the month terms decide the
+            ' result. With AndORBeginn = 0 both filters open a parenthesis after " and ".
+            Dim suchfilterView As String = If(AndORBeginn = 0, "", "1=2 ")
             Dim ANDORBegin As Integer = AndORBeginn
             ' Indexes outside 1 to 12 add nothing. If Von > Bis, the table filter stays empty.
             For i = Von To Bis
@@ -239,10 +239,11 @@ Partial Public Class Dblayer
                     ANDORBegin = 1
                 End If
             Next
-            ' Only the table filter gets a closing parenthesis, and only when at least one month
-            ' was added.
+            ' The table filter gets a closing parenthesis when at least one month was added; the
+            ' view filter only when it opened one (AndORBeginn = 0).
             If suchfilter <> String.Empty Then
                 suchfilter &= ")"
+                If AndORBeginn = 0 Then suchfilterView &= ")"
             End If
             If TableOrView.ToLower = "table" Then
                 Return suchfilter

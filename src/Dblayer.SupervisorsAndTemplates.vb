@@ -333,10 +333,9 @@ Partial Public Class Dblayer
             update.AddDataParameter("sortierung", drv("sortierung").ToString)
             update.AddDataParameter("anmerkung", drv("anmerkung").ToString)
             update.PerformInsert()
-            ' The new id is taken as the highest autoid in the table. This holds only
-            ' if no other insert into T_Brandschutzbuch_Eigenkontrolle lands between
-            ' PerformInsert and this read.
-            Dim eigenID As Integer = TORTERIO.BLL.FMCommon.GetMaxAutoIDFromTable(m_ds, "T_Brandschutzbuch_Eigenkontrolle", "autoid")
+            ' The new id is taken as the highest autoid of this logbook, property and year.
+            Dim eigenID As Integer = CInt(m_ds.GetValue("select max(autoid) from T_Brandschutzbuch_Eigenkontrolle where rkv_id=@rkv_id and jahr=@jahr and brandbuchid=@brandbuchid",
+                                                        m_ds.GetNewParameter("@rkv_id", rkvid), m_ds.GetNewParameter("@jahr", Jahr), m_ds.GetNewParameter("@brandbuchid", autoID)))
             drv("autoid") = eigenID
             Dim id As Integer = SaveTermine(m_ds, drv)
             ' kontrollejahr is overwritten with the id SaveTermine returns. The text

@@ -253,8 +253,11 @@ Partial Public Class Dblayer
             Script = "delete from   T_Brandschutzbuch_Rundgang  where  rkv_id=" & SqlText(rkv_id) & " and jahr=" & SqlText(jahr)
             ds.ExcecuteNonQuery(Script)
             'Brandabschnitt Löschung
+            ' The fire compartments belong to the property, not to a year: they go only with its
+            ' last logbook.
             Script = "delete from   T_Brandschutzbuch_Brandabschnitt  where  rkvid=" & SqlText(rkv_id)
-            ds.ExcecuteNonQuery(Script)
+            ds.ExcecuteNonQuery(Script & " and not exists (select autoid from t_brandschutzbuch where rkv_id=@rkv_id and jahr<>@jahr)",
+                                ds.GetNewParameter("@rkv_id", rkv_id), ds.GetNewParameter("@jahr", jahr))
             'Brandschutzbuch Löschung
             Script = "delete from t_brandschutzbuch where rkv_id=" & SqlText(rkv_id) & " and jahr=" & SqlText(jahr)
             ds.ExcecuteNonQuery(Script)
@@ -387,7 +390,7 @@ Partial Public Class Dblayer
         End Try
     End Function
 
-    Shared Function UpdateBrandschutzUebung(ByVal ds As TORTERIODataSource, ByVal BrandId As Integer, ByVal abgeschlossen As Date, ByVal Beschr As String, ByVal Raeumung As Boolean, ByVal Uebung As Boolean, ByVal UID As Integer, ByVal jahr As String) As Boolean
+    Shared Function UpdateBrandschutzUebung(ByVal ds As TORTERIODataSource, ByVal BrandId As Integer, ByVal abgeschlossen As Date, ByVal Beschr As String, ByVal Raeumung As Boolean, ByVal Uebung As Boolean, ByVal UID As Integer, ByVal jahr As String, ByVal UebungID As Integer) As Boolean
         Try
             Dim raeumung_ As Integer = 1
             Dim uebung_ As Integer = 1
@@ -396,10 +399,10 @@ Partial Public Class Dblayer
 
             Using up As IDbCommand = ds.Connection.CreateCommand
             up.Parameters.Clear()
-            ' Updates every drill with this brandid and jahr regardless of rkvid. Instruction,
+            ' Updates the one drill UebungID (its autoid) of this brandid and jahr. Instruction,
             ' duration and the OEBB flag are left as they are.
             Dim strSQL As String = "update T_Brandschutzbuch_Uebung set abgeschlossen=@abgeschlossen,beschreibung=@beschreibung,raeumungsuebung=" & raeumung_ & ","
-            strSQL = strSQL & "brandschutzuebung=" & uebung_ & ",chdat=Getdate(),chuid=" & UID & " where brandid=" & BrandId & " and jahr=@jahr"
+            strSQL = strSQL & "brandschutzuebung=" & uebung_ & ",chdat=Getdate(),chuid=" & UID & " where autoid=" & UebungID & " and brandid=" & BrandId & " and jahr=@jahr"
             up.CommandText = strSQL
             up.Parameters.Add(ds.GetNewParameter("@abgeschlossen", abgeschlossen))
             up.Parameters.Add(ds.GetNewParameter("@beschreibung", If(Beschr, String.Empty)))

@@ -178,31 +178,33 @@ Public Class FAufObjektabhaengigkeit
                         'T_PM_EVROOT
                         sql = "Update T_PM_EVROOT" & vbCrLf
                         ' Params is xml, so it is cast to text for REPLACE and back to xml. Every
-                        ' occurrence of the property ID inside it is replaced.
-                        sql &= "set Params = convert(xml,replace(CONVERT(nvarchar(max),params),'" & elSql & "','" & zielSql & "'))" & vbCrLf
+                        ' value that starts with the property ID (">" & ID) is changed, not a longer
+                        ' ID or number that holds it.
+                        sql &= "set Params = convert(xml,replace(CONVERT(nvarchar(max),params),'>" & elSql & "','>" & zielSql & "'))" & vbCrLf
                         ' Only processes with statusnum up to 30 are changed.
-                        sql &= "where bereich='Brandschutzbuch'  and statusnum <=30 and convert(nvarchar(max),Params) like '%" & elSql & "%'" & vbCrLf
+                        sql &= "where bereich='Brandschutzbuch'  and statusnum <=30 and convert(nvarchar(max),Params) like '%>" & elSql & "%'" & vbCrLf
 
                         m_ds.ExcecuteNonQuery(sql)
                         FMCommon.InsertIntoHistory(m_ds, "Brandschutz", "Update Brandschutzbuch auf Objektabhängig", "Update Prozesse", sql.Replace("'", "''"), da)
                         'Termine
                         sql = "Update t_fm_termine" & vbCrLf
-                        ' Rows holding "<id>-000" are left out here, because this plain replace
-                        ' would turn them into "<id>-001-000". The next statement handles those
-                        ' rows. Example: "1234" becomes "1234-001".
-                        sql &= "set zuidtext = replace(zuidtext,'" & elSql & "','" & elSql & "-001')" & vbCrLf
+                        ' Only texts that start with the property ID are changed, and only that
+                        ' start. Rows holding "<id>-000" are left out here, because this would turn
+                        ' them into "<id>-001-000". The next statement handles those rows. Example:
+                        ' "1234" becomes "1234-001".
+                        sql &= "set zuidtext = '" & elSql & "-001' + substring(zuidtext," & el.Length + 1 & ",4000)" & vbCrLf
                         sql &= "where bereich Like '%brand%'" & vbCrLf
-                        sql &= "and zuidtext like '%" & elSql & "%'" & vbCrLf
-                        sql &= "and ZuIDText not like '%" & elSql & "-000%'" & vbCrLf
+                        sql &= "and zuidtext like '" & elSql & "%'" & vbCrLf
+                        sql &= "and ZuIDText not like '" & elSql & "-000%'" & vbCrLf
                         m_ds.ExcecuteNonQuery(sql)
                         FMCommon.InsertIntoHistory(m_ds, "Brandschutz", "Update Brandschutzbuch auf Objektabhängig", "Update T_fm_termine", sql.Replace("'", "''"), da)
                         sql = "Update t_fm_termine" & vbCrLf
                         ' Example: "1234-000" becomes "1234-001". This must stay separate from the
                         ' statement above.
-                        sql &= "set zuidtext = replace(zuidtext,'" & elSql & "-000','" & elSql & "-001')" & vbCrLf
+                        sql &= "set zuidtext = '" & elSql & "-001' + substring(zuidtext," & el.Length + 5 & ",4000)" & vbCrLf
                         sql &= "where bereich Like '%brand%'" & vbCrLf
-                        sql &= "and zuidtext like '%" & elSql & "%'" & vbCrLf
-                        sql &= "and ZuIDText  like '%" & elSql & "-000%'" & vbCrLf
+                        sql &= "and zuidtext like '" & elSql & "%'" & vbCrLf
+                        sql &= "and ZuIDText  like '" & elSql & "-000%'" & vbCrLf
                         m_ds.ExcecuteNonQuery(sql)
                         FMCommon.InsertIntoHistory(m_ds, "Brandschutz", "Update Brandschutzbuch auf Objektabhängig", "Update T_fm_termine", sql.Replace("'", "''"), da)
                     End If

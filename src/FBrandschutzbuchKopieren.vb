@@ -199,20 +199,23 @@ Public Class FBrandschutzbuchKopieren
 
                     'eigenkontrolle 
                     Dim dtEigenkontrolle As DataTable = Dblayer.GetEigenkontrolleByLiegIDandJahr(m_ds, m_LiegID, cbVon.SelectedItem)
-                    ' Self-inspections are read from the source property and source year, but they
+                    ' Self-inspections are read from the source property and source year, and they
                     ' are inserted under liegID, which may be another property.
                     Dim dr1 As DataRow = Nothing
                     For Each dr1 In dtEigenkontrolle.Rows
 
                         Dblayer.InsertEigenkontrollenDef(m_ds, liegID, brandBuch, cbBis.SelectedItem, CInt(dr1("obergrpid")), CStr(dr1("inhalt")), CStr(dr1("zielsetzung")), CStr(dr1("hinweis")), CInt(dr1("sortierung")), m_uid, CInt(dr1("kontrollejahr")))
 
-                        ' Takes the highest autoid as the ID of the row just inserted, so it
-                        ' relies on no other insert into this table happening in between.
-                        Dim newId As Integer = FMCommon.GetMaxAutoIDFromTable(m_ds, "T_Brandschutzbuch_Eigenkontrolle", "autoid")
+                        ' Takes the highest autoid of the target property and year as the ID of
+                        ' the row just inserted.
+                        Dim newId As Integer = CInt(m_ds.GetValue("select max(autoid) from T_Brandschutzbuch_Eigenkontrolle where rkv_id=@rkv_id and jahr=@jahr",
+                                                                  m_ds.GetNewParameter("@rkv_id", liegID), m_ds.GetNewParameter("@jahr", CStr(cbBis.SelectedItem))))
                         Dim OldID = CInt(dr1("autoid"))
-                        ' The row now carries the new ID and the target year, so SaveTermine and
-                        ' the later lookups see the copy rather than the source entry.
+                        ' The row now carries the new ID, the target property and the target
+                        ' year, so SaveTermine, the person and the later lookups see the copy
+                        ' rather than the source entry.
                         dr1("autoid") = newId
+                        dr1("rkv_id") = liegID
                         dr1("Jahr") = cbBis.Text
 
                         Dim ProcessID As Integer = Dblayer.SaveTermine(m_ds, dr1)

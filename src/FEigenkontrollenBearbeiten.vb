@@ -110,10 +110,10 @@ Public Class FEigenkontrollenBearbeiten
                         'Table T_Brandschutzbuch_Eigenkontrolle_Person
                         If m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung.GroupLevel > 100 AndAlso m_SecPolicyBSBEigenkontrolleMitPersonenzuweisung.GroupLevel <> 9999 Then
                             ' >100 und <> 9999 = Namentliche Zuweisung möglich
-                            Dim maxEigenkontrollenID As Integer = TORTERIO.BLL.FMCommon.GetMaxAutoIDFromTable(m_ds, "T_Brandschutzbuch_Eigenkontrolle", "autoid")
+                            Dim maxEigenkontrollenID As Integer = CInt(m_ds.GetValue("select max(autoid) from T_Brandschutzbuch_Eigenkontrolle where rkv_id=@rkv_id and jahr=@jahr and cruid=@uid",
+                                                                                     m_ds.GetNewParameter("@rkv_id", m_rkvID), m_ds.GetNewParameter("@jahr", m_jahr), m_ds.GetNewParameter("@uid", m_uid)))
                             ' This must run after InsertEigenkontrollenDef, since the highest
-                            ' autoid in T_Brandschutzbuch_Eigenkontrolle is taken as the row just
-                            ' added.
+                            ' autoid of this logbook and user is taken as the row just added.
                             Dblayer.InsertEigenkontrollePerson(m_ds, m_rkvID, m_jahr, maxEigenkontrollenID, DRARALIOSecurityProvider.CurrentUser.PNR)
                         End If
                     ElseIf m_VorOrEigen = FEigenkontrolledef.VorlageOrEigenkontrolle.Vorlage Then

@@ -227,9 +227,11 @@ Public Class FMangel
                     End If
                     command.PerformInsert()
 
-                    ' Must follow PerformInsert; the new id is read back as the highest autoid in
-                    ' the table and then used for the reminders and the document link.
-                    row("autoid") = FMCommon.GetMaxAutoIDFromTable(m_ds, "T_Brandschutzbuch_EigenkontrolleMangel", "autoid")
+                    ' Must follow PerformInsert; the new id is read back as the highest autoid of
+                    ' this self-inspection and user and then used for the reminders and the
+                    ' document link.
+                    row("autoid") = CInt(m_ds.GetValue("select max(autoid) from T_Brandschutzbuch_EigenkontrolleMangel where eigenkontrolleid=@id and cruid=@uid",
+                                                       m_ds.GetNewParameter("@id", row("eigenkontrolleid")), m_ds.GetNewParameter("@uid", DRARALIOSecurityProvider.CurrentUser.ID)))
 
                     Dim teminEintrag As DateTime = Now
                     Dim termin As TORTERIO.BLL.PM.Parameters.Termin = New TORTERIO.BLL.PM.Parameters.Termin(String.Empty, "Erinnerung an " & row("Bemerkung").ToString, "BrandschutzBuch", "ProtokollInfo", row("autoid"), m_LiegID, FMCommon.ToX14DateNulled(teminEintrag))

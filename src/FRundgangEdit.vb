@@ -214,7 +214,7 @@ Public Class FRundgangedit
                     manager.AddDataParameter("cruid", m_UID)
                     manager.AddDataParameter("crdat", Now)
                     manager.PerformInsert()
-                    m_RundgangID = Dblayer.GetAktuelleNr(m_ds)
+                    m_RundgangID = Dblayer.GetAktuelleNr(m_ds, m_UID)
                     If m_Uebernahme = EnumRundgangMangelUebernahme.UebernahmeDerMangel Then
                         ' Übernahme der Mänge von dem anderen Rundgang
                         Dblayer.InsertRundgangMitMangel(m_ds, m_RundgangID, m_MangelVonRundgangId, m_LiegID)

@@ -109,7 +109,7 @@ Public Class ucVeranstaltungsbuchDetail
             If dt.Rows.Count > 0 Then
                 With dt.Rows(0)
                     tbBeschreibung.Text = .Item("beschreibung").ToString
-                    If .Item("art") <> "" Then
+                    If .Item("art").ToString <> "" Then
                         ComboLookupValueArt.SelValue = CStr(.Item("art"))
                     End If
                     tbBeginn.Text = .Item("beginn").ToString

@@ -121,7 +121,8 @@ Public Class LogbookTests
         Ui.Answering({copy, pick, DialogResult.OK}, Sub() uc.cmdCopy.PerformClick(), exact:=True)
 
         Assert.Equal({"100002|8|3"}, Db.Rows("select rkv_id, brandbuch, count(*) from t_brandschutzbuch where jahr = @p0 group by rkv_id, brandbuch", ThisYear))
-        Assert.Equal({"100002|Türen frei|0000001"}, Db.Rows("select e.rkv_id, e.inhalt, p.pnr from t_brandschutzbuch_eigenkontrolle e join t_brandschutzbuch_eigenkontrolleperson p on p.eigenkontrolleid = e.autoid where e.jahr = @p0", ThisYear))
+        Assert.Equal({"100002|Türen frei|0000001|100002"}, Db.Rows("select e.rkv_id, e.inhalt, p.pnr, p.rkvid from t_brandschutzbuch_eigenkontrolle e join t_brandschutzbuch_eigenkontrolleperson p on p.eigenkontrolleid = e.autoid where e.jahr = @p0", ThisYear))
+        Assert.Equal({"100002", "100002"}, Db.Rows("select t.zuidtext from t_fm_termine t join t_brandschutzbuch_eigenkontrolle e on e.autoid = t.zuid where t.tername = 'Brandschutzbuch' and e.jahr = @p0", ThisYear))
         Assert.Empty(Db.Rows("select * from t_brandschutzbuch_eigenkontrollemangel where jahr = @p0", ThisYear))
     End Sub
 
@@ -138,6 +139,7 @@ Public Class LogbookTests
         Db.Exec("insert into t_brandschutzbuch_rundgang (autoid, rkv_id, jahr) values (30, '100001', @p0), (31, '100001', @p1)", ThisYear, LastYear)
         Db.Exec("insert into t_brandschutzbuch_rundgangmangel (refidrundgang) values (30), (31)")
         Db.Exec("insert into t_brandschutzbuch_rundgangmangeluebernahme (vonrundgangid, nachrundgangid, mangelid) values (31, 30, 2)")
+        Db.Exec("insert into t_brandschutzbuch_brandabschnitt (rkvid, brandabschnitt) values ('100001', 'BA 1')")
 
         Ui.Answering({DialogResult.Yes, DialogResult.OK}, Sub() uc.cmdDelete.PerformClick(), exact:=True)
 
@@ -151,6 +153,7 @@ Public Class LogbookTests
         Assert.Equal({LastYear}, Db.Rows("select jahr from t_brandschutzbuch_eigenkontrolleperson"))
         Assert.Equal({"31"}, Db.Rows("select refidrundgang from t_brandschutzbuch_rundgangmangel"))
         Assert.Empty(Db.Rows("select * from t_brandschutzbuch_rundgangmangeluebernahme"))
+        Assert.Equal({"BA 1"}, Db.Rows("select brandabschnitt from t_brandschutzbuch_brandabschnitt")) ' last year's logbook still has it
         Assert.Empty(OpenQuarters)
     End Sub
 

@@ -42,6 +42,12 @@ Public Class MainAdminTests
         Assert.Equal(1L, Db.Value("select count(*) from t_brandschutz where liegid = '100002' and objekt_id = '001'"))
         Assert.True(brs.panBrand.Visible)
         Assert.Equal({"100001", "100002"}, Ui.Column(brs.dgBrand, "liegid"))
+
+        ' Without write permission the menu does not open.
+        Db.Exec("update t_security_policy set allowwrite = false where objectname in ('Brandschutz', 'BrandschutzBuch')")
+        Dim opening As New System.ComponentModel.CancelEventArgs()
+        Ui.Raise(Ui.ShowMain().cmnuBrs, "OnOpening", opening)
+        Assert.True(opening.Cancel)
     End Sub
 
     <Fact>

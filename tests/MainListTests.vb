@@ -8,11 +8,13 @@ Public Class MainListTests
         Db.Exec("insert into t_brandschutz (liegid, objekt_id) values ('100001', '000'), ('100001', '001')")
         Db.Exec("insert into t_brandschutzbuch_eigenkontrolle (autoid, rkv_id, jahr, inhalt) values (1, '100001', @p0, 'Feuerlöscher')", Now.Year.ToString)
         Db.Exec("insert into t_brandschutzbuch_eigenkontrollemangel (eigenkontrolleid, jahr, ismangel, behoben) values (1, @p0, true, false), (1, @p0, true, true)", Now.Year.ToString)
+        Db.Exec("insert into t_doc_ext (docid, categoryid, wid, rkv_id, bezeichnung) values (1, 701, 120, '100001-Buch-0', 'Prüfbericht')")
 
         Dim brs = Ui.ShowMain()
 
         Assert.Equal({"000", "001"}, Ui.Column(brs.dgBrand, "objekt_id"))
         Assert.Equal("2 (1)", brs.dgBrand.Rows(0).DataBoundItem("MangelCnt").ToString())
+        Assert.Equal("Prüfbericht,", brs.dgBrand.Rows(0).DataBoundItem("zugewJahresDokumente").ToString())
 
         Dim ticked = Function() brs.dgBrand.Rows.Cast(Of DataGridViewRow).Select(Function(r) True.Equals(r.Cells(brs.colSelect.Name).Value))
         Ui.Raise(brs.cmnuSelect, "OnItemClicked", New ToolStripItemClickedEventArgs(brs.mnuSelectAll))

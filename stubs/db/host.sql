@@ -10,7 +10,7 @@
 -- Column names are chosen so that the plug-in's unqualified column references stay unambiguous in its
 -- joins, e.g. T_DOC_EXT has no "id" (Dblayer.vb:154 "COUNT(id) from ixDoc left join T_DOC_EXT"), no
 -- path/label/ext (ucBrowser.vb:70) and ixDoc has no rkv_id/categoryid/wid/laufzeit* (Dblayer.vb:159,
--- Dblayer.SupervisorsAndTemplates.vb:354); T_OBJEKT has no objekttyp/aufgelassendatum (BRSMain.ListAndReportWindows.vb:159); T_FM_TERMINE has no
+-- Dblayer.SupervisorsAndTemplates.vb:353); T_OBJEKT has no objekttyp/aufgelassendatum (BRSMain.ListAndReportWindows.vb:159); T_FM_TERMINE has no
 -- jahr (BRSMain.AdminMenu.vb:178).
 
 create extension if not exists citext;
@@ -19,8 +19,8 @@ create extension if not exists citext;
 -- Users and sign-in
 -- ---------------------------------------------------------------------------------------------------------
 
--- Host users. Read: ixuser.name joined on cruid/chuid (Dblayer.vb:327, Dblayer.SupervisorsAndTemplates.vb:33, Dblayer.DefectsAndDates.vb:75),
--- convert(nvarchar,ixuser.id) (Dblayer.ReportsAndEventLog.vb:440). The sign-in stand-in reads id, name, pnr.
+-- Host users. Read: ixuser.name joined on cruid/chuid (Dblayer.vb:334, Dblayer.SupervisorsAndTemplates.vb:33, Dblayer.DefectsAndDates.vb:75),
+-- convert(nvarchar,ixuser.id) (Dblayer.ReportsAndEventLog.vb:441). The sign-in stand-in reads id, name, pnr.
 create table ixuser (
     id    serial primary key,
     name  citext,
@@ -45,7 +45,7 @@ create table t_security_policy (
 
 -- Employees. PNR is the person number ('0012345'); the plug-in stores ';'-separated PNR lists elsewhere.
 -- Read: pnr, ident, fnam (family name), vnam (first name) (BrsPersonAnzeige.vb:171, Dblayer.Permits.vb:161,
--- Dblayer.SelfInspections.vb:112, Dblayer.ReportsAndEventLog.vb:518, BRSMain.ReportData.vb:269). email/hauptnrbez/klappe feed the telephone-directory
+-- Dblayer.SelfInspections.vb:112, Dblayer.ReportsAndEventLog.vb:519, BRSMain.ReportData.vb:269). email/hauptnrbez/klappe feed the telephone-directory
 -- view below (FMCommon.GetMitarbeiterDaten, Dblayer.ReportsAndEventLog.vb:25-38); virtuell marks placeholder persons
 -- (PersonSelector.ShowVirtuellePersonen, ucBrowser.vb:504); handy is the mobile number
 -- (FMPerson.GetPersonErweitertByPNR, ucBrandschutzbuch.Printing.vb:176).
@@ -139,9 +139,9 @@ create table ixdoc (
 );
 
 -- Document assignment: which document (docid = ixdoc.id) is filed under which category (701 Brandschutz,
--- 1450 persons/signatures, 1460 rounds), position (wid) and key (rkv_id). Read: Dblayer.vb:307
+-- 1450 persons/signatures, 1460 rounds), position (wid) and key (rkv_id). Read: Dblayer.vb:314
 -- (az, bezeichnung, datum_*), Dblayer.vb:165 and BRSMain.ListAndReportWindows.vb:306 (year(laufzeitvon/laufzeitbis)),
--- Dblayer.ReportsAndEventLog.vb:289 (schlagwoerter like '%Vorschaubild%'), ucBrandschutzbuch.Printing.vb:162 ('Unterschrift;').
+-- Dblayer.ReportsAndEventLog.vb:290 (schlagwoerter like '%Vorschaubild%'), ucBrandschutzbuch.Printing.vb:162 ('Unterschrift;').
 -- Written: rkv_id, laufzeitvon, laufzeitbis (ucBrandschutzbuch.ColumnsAndAdminMenu.vb:229-241, FAufObjektabhaengigkeit.vb:140).
 -- The datum_* columns are datetimes: convert(date, datum_erinnerung, 104) in
 -- FUebersichtBrandschutzEintraege.vb:161 is a plain date cast in SQL Server (the style only applies to
@@ -178,7 +178,7 @@ create table t_doc_bin (
 -- dates, FMTerminLayer.SaveDates). Read: tername, terkategorie ('Eigenkontrolle-Jänner' ...), terbeschreibung, zuid (id of the
 -- record the date belongs to), zuidtext (its rkv key), bereich, erinnerungsdt (Dblayer.Permits.vb:280,
 -- Dblayer.SelfInspections.vb:121, BRSMain.AdminMenu.vb:164, FUebersichtBrandschutzEintraege.vb:167/215). Written: zuid/zuidtext
--- (BRSMain.PrintMenu.vb:198, FAufObjektabhaengigkeit.vb:189-205, FDatenuebernahme.vb:187), deleted (Dblayer.vb:220,
+-- (BRSMain.PrintMenu.vb:198, FAufObjektabhaengigkeit.vb:190-208, FDatenuebernahme.vb:187), deleted (Dblayer.vb:220,
 -- BRSMain.Panels.vb:266). datum1 (last check), erledigungsdt (next due), intervall1/einheit1 (interval and its
 -- unit id) are the Termin values the date-store stand-in keeps (ucEdit.Load.xaml.vb:66-74,
 -- ucExterneBrandschutz.vb:326).
@@ -203,10 +203,10 @@ create table t_fm_termine (
 
 -- Processes (PMClient). Read: eventsenderid (text; compared with convert(nvarchar, zuid), BRSMain.AdminMenu.vb:173),
 -- bereich, subbereich, params (xml: /Termin/ZUIDText, /Termin/ErinnerungsDT, ..., BRSMain.AdminMenu.vb:259-287),
--- statusnum (= 300 BRSMain.AdminMenu.vb:281; <= 30 still open, FAufObjektabhaengigkeit.vb:184). The process engine is
+-- statusnum (= 300 BRSMain.AdminMenu.vb:281; <= 30 still open, FAufObjektabhaengigkeit.vb:186). The process engine is
 -- a host server and not rebuilt: the row is the process. PMClient writes statusnum 10 (open), 300 (aborted);
 -- a closed work order (FMBrandschutz.CloseMangelAuftrag) gets 200 (done).
--- Written: params (FAufObjektabhaengigkeit.vb:179-184).
+-- Written: params (FAufObjektabhaengigkeit.vb:179-186).
 create table t_pm_evroot (
     id             serial primary key,
     bereich        citext,

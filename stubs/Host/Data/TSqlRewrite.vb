@@ -599,7 +599,7 @@ Namespace TORTERIO.XMLStructure
 
         ' Rule 5. "select [distinct] top n ..." -> "select ... limit n", the limit at the end of that select (at this
         ' level: before a union, a ";" or the end of the enclosing parentheses). Dblayer.vb:168 (in a scalar
-        ' subquery), Dblayer.ReportsAndEventLog.vb:289.
+        ' subquery), Dblayer.ReportsAndEventLog.vb:290.
         Private Sub RewriteTop(nodes As List(Of Node))
             Dim i = -1
             While i + 1 < nodes.Count
