@@ -199,7 +199,7 @@ Public Class FBrandschutzbuchKopieren
 
                     'eigenkontrolle 
                     Dim dtEigenkontrolle As DataTable = Dblayer.GetEigenkontrolleByLiegIDandJahr(m_ds, m_LiegID, cbVon.SelectedItem)
-                    ' Self-inspections are read from the source property and source year, and they
+                    ' Self-inspections are read from the source property and source year, but they
                     ' are inserted under liegID, which may be another property.
                     Dim dr1 As DataRow = Nothing
                     For Each dr1 In dtEigenkontrolle.Rows
